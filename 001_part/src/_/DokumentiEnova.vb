@@ -1,0 +1,797 @@
+Imports System.Data.SqlClient
+Imports InsERT
+
+Namespace 퇎
+Partial Public Class 톙
+    Public Function 퇎(ByVal fixedSize As Boolean)
+        Dim result As Boolean
+        Select Case 퇇
+            Case 0
+                result = 퇔(fixedSize)
+            Case 1
+                result = 톖(fixedSize)
+            Case 2
+                result = 퇎()
+        End Select
+        Return result
+    End Function
+
+    Public Function 퇎()
+        Dim sourceDocuments As Object
+
+        If 톣.톂.퇎(False) = False Then
+            Return False
+        Else
+            If 퇛 <> Nothing Then
+                If 퇛 < Date.Today Then
+                    톣.퇎(a.f.톖퇈() & 톒 & a.f.톖톤())
+                    퇯.퇆.Add(a.f.톖퇇())
+                    Return True
+                End If
+            End If
+
+            If 텴 AndAlso Not System.IO.Directory.Exists(퇕) Then 텴 = False
+
+            sourceDocuments = 퇎(퇟, 퇃, 텹, 톫, 텽, 퇪, 퇥)
+            Console.WriteLine(CallByName(CallByName(sourceDocuments, a.f.톖톒(), CallType.Get), a.f.톖퇨(), CallType.Get) & a.f.톖텳() & 톒)
+            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
+            Dim counter = 1
+
+            For Each row As DataRow In CallByName(sourceDocuments, a.f.톖톒(), CallType.Get)
+                Dim success As Boolean = True
+                Dim sourceDocument As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, row(a.f.톖톪()).ToString)
+                Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Try
+                    ''''''' dokument
+                    document.NaPodstawie(sourceDocument.Identyfikator)
+                    document.AutoPrzeliczanie = False
+                    With document
+                        If 톲 > -1 Then .KategoriaId = 톲
+                        .Uwagi = IIf(퇢.Length > 0, 퇎(퇢), sourceDocument.Uwagi)
+
+                        Select Case 퇏
+                            Case 0
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toZrealizowany
+                            Case 1
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toOczekujacy
+                            Case 2
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toWstrzymany
+                        End Select
+
+                        If 퇅 = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                            .PlatnoscKredytKwota = .KwotaDoZaplaty
+                            If 톪 > -1 Then .PlatnoscKredytId = 톪
+                        End If
+
+                        If 퇅 = 1 Then '만약 플로우가 은행 송금이면
+                            .PlatnoscPrzelewKwota = .KwotaDoZaplaty
+                        End If
+
+                        If 퇅 = 2 Then '만약 현금으로 흐르는 경우
+                            .PlatnoscGotowkaKwota = .KwotaDoZaplaty
+                            .PlatnoscKredytKwota = 0
+                            .PlatnoscPrzelewKwota = 0
+                        End If
+
+                        .Przelicz() 'przeliczamy wiec wszelkie inne formy planości potracimy
+                    End With
+
+                    document.Zapisz()
+                    톣.퇎(a.f.톖퇢() & row(a.f.톖퇏()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
+                Catch ex As Exception
+                    톣.퇎(a.f.톖톏() & 톒 & a.f.톖텼() & row(a.f.톖톪()) & a.f.톖퇛() & ex.Message)
+                    success = False 'nie udało się
+                End Try
+
+                퇯.퇆.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖퇏()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
+                Dim entry As New 퇂 With {
+                    .톇 = 톒,
+                    .톼 = 퇟,
+                    .퇄 = row(a.f.톖퇏()),
+                    .톸 = document.NumerPelny,
+                    .텾 = 퇡,
+                    .톯 = document.KwotaDoZaplaty,
+                    .톛 = document.WalutaSymbol,
+                    .퇈 = success}
+                entry.퇎()
+
+                'drukowanie
+                Try
+                    If 텴 And success = True Then '만약 파일로 인쇄라면
+                        Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
+                        If IO.File.Exists(퇕 & a.f.톖톿() & fileName) Then
+                            System.IO.File.Delete(퇕 & a.f.톖톿() & fileName)
+                        End If
+
+                        document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
+                    End If
+                Catch ex As Exception
+                    톣.퇎(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message.Trim & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                End Try
+
+
+                If 톣.톀 And counter >= 1 Then '만약 부분 실행이면 여기
+                    Return True
+                End If
+                '###################################################
+                Console.WriteLine(counter)
+                counter = counter + 1
+                Try
+                    document.Zamknij()
+                    sourceDocument.Zamknij()
+                    document = Nothing
+                    sourceDocument = Nothing
+                    If counter Mod 30 = 0 Then
+                        GC.Collect()
+                    End If
+                Catch ex As Exception
+                    톣.퇎(a.f.톖텸() & ex.Message)
+                End Try
+            Next
+            Return True
+        End If
+    End Function
+
+    Public Function 퇔(ByVal fixedSize As Boolean) '프로시저 목록을 통해 문서 생성
+
+        If 톣.톂.퇎(False) = False Then
+            Return False
+        Else
+            If 퇛 <> Nothing Then
+                If 퇛 < Date.Today Then
+                    톣.퇎(a.f.톖퇈() & 톒 & a.f.톖톤())
+                    퇯.퇆.Add(a.f.톖퇇())
+                    Return True
+                End If
+            End If
+
+            If 텴 AndAlso Not System.IO.Directory.Exists(퇕) Then 텴 = False
+
+            Dim sources As DataTable
+            If fixedSize Then
+                sources = 텶() 'jeśli stała wielkość
+            Else
+                sources = 톖() 'jeśli minimalna wielkość
+            End If
+
+            Dim positions As DataTable = 퇔() 'pozycje 
+
+            If fixedSize Then
+                Console.WriteLine(sources.Rows.Count & a.f.톖텻() & 톒)
+            Else
+                Console.WriteLine(sources.Rows.Count & a.f.톖텳() & 톒)
+            End If
+
+            Dim counter = 1
+            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
+
+            For Each row As DataRow In sources.Rows
+                Dim details As DataRow = 톖(CInt(row(a.f.퇏())))
+                Dim success As Boolean = True
+
+                Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Try
+                    ''''''' dokument
+                    With document
+                        .AutoPrzeliczanie = True
+
+                        If 톣.퇰(a.f.톖톐()) = 1 Then
+                            .LiczonyOdCenNetto = False
+                            .LiczonyOdCenBrutto = True
+                        Else
+                            .LiczonyOdCenBrutto = False
+                            .LiczonyOdCenNetto = True
+                        End If
+
+                        .DataMagazynowa = Date.Today
+                        .DataWystawienia = Date.Today
+
+                        If Not IsDBNull(details(a.f.톖퇝())) Then
+                            .KontrahentId = CInt(details(a.f.톖퇝()))
+                            .OdbiorcaId = row(a.f.톖퇬())
+                        Else
+                            .KontrahentId = row(a.f.톖퇬())
+                        End If
+
+                        If details(a.f.톖톱()) Then
+                            .CesjaPlatnosciNaOdbiorce = True
+                        End If
+
+                        .KategoriaId = 톲
+                        .Uwagi = 퇎(퇢)
+
+                        Select Case 퇏
+                            Case 0
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toZrealizowany
+                            Case 1
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toOczekujacy
+                            Case 2
+                                .StatusDokumentu = SubiektDokumentStatusEnum.toWstrzymany
+                        End Select
+
+                        'dodajemy pozycje z kartoteki
+                        For Each positionRow As DataRow In positions.Rows
+                            Dim position As SuPozycja
+                            If positionRow(a.f.톖톉()) = a.f.톖톰() Then
+                                position = .Pozycje.Dodaj(CInt(positionRow(a.f.톖퇩())))
+                            Else
+                                position = .Pozycje.DodajUslugeJednorazowa
+                                position.UslJednNazwa = 톭.퇎(positionRow(a.f.톖톋()).ToString, 50)
+                            End If
+
+                            With position
+                                .Opis = 톭.퇎(CStr(퇎(positionRow(a.f.톖톳()).ToString)), 183)
+                                .IloscJm = positionRow(a.f.톖톡())
+                                .Jm = positionRow(a.f.톖톬())
+
+                                If 톣.퇰(a.f.톖톐()) Then
+                                    .CenaBruttoPrzedRabatem = positionRow(a.f.톖퇫())
+                                Else
+                                    .CenaNettoPrzedRabatem = positionRow(a.f.톖퇫())
+                                End If
+
+                                .RabatProcent = positionRow(a.f.톖퇒())
+                                .VatId = positionRow(a.f.톖톜())
+                            End With
+                        Next
+                        If 토 <> a.f.톖톶() Then
+                            .WalutaSymbol = 토
+                            .PobierzKursWalutyWgParametrow()
+                        End If
+
+                        .Przelicz()
+                        If 퇅 = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                            .PlatnoscKredytKwota = .KwotaDoZaplaty
+                            .PlatnoscKredytId = 톪
+                        End If
+
+                        If 퇅 = 1 Then '만약 플로우가 은행 송금이면
+                            .PlatnoscPrzelewKwota = .KwotaDoZaplaty
+                        End If
+
+                        If 퇅 = 2 Then '만약 현금으로 흐르는 경우
+                            .PlatnoscGotowkaKwota = .KwotaDoZaplaty
+                            .PlatnoscKredytKwota = 0
+                            .PlatnoscPrzelewKwota = 0
+                        End If
+                    End With
+                    document.Zapisz()
+                    톣.퇎(a.f.톖퇢() & row(a.f.톖톋()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
+                Catch ex As Exception
+                    톣.퇎(a.f.톖톏() & 톒 & a.f.톖텿() & row(a.f.톖톋()) & a.f.톖퇛() & ex.Message)
+                    퇝.Add(row(a.f.퇏()))
+                    success = False 'nie udało się
+                End Try
+
+                퇯.퇆.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖톋()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
+                Dim entry As New 퇂 With {
+                    .톇 = 톒,
+                    .톼 = 퇟,
+                    .퇄 = row(a.f.톖톋()),
+                    .톸 = document.NumerPelny,
+                    .텾 = 퇡,
+                    .톯 = document.KwotaDoZaplaty,
+                    .톛 = document.WalutaSymbol,
+                    .퇈 = success}
+                entry.퇎()
+                'drukowanie
+                Try
+                    If 텴 And success = True Then
+                        Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
+                        If IO.File.Exists(퇕 & a.f.톖톿() & fileName) Then
+                            System.IO.File.Delete(퇕 & a.f.톖톿() & fileName)
+                        End If
+
+                        document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
+                    End If
+                Catch ex As Exception
+                    톣.퇎(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                End Try
+
+                If 톣.톀 And counter >= 1 Then '만약 부분 실행이면 여기
+                    Return True
+                End If
+                '###################################################
+                Console.WriteLine(counter)
+                counter = counter + 1
+                Try
+                    document.Zamknij()
+                    document = Nothing
+                    If counter Mod 30 = 0 Then
+                        GC.Collect()
+                    End If
+                Catch ex As Exception
+                    톣.퇎(a.f.톖텸() & ex.Message)
+                End Try
+            Next
+
+            Return True
+        End If
+    End Function
+
+    Public Shared Function 퇎(ByVal text As String) As Object
+        text = text.Replace(a.f.톖퇀(), Date.Now.ToString(a.f.톖톆()))
+        text = text.Replace(a.f.톖톧(), Date.Now.AddMonths(-1).ToString(a.f.톖톆()))
+        text = text.Replace(a.f.톖톷(), Date.Now.ToString(a.f.톖톴()))
+        text = text.Replace(a.f.톖퇍(), DatePart(DateInterval.WeekOfYear, Date.Now, FirstDayOfWeek.Monday))
+        Return text
+    End Function
+
+    Public Function 퇎(ByVal value As Object)
+        Dim result As Integer
+        Select Case value
+            Case a.f.톖톍()
+                result = -2
+            Case a.f.톖퇱()
+                result = -28
+            Case a.f.톖톓()
+                result = -8
+        End Select
+        Return result
+    End Function
+
+    Public Function 톖() As Object
+        Dim result As DataTable = New DataTable
+
+        If 텹 > 0 Or 퇃 > 0 Then
+            Dim connectionString As String = 톈.퇎()
+            Dim query As String = a.f.퇎()
+
+            If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+                Return result
+            End If
+
+            Dim firstFilter As String = a.f.퇎()
+            Dim secondFilter As String = a.f.퇎()
+            Dim extraClause As String = a.f.퇎()
+
+            If 퇃 > 0 Then firstFilter = a.f.톖톩() & 퇃
+
+            If 텹 > 0 Then secondFilter = a.f.톖톊() & 텹 : extraClause = a.f.퇔퇎()
+            query = a.f.퇔톖() & extraClause & a.f.퇔퇔() & firstFilter & secondFilter & a.f.퇔퇙()
+
+            Try
+                Dim connection As SqlConnection = New SqlConnection(connectionString)
+                connection.CreateCommand().CommandText = query
+                connection.Open()
+
+                Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                    adapter.Fill(result)
+                End Using
+
+                connection.Close()
+            Catch ex As SqlException
+                톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Catch ex As Exception
+                톣.퇎(a.f.퇔텶() & ex.ToString)
+            End Try
+        Else
+            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.톄)
+        End If
+        Return result
+    End Function
+
+    Public Function 퇔() As Object
+        Dim result As New DataTable
+
+        If 퇨 And 텳.Length > 0 Then
+            result.Columns.Add(a.f.톖톉())
+            result.Columns.Add(a.f.톖톋())
+            result.Columns.Add(a.f.톖퇬())
+            result.Columns.Add(a.f.톖톳())
+            result.Columns.Add(a.f.톖톡())
+            result.Columns.Add(a.f.톖톬())
+            result.Columns.Add(a.f.톖퇫())
+            result.Columns.Add(a.f.톖톜())
+            result.Columns.Add(a.f.톖퇒())
+            result.Columns.Add(a.f.톖퇩())
+
+            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
+            Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, 텳.ToString)
+            For Each position As SuPozycja In document.Pozycje
+                result.Rows.Add(
+                    If(position.UslugaJednorazowa, a.f.퇔퇜(), a.f.톖톰()),
+                    If(position.UslugaJednorazowa, position.UslJednNazwa, position.TowarNazwa),
+                    position.TowarSymbol,
+                    position.Opis,
+                    position.Ilosc,
+                    position.Jm,
+                    If(톣.퇰(a.f.톖톐()) = 1, position.CenaBruttoPrzedRabatem, position.CenaNettoPrzedRabatem),
+                    position.VatProcent,
+                    position.RabatProcent,
+                    position.TowarId
+                    )
+            Next
+
+        Else
+            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.톌)
+        End If
+        If 톶 Then
+            For Each row As Object In result.Rows
+                If row(a.f.톖톉()) = a.f.톖톰() Then
+                    Dim product As Towar = CType(CallByName(톣.톂.퇒, a.f.퇔톈(), CallType.Get), Towary).Wczytaj(row(a.f.톖퇬()))
+                    Dim price As Object = product.CenaKartotekowa
+                    If 톁 > 0 Then
+                        Dim prices As TwCeny = product.Ceny
+                        If 톣.퇰(a.f.톖톐()) = 1 Then
+                            price = CallByName(prices(톁), a.f.퇔톾(), CallType.Get)
+                        Else
+                            price = CallByName(prices(톁), a.f.퇔톣(), CallType.Get)
+                        End If
+                    End If
+                    row(a.f.톖퇫()) = price
+                End If
+            Next
+        End If
+        Return result
+    End Function
+
+    Public Function 퇎(ByVal id As Integer) As Object
+        Dim query As String = a.f.퇔퇯()
+        Dim reader As SqlDataReader
+        Using connection As New SqlConnection(톈.퇎()), command As New SqlCommand
+            With command
+                .Connection = connection
+                .CommandType = CommandType.Text
+                .CommandText = query
+                .Parameters.AddWithValue(a.f.퇔퇁(), id)
+            End With
+
+            Try
+                connection.Open()
+                reader = command.ExecuteReader
+
+                While reader.Read
+                    If reader.HasRows Then
+                        톤 = reader(a.f.퇔톭())
+                        퇇 = reader(a.f.퇔퇂())
+                        톒 = reader(a.f.퇔톙())
+                        퇨 = reader(a.f.퇔톔())
+                        텳 = reader(a.f.퇔퇞())
+                        퇟 = reader(a.f.퇔톺())
+                        퇡 = reader(a.f.퇔퇉())
+                        퇅 = reader(a.f.퇔퇭())
+                        톪 = reader(a.f.퇔톚())
+                        퇏 = IIf(IsDBNull(reader(a.f.퇔퇤())), 0, reader(a.f.퇔퇤()))
+                        톲 = IIf(IsDBNull(reader(a.f.퇔퇗())), 1, reader(a.f.퇔퇗()))
+                        퇢 = IIf(IsDBNull(reader(a.f.퇔톦())), a.f.퇎(), reader(a.f.퇔톦()))
+                        퇘 = reader(a.f.퇔톍())
+                        톏 = reader(a.f.퇔톝())
+                        텼 = reader(a.f.퇔퇱())
+                        퇛 = If(IsDBNull(reader(a.f.퇔퇊())), Nothing, reader(a.f.퇔퇊()))
+                        톕 = reader(a.f.퇔톞())
+                        톄 = reader(a.f.퇔퇣())
+                        텹 = reader(a.f.퇔톓())
+                        퇃 = reader(a.f.퇔퇚())
+                        톌 = reader(a.f.퇔톗())
+                        톌 = 톌.Replace(a.f.퇔퇠(), a.f.톖퇫())
+                        토 = reader(a.f.퇔톽())
+                        톫 = reader(a.f.퇔퇌())
+                        텽 = If(IsDBNull(reader(a.f.퇔퇑())), a.f.퇎(), reader(a.f.퇔퇑()))
+                        퇥 = If(IsDBNull(reader(a.f.퇔텷())), False, reader(a.f.퇔텷()))
+                        퇪 = If(IsDBNull(reader(a.f.퇔톑())), False, reader(a.f.퇔톑()))
+
+                        톿 = reader(a.f.퇔톥())
+                        텸 = reader(a.f.퇔톎())
+                        텻 = If(IsDBNull(reader(a.f.퇔톹())), Nothing, reader(a.f.퇔톹()))
+                        톶 = IIf(IsDBNull(reader(a.f.퇔통())), 0, reader(a.f.퇔통()))
+                        톁 = IIf(IsDBNull(reader(a.f.퇔퇰())), 0, reader(a.f.퇔퇰()))
+
+                        텴 = reader(a.f.퇔톘())
+                        퇕 = reader(a.f.퇔퇋())
+                        톐 = reader(a.f.퇔퇓())
+                    Else
+                        Return False
+                    End If
+                End While
+
+            Catch ex As SqlException
+                톣.퇎(ex.Message)
+                Return False
+            End Try
+        End Using
+        Return True
+    End Function
+
+    Public Function 퇙() As Object
+        If 퇛 <> Nothing Then
+            If 퇛 < Date.Today Then Return False
+        End If
+
+        Dim query As String = a.f.퇔톀()
+
+        Using connection As New SqlConnection(톈.퇎()), command As New SqlCommand
+            With command
+                .Connection = connection
+                .CommandType = CommandType.Text
+                .CommandText = query
+                .Parameters.AddWithValue(a.f.퇔퇁(), 톤)
+                .Parameters.AddWithValue(a.f.퇔톂(), 퇎(텼))
+
+                If 퇝.Count > 0 Then
+                    .Parameters.AddWithValue(a.f.퇔톻(), String.Join(a.f.톖퇔(), 퇝))
+                Else
+                    .Parameters.AddWithValue(a.f.퇔톻(), DBNull.Value)
+                End If
+            End With
+
+            Try
+                connection.Open()
+                command.ExecuteNonQuery()
+            Catch ex As SqlException
+                톣.퇎(ex.Message)
+                Return False
+            Catch ex As Exception
+                톣.퇎(ex.Message)
+                Return False
+            End Try
+        End Using
+        Return True
+    End Function
+
+    Public Function 톖(ByVal key As Object) As DataRow
+        Dim connectionString As String = 톈.퇎()
+        Dim query As String = a.f.퇎()
+        Dim connection As SqlConnection
+        Dim table As New DataTable
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+            Return table.AsEnumerable.ElementAtOrDefault(0)
+        End If
+
+        Try
+            If key.GetType Is GetType(Integer) Then
+                query = a.f.퇔퇆() & key
+            Else
+                query = a.f.퇔텺() & key.ToString.Replace("'", "''") & a.f.퇍()
+            End If
+        Catch
+            톣.퇎(a.f.퇔퇐())
+        End Try
+
+        Try
+            connection = New SqlConnection(connectionString)
+            connection.CreateCommand().CommandText = query
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(table)
+            End Using
+
+            connection.Close()
+        Catch ex As SqlException
+            톣.퇎(a.f.퇔퇮() & ex.ToString)
+        Catch ex As Exception
+            톣.퇎(a.f.퇔텶() & ex.ToString)
+        End Try
+
+        Return table.AsEnumerable.ElementAtOrDefault(0)
+    End Function
+
+    Public Function 퇎(ByVal startDate As Date, Optional shiftToFuture As Boolean = True)
+        Dim nextDate As Date = New Date
+        Select Case 톏
+            Case 0
+                nextDate = startDate.AddDays(퇘) '추가 일
+            Case 1
+                nextDate = startDate.AddDays(퇘 * 7)
+            Case 2
+                nextDate = startDate.AddMonths(퇘)
+            Case 3
+                nextDate = startDate.AddYears(퇘)
+        End Select
+
+        If 톕 Then
+            nextDate = New Date(nextDate.Year, nextDate.Month, Date.DaysInMonth(nextDate.Year, nextDate.Month))
+        End If
+
+        If shiftToFuture AndAlso nextDate <= Date.Today Then
+            nextDate = 퇎(nextDate, True)
+        End If
+
+        Return nextDate.ToString(a.f.퇔퇧())
+    End Function
+
+
+    Public Function 퇮() As Object 'odbiorcy
+        Dim result As DataTable = New DataTable
+        Dim connectionString As String = 톈.퇎()
+        Dim query As String = a.f.퇎()
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return result
+        If 텻 Is Nothing Then Return result
+
+        query = a.f.퇔톟() & 텻 & a.f.퇔퇦()
+        Try
+            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            connection.CreateCommand().CommandText = query
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(result)
+            End Using
+
+            connection.Close()
+        Catch ex As SqlException
+            톣.퇎(a.f.퇔퇮() & ex.ToString)
+        Catch ex As Exception
+            톣.퇎(a.f.퇔텶() & ex.ToString)
+        End Try
+
+        Return result
+    End Function
+
+    Public Function 텶() As Object 'stała wielkość
+        Dim result As DataTable = New DataTable
+        Dim connectionString As String = 톈.퇎()
+        Dim query As String = a.f.퇎()
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return result
+        If 텻 Is Nothing Then Return result
+
+        query = a.f.퇔퇖() & 텻 & a.f.퇔톅()
+        Try
+            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            connection.CreateCommand().CommandText = query
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(result)
+            End Using
+
+            connection.Close()
+        Catch ex As SqlException
+            톣.퇎(a.f.퇔퇮() & ex.ToString)
+        Catch ex As Exception
+            톣.퇎(a.f.퇔텶() & ex.ToString)
+        End Try
+
+        Return result
+    End Function
+
+    Public Shared Function 톖(ByVal filter As String) As DataTable
+        Dim connectionString As String = 톈.퇎()
+        Dim query As String = a.f.퇎()
+        Dim table As DataTable = New DataTable
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return table
+
+        Dim source As String = a.f.퇎()
+        If CBool(톣.퇰(a.f.퇔톃())) Then
+            source = a.f.퇔톮()
+        Else
+            source = a.f.퇔톨()
+        End If
+
+        If filter.Length > 0 Then
+            query = a.f.퇔텵() & source & a.f.퇔텲() & filter.Replace("'", "''") & a.f.퇔톢()
+        Else
+            query = a.f.퇔텵() & source & a.f.퇔톇()
+        End If
+
+        Try
+            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            connection.CreateCommand().CommandText = query
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(table)
+            End Using
+
+            connection.Close()
+
+            Dim view As DataView = New DataView(table)
+            Dim result As DataTable = New DataTable
+
+            If view.Count > 0 Then
+                result = view.ToTable(False, a.f.퇏())
+            End If
+
+            Return result
+        Catch ex As SqlException
+            톣.퇎(a.f.퇔퇮() & ex.ToString)
+        Catch ex As Exception
+            톣.퇎(a.f.퇔텶() & ex.ToString)
+        End Try
+
+        Return table
+    End Function
+
+    Public Shared Function 퇜() As DataTable
+        Dim connectionString As String = 톈.퇎()
+        Dim query As String = a.f.퇎()
+        Dim table As DataTable = New DataTable
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return table
+
+        query = a.f.퇔톸()
+        Try
+            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            connection.CreateCommand().CommandText = query
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(table)
+            End Using
+
+            connection.Close()
+
+            Dim view As DataView = New DataView(table)
+            Dim result As DataTable = New DataTable
+
+            If view.Count > 0 Then
+                result = view.ToTable(False, a.f.퇏())
+            End If
+
+            Return result
+        Catch ex As SqlException
+            톣.퇎(a.f.퇔퇮() & ex.ToString)
+        Catch ex As Exception
+            톣.퇎(a.f.퇔텶() & ex.ToString)
+        End Try
+
+        Return table
+    End Function
+
+    Public Shared Function 퇎(ByVal id As Integer, ByVal filterA As Integer, Optional filterB As Integer = 0, Optional filterC As Integer = 0, Optional textFilter As String = "", Optional flagA As Boolean = False, Optional flagB As Boolean = False)
+        Dim table As DataTable = New DataTable
+        Dim rangeClause As String = a.f.퇎()
+        Dim joinClause As String = a.f.퇎()
+        Dim categoryClause As String = a.f.퇎()
+        Dim textClause As String = a.f.퇎()
+        Dim flagAClause As String = a.f.퇎()
+        Dim flagBClause As String = a.f.퇎()
+
+        If textFilter.Length > 0 Then
+            textClause = a.f.퇔텾() & textFilter.Trim.Replace("'", "''") & a.f.퇔퇄()
+        End If
+
+        If flagB Then
+            flagBClause = a.f.퇔톼()
+        End If
+
+        If flagA Then
+            flagAClause = a.f.퇔톯()
+        End If
+
+        If filterC > 0 Then
+            categoryClause = a.f.퇔톛() & filterC & a.f.퇔퇈()
+        End If
+
+        If filterA > 0 Then
+            rangeClause = a.f.퇔톤() & filterA
+        End If
+
+        If filterB > 0 Then
+            rangeClause = rangeClause & a.f.퇔퇇() & filterB
+
+            joinClause = a.f.퇔톒()
+        End If
+
+        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+            Return table
+        End If
+
+        Try
+            Dim connectionString As String = 톈.퇎()
+            Dim query As String = a.f.퇔퇨() & joinClause & a.f.퇔텳() & id & a.f.퇔퇟() & rangeClause & categoryClause & textClause & flagAClause & flagBClause & a.f.퇔퇡()
+
+            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            connection.Open()
+
+            Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
+                adapter.Fill(table)
+            End Using
+
+            connection.Close()
+        Catch ex As Exception
+            톣.퇎(a.f.퇔퇅())
+            톣.퇎(ex.Message)
+            Return table
+        End Try
+
+        Return table
+    End Function
+
+End Class
+End Namespace

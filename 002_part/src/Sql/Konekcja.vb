@@ -1,0 +1,82 @@
+Imports Resources
+
+Namespace Sql
+Public Class Konekcja
+
+    Public Gt As InsERT.GT
+    Public Podmiot As Object
+    Public Dodatki As InsERT.Dodatki
+
+    Public KodBledu As Integer
+    Public OpisBledu As String
+
+    Private polaczono As Boolean = False
+    Sub New()
+        Gt = New InsERT.GT
+    End Sub
+
+    Function Polacz(Optional ByVal ponownie As Boolean = False)
+        ' Unless ponownie is True, a call after a successful connect returns True without opening
+        ' a new session.
+        If polaczono And ponownie = False Then Return True
+        If ponownie Then
+            Try
+                ' Errors from closing the old session are ignored so the reconnect still goes
+                ' ahead.
+                Rozlacz()
+            Catch ex As Exception
+            End Try
+        End If
+        Try
+            Dodatki = CreateObject(StringTable.닪, StringTable.닟)
+            ' When 늑.늳닅.닝늹 is set, that instance is reused and the stored server, database and
+            ' credentials are not read.
+            If 늑.늳닅.닝늹 IsNot Nothing Then
+                Podmiot = New InsERT.Navireo
+                Podmiot.화면(늑.늳닅.닝늹)
+            Else
+                Gt = CreateObject(StringTable.닛, StringTable.닟)
+                If Gt Is Nothing Then MsgBox(StringTable.닊, MsgBoxStyle.Exclamation) : Return False
+                Gt.Produkt = InsERT.ProduktEnum.늼늞
+                Gt.Serwer = 늑.늳늎(StringTable.닅)
+                Gt.Baza = 늑.늳늎(StringTable.뉴)
+                Gt.Autentykacja = InsERT.AutentykacjaEnum.닝늶
+                Gt.Uzytkownik = 늑.늳늎(StringTable.늷)
+                Gt.UzytkownikHaslo = Dodatki.Szyfruj(늑.늳늎(StringTable.닃))
+                ' The operator comes from 늑.늳늹 only when 늑.늳늁 is True and the name is non-empty.
+                If 늑.늳늁 And 늑.늳늹.Length > 0 Then
+                    Gt.Operator = 늑.늳늹
+                    Gt.OperatorHaslo = Dodatki.Szyfruj(늑.늳닛)
+                Else
+                    Gt.Operator = 늑.늳늎(StringTable.닜)
+                    Gt.OperatorHaslo = Dodatki.Szyfruj(늑.늳늎(StringTable.닞))
+                End If
+                Podmiot = Gt.Uruchom(0, 6)
+            End If
+            If Podmiot Is Nothing Then MsgBox(StringTable.늒, MsgBoxStyle.Exclamation) : Return False
+
+        Catch ex As Exception
+            ' polaczono stays False here, so the next call tries again.
+            KodBledu = ex.HResult
+            OpisBledu = ex.Message
+            늑.늛(StringTable.늳닏 & ex.HResult & StringTable.늳늅 & ex.Message)
+            Return False
+        End Try
+        polaczono = True
+        Return True
+    End Function
+
+    Function Rozlacz()
+        ' Each reference is still cleared even if Podmiot is Nothing or closing it fails.
+        On Error Resume Next
+        Podmiot.닞()
+        Gt = Nothing
+        Podmiot = Nothing
+        Dodatki = Nothing
+        polaczono = False
+        GC.Collect()
+        Return True
+    End Function
+
+End Class
+End Namespace

@@ -1,0 +1,38 @@
+Imports Resources
+
+Namespace 닏
+Public Class 닯
+
+    Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' A failed read or conversion is skipped, leaving that control at its default.
+        On Error Resume Next
+        If Not 늑.닏() Then
+            MessageBox.Show(StringTable.닓())
+            Me.Close()
+            Exit Sub
+        End If
+        Me.chkResumeMissing.Checked = CBool(늑.늳늎(StringTable.늅능()))
+        Me.chkRequireLogin.Checked = CBool(늑.늳늎(StringTable.늅늸()))
+        ' The stored value is the list index, so reordering the Full and Cash items changes what
+        ' saved settings mean.
+        Me.cbPriceType.SelectedIndex = CInt(늑.늳늎(StringTable.늅닙()))
+
+    End Sub
+
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        On Error Resume Next
+        늑.늳늎(StringTable.늅능()) = CStr(Me.chkResumeMissing.Checked)
+        늑.늳늎(StringTable.늅늸()) = CStr(Me.chkRequireLogin.Checked)
+        늑.늳늎(StringTable.늅닙()) = CStr(Me.cbPriceType.SelectedIndex)
+        늑.늳늷.닏(True)
+        늑.늳늷.늅()
+        Global.닏.늛.닠늛.닡().닏(False, False)
+        Me.Close()
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+End Class
+End Namespace

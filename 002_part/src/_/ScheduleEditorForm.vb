@@ -1,0 +1,275 @@
+Imports Newtonsoft.Json
+Imports Resources
+
+Namespace 닏
+    Public Class ScheduleEditorForm
+        ''' <summary>
+        ''' Holds the tab that was just left. Deselected fires before Selected, so the tab is set
+        ''' here before TabControl1_Selected may need to return to it.
+        ''' </summary>
+        Private previousTab
+        Private documentsTable As New DataTable
+        Private documentsBinding As New BindingSource
+        ''' <summary>
+        ''' Set 늛닏 and 늛늅 before the form is shown, because Load reads them. When 늛닏 is True, the
+        ''' record keyed by 늛늅 is loaded and later updated. Otherwise a new record is created and
+        ''' the history tab is removed.
+        ''' </summary>
+        Public 늛닏 As Boolean = False
+        Public 늛늅 As Integer
+
+        Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+            Close()
+        End Sub
+
+        Private Sub TabControl1_Deselected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabControl1.Deselected
+            previousTab = e.TabPage
+        End Sub
+
+        ''' <summary>
+        ''' A disabled tab can still be clicked, so the selection is sent back to the previous tab
+        ''' with a warning.
+        ''' </summary>
+        Private Sub TabControl1_Selected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabControl1.Selected
+            If e.TabPage.Enabled = False Then
+                MsgBox(StringTable.닡닟(), MsgBoxStyle.Exclamation + vbOKOnly)
+                TabControl1.SelectedTab = previousTab
+            End If
+        End Sub
+
+        Private Sub ScheduleEditorForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+            ' Any failing step in Load is skipped, and execution continues with the next
+            ' statement. A control whose assignment fails keeps the default set earlier.
+            On Error Resume Next
+            TabPage4.Visible = False
+            documentsTable.Columns.Add(StringTable.닡늞())
+            documentsTable.Columns.Add(StringTable.닡닗())
+            documentsTable.Columns.Add(StringTable.닡닅())
+            documentsTable.Columns.Add(StringTable.닡닃())
+            documentsTable.Columns.Add(StringTable.닡늣())
+
+            Dim docTypes As New Dictionary(Of String, String) From {
+                {StringTable.닡닂(), StringTable.닡닒()},
+                {StringTable.닡늇(), StringTable.닡늍()},
+                {StringTable.닡닪(), StringTable.닡늽()}
+            }
+
+            ' The integer keys are what is saved, through CInt(cbPeriod.SelectedValue), and they
+            ' are matched again on load. Renumbering them would change the period of every stored
+            ' task. Index 2 is the default for a new task.
+            Dim periods As New Dictionary(Of Integer, String) From {
+                {0, StringTable.닡늃()},
+                {1, StringTable.닡늨()},
+                {2, StringTable.닡님()},
+                {3, StringTable.닡닋()}
+            }
+            cbPeriod.DisplayMember = StringTable.늣() : cbPeriod.ValueMember = StringTable.늿()
+            cbPeriod.DataSource = New BindingSource(periods, Nothing)
+            cbDocType.DisplayMember = StringTable.늣() : cbDocType.ValueMember = StringTable.늿()
+            cbDocType.DataSource = New BindingSource(docTypes, Nothing)
+            cbStash.DataSource = New BindingSource(늑.닡(늑.늳늎(StringTable.닅()), 늑.늳늎(StringTable.뉴()), 늑.늳늎(StringTable.늷()), 늑.늳늎(StringTable.닃())), Nothing)
+            cbDocType.SelectedIndex = 0
+            cbStash.SelectedIndex = 0
+            cbPeriod.SelectedIndex = 2
+            If 늛닏 = False Then
+                TabControl1.TabPages.Remove(TabPage4)
+                If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 AndAlso cbStash.Items.Contains(늑.늳닩(늑.늳닆)) Then
+                    cbStash.Text = 늑.늳닩(늑.늳닆)
+                End If
+            End If
+            If 늛닏 = True Then
+                Text = StringTable.닡늪()
+                Dim schedule As New 닒
+                schedule.닏(늛늅)
+                txtName.Text = schedule.늛늕 : numInterval.Value = schedule.늛닣 : cbDocType.SelectedValue = schedule.늛닳 : cbPeriod.SelectedValue = schedule.늛늮 : dtStart.Value = schedule.늛닍 : chkAutoRetry.Checked = schedule.늛늆 : chkPDF.Checked = schedule.늛늠 : txtRemarks.Text = schedule.늛늡 : txtPDFFolder.Text = schedule.늛늴 : cbStash.Text = 늑.늳닩(schedule.늛늲) : chkAlignToLastDay.Checked = schedule.늛늋
+                ' #12:00:00 AM# is the default Date value. btnSave_Click stores it when the end
+                ' date is unchecked, so here it means "no end date".
+                If schedule.늛뉾 = #12:00:00 AM# Then
+                    dtEnd.Checked = False
+                Else
+                    dtEnd.Value = schedule.늛뉾 : dtEnd.Checked = True
+                End If
+                ' Replaces the table built above with the stored copy. This has to come before the
+                ' column check and before the binding below.
+                chkActive.Checked = schedule.늛닀 : documentsTable = JsonConvert.DeserializeObject(Of DataTable)(schedule.늛늊)
+                dgHistory.DataSource = New BindingSource(느.닏(schedule.늛늕, 1000), Nothing)
+            End If
+            ' An empty DataTable serializes as [] and deserializes with no columns, so the columns
+            ' are added again here.
+            If documentsTable.Columns.Count = 0 Then
+                documentsTable.Columns.Add(StringTable.닡늞())
+                documentsTable.Columns.Add(StringTable.닡닗())
+                documentsTable.Columns.Add(StringTable.닡닅())
+                documentsTable.Columns.Add(StringTable.닡닃())
+                documentsTable.Columns.Add(StringTable.닡늣())
+            End If
+            ' Only the designer columns are shown. The table's column names must match their
+            ' DataPropertyName values, or the cells stay blank.
+            dgDocuments.AutoGenerateColumns = False
+            ' The grid is bound through documentsBinding so that btnCopyBrowse_Click's Find
+            ' searches this same table.
+            documentsBinding.DataSource = documentsTable
+            dgDocuments.DataSource = documentsBinding
+        End Sub
+
+        Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+            If txtName.Text.Trim.Length = 0 Then
+                MsgBox(StringTable.닡늑(), MsgBoxStyle.Exclamation + vbOKOnly)
+                Exit Sub
+            End If
+            ' A task needs at least one source document.
+            If dgDocuments.Rows.Count = 0 Then
+                MsgBox(StringTable.닡늝(), MsgBoxStyle.Exclamation + vbOKOnly)
+                Exit Sub
+            End If
+            If cbStash.SelectedValue = Nothing OrElse cbStash.SelectedValue.ToString = StringTable.늅느() Or cbStash.SelectedValue.ToString = StringTable.닟() Then
+                MsgBox(StringTable.닡뉻(), MsgBoxStyle.Exclamation + vbOKOnly)
+                Exit Sub
+            End If
+
+            ' The save and the ERP filter both index 늑.늳닥 with this value, so a value missing from
+            ' it is rejected before anything is written.
+            If 늑.늳닥.ContainsKey(CStr(cbStash.SelectedValue)) = False Then
+                MsgBox(StringTable.닡느(), MsgBoxStyle.Exclamation + vbOKOnly)
+                Exit Sub
+            End If
+
+            Dim schedule As New 닒
+            schedule.늛닭 = 1 : schedule.늛늕 = txtName.Text : schedule.늛닳 = CStr(cbDocType.SelectedValue) : schedule.늛늲 = 늑.늳닥(CStr(cbStash.SelectedValue))
+            schedule.늛늊 = Newtonsoft.Json.JsonConvert.SerializeObject(documentsTable)
+            ' The round trip through ToShortDateString drops the time of day. For example, a
+            ' picker value of 14:30 is stored as midnight of the same day.
+            schedule.늛닣 = CInt(numInterval.Value) : schedule.늛늮 = CInt(cbPeriod.SelectedValue) : schedule.늛늡 = txtRemarks.Text : schedule.늛늋 = chkAlignToLastDay.Checked : schedule.늛닍 = CDate(dtStart.Value.ToShortDateString)
+            If dtEnd.Checked Then
+                schedule.늛뉾 = CDate(dtEnd.Value.ToShortDateString)
+            Else
+                schedule.늛뉾 = #12:00:00 AM#
+            End If
+            schedule.늛늠 = chkPDF.Checked : schedule.늛늴 = txtPDFFolder.Text : schedule.늛늆 = chkAutoRetry.Checked : schedule.늛닀 = chkActive.Checked
+
+            If 늛닏 = True Then
+                schedule.늅(늛늅)
+            Else
+                schedule.늛()
+            End If
+            ' DialogResult is OK only after a save, so the caller can tell a save from a cancel.
+            Me.DialogResult = DialogResult.OK
+            Close()
+        End Sub
+
+        Private Sub btnPDFBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPDFBrowse.Click
+            Dim dialog As New FolderBrowserDialog
+            If dialog.ShowDialog = DialogResult.OK Then txtPDFFolder.Text = dialog.SelectedPath
+        End Sub
+
+        Private Sub dgHistory_DataBindingComplete(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgHistory.DataBindingComplete
+            For i As Integer = 0 To dgHistory.Rows.Count - 1
+                ' Index 4 is histStatus, so the designer column order must stay as it is. The
+                ' first status is shown red and the second grey; anything else is shown green.
+                If dgHistory.Rows(i).Cells(4).Value.ToString.ToLower = StringTable.닡늓() Then
+                    dgHistory.Rows(i).Cells(4).Style.BackColor = Color.FromArgb(255, 186, 186)
+                    dgHistory.Rows(i).Cells(4).Style.ForeColor = Color.FromArgb(216, 0, 12)
+                ElseIf dgHistory.Rows(i).Cells(4).Value.ToString.ToLower = StringTable.닡닦() Then
+                    dgHistory.Rows(i).Cells(4).Style.BackColor = Color.FromArgb(214, 216, 217)
+                    dgHistory.Rows(i).Cells(4).Style.ForeColor = Color.FromArgb(150, 150, 150)
+                Else
+                    dgHistory.Rows(i).Cells(4).Style.BackColor = Color.FromArgb(223, 242, 191)
+                    dgHistory.Rows(i).Cells(4).Style.ForeColor = Color.FromArgb(79, 138, 16)
+                End If
+            Next
+        End Sub
+
+        Private Sub btnCopyBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyBrowse.Click
+            If 늑.늳뉵.닏(False) = False Then
+                MsgBox(StringTable.닡닊() & 늑.늳뉵.늛늝, vbCritical + vbOKOnly)
+                Exit Sub
+            End If
+
+            ' These calls are late-bound, so a wrong member name fails only at run time, when the
+            ' button is clicked.
+            CallByName(늑.늳뉵.늛닟, StringTable.닡늒(), CallType.Let, 늑.늳닥(CStr(cbStash.SelectedValue)))
+            CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닱(), CallType.Get), StringTable.닔(), CallType.Let, False)
+            Dim documentFilter As Object = CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닡닱(), CallType.Get), StringTable.닡닔(), CallType.Get)
+            ' The first two document types filter sales and the third filters purchases. Any other
+            ' value leaves the filter option unchanged.
+            Select Case cbDocType.SelectedValue
+                Case StringTable.닡닂() : CallByName(documentFilter, StringTable.닡늭(), CallType.Let, InsERT.FiltrSuDokumentOpcjeEnum.FiltrujSprzedaz)
+                Case StringTable.닡늇() : CallByName(documentFilter, StringTable.닡늭(), CallType.Let, InsERT.FiltrSuDokumentOpcjeEnum.FiltrujSprzedaz)
+                Case StringTable.닡닪() : CallByName(documentFilter, StringTable.닡늭(), CallType.Let, InsERT.FiltrSuDokumentOpcjeEnum.FiltrujZakup)
+            End Select
+
+            ' The last call runs the filter, and it must run before its results are enumerated
+            ' below.
+            CallByName(documentFilter, StringTable.닡늕(), CallType.Let, InsERT.FiltrOkresEnum.Dowolny) : CallByName(documentFilter, StringTable.닡닭(), CallType.Let, True) : CallByName(documentFilter, StringTable.닡늫(), CallType.Method)
+            Cursor = Cursors.WaitCursor
+            For Each document As InsERT.SuDokument In CallByName(documentFilter, StringTable.닡늊(), CallType.Get)
+                Dim contractor As InsERT.Kontrahent = CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닡늾(), CallType.Get), StringTable.닡늲(), CallType.Get, CLng(document.KontrahentId))
+                ' Documents already in the list are skipped, including rows loaded from a saved
+                ' task. The hidden first column holds document.Numer.
+                If documentsBinding.Find(StringTable.닡늞(), document.Numer) = -1 Then
+                    ' Gross value is used when 늑.늳늎(StringTable.늅닙()) equals 1; otherwise net
+                    ' value is used.
+                    documentsTable.Rows.Add(document.Numer, document.NumerPelny, DateTime.Parse(CStr(document.DataWystawienia)).ToShortDateString, contractor.Nazwa, If(CDbl(늑.늳늎(StringTable.늅닙())) = 1, document.WartoscBrutto, document.WartoscNetto))
+                End If
+            Next
+            Cursor = Cursors.Default
+        End Sub
+
+        Private Sub cbStash_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbStash.SelectedIndexChanged
+
+        End Sub
+
+        Private Sub dgDocuments_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgDocuments.CellContentClick
+
+        End Sub
+
+        ''' <summary>
+        ''' The listed documents were fetched with this stash and document type, so both are locked
+        ''' while the list has rows. This also fires when Load binds a saved table.
+        ''' </summary>
+        Private Sub dgDocuments_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgDocuments.RowsAdded
+            If dgDocuments.Rows.Count > 0 Then
+                cbDocType.Enabled = False
+                cbStash.Enabled = False
+            End If
+        End Sub
+
+        Private Sub dgDocuments_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgDocuments.RowsRemoved
+            If dgDocuments.Rows.Count = 0 Then
+                cbDocType.Enabled = True
+                cbStash.Enabled = True
+            End If
+        End Sub
+
+        Private Sub removePositionMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles removePositionMenuItem.Click
+            On Error Resume Next
+            Dim rows As New List(Of Integer)
+            For Each cell As DataGridViewCell In dgDocuments.SelectedCells
+                If rows.Contains(cell.RowIndex) = False Then
+                    rows.Add(cell.RowIndex)
+                End If
+            Next
+            ' Rows are removed from the highest index down, so each removal leaves the remaining
+            ' indices valid. For example, with rows 1 and 3 selected, removing row 1 first would
+            ' shift row 3 to index 2.
+            rows.Sort()
+            rows.Reverse()
+            For Each rowIndex As Integer In rows
+                dgDocuments.Rows.RemoveAt(rowIndex)
+            Next
+        End Sub
+
+        Private Sub dgHistory_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgHistory.CellContentClick
+
+        End Sub
+
+        ''' <summary>
+        ''' Loading a task that saves PDFs sets chkPDF.Checked, and that fires this handler as well.
+        ''' </summary>
+        Private Sub chkPDF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPDF.CheckedChanged
+            txtPDFFolder.Enabled = chkPDF.Checked : btnPDFBrowse.Enabled = chkPDF.Checked
+        End Sub
+
+    End Class
+
+End Namespace
