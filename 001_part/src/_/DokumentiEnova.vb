@@ -19,28 +19,28 @@ Partial Public Class 톙
     Public Function 퇎()
         Dim sourceDocuments As Object
 
-        If 톣.톂.퇎(False) = False Then
+        If Program.ERPSession.aCalbeVik_połacz_z_GT(False) = False Then
             Return False
         Else
             If 퇛 <> Nothing Then
                 If 퇛 < Date.Today Then
-                    톣.퇎(a.f.톖퇈() & 톒 & a.f.톖톤())
-                    퇯.퇆.Add(a.f.톖퇇())
+                    Program.WriteLog(a.f.톖퇈() & 톒 & a.f.톖톤())
+                    MailReport.ReportLines.Add(a.f.톖퇇())
                     Return True
                 End If
             End If
 
             If 텴 AndAlso Not System.IO.Directory.Exists(퇕) Then 텴 = False
 
-            sourceDocuments = 퇎(퇟, 퇃, 텹, 톫, 텽, 퇪, 퇥)
+            sourceDocuments = If(copySources, 퇎(퇟, 퇃, 텹, 톫, 텽, 퇪, 퇥))
             Console.WriteLine(CallByName(CallByName(sourceDocuments, a.f.톖톒(), CallType.Get), a.f.톖퇨(), CallType.Get) & a.f.톖텳() & 톒)
-            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
             Dim counter = 1
 
             For Each row As DataRow In CallByName(sourceDocuments, a.f.톖톒(), CallType.Get)
                 Dim success As Boolean = True
-                Dim sourceDocument As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, row(a.f.톖톪()).ToString)
-                Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Dim sourceDocument As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, row(a.f.톖톪()).ToString)
+                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
                 Try
                     ''''''' dokument
                     document.NaPodstawie(sourceDocument.Identyfikator)
@@ -77,23 +77,23 @@ Partial Public Class 톙
                     End With
 
                     document.Zapisz()
-                    톣.퇎(a.f.톖퇢() & row(a.f.톖퇏()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
+                    Program.WriteLog(a.f.톖퇢() & row(a.f.톖퇏()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
                 Catch ex As Exception
-                    톣.퇎(a.f.톖톏() & 톒 & a.f.톖텼() & row(a.f.톖톪()) & a.f.톖퇛() & ex.Message)
+                    Program.WriteLog(a.f.톖톏() & 톒 & a.f.톖텼() & row(a.f.톖톪()) & a.f.톖퇛() & ex.Message)
                     success = False 'nie udało się
                 End Try
 
-                퇯.퇆.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖퇏()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
-                Dim entry As New 퇂 With {
-                    .톇 = 톒,
-                    .톼 = 퇟,
-                    .퇄 = row(a.f.톖퇏()),
-                    .톸 = document.NumerPelny,
-                    .텾 = 퇡,
-                    .톯 = document.KwotaDoZaplaty,
-                    .톛 = document.WalutaSymbol,
-                    .퇈 = success}
-                entry.퇎()
+                MailReport.ReportLines.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖퇏()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
+                Dim entry As New Klasy.Historia With {
+                    .Nazwa = 톒,
+                    .MagazynId = 퇟,
+                    .Zrodlo = row(a.f.톖퇏()),
+                    .NumerDokumentu = document.NumerPelny,
+                    .TypDokumentu = 퇡,
+                    .Kwota = document.KwotaDoZaplaty,
+                    .Waluta = document.WalutaSymbol,
+                    .Sukces = success}
+                entry.Zapisz()
 
                 'drukowanie
                 Try
@@ -106,11 +106,11 @@ Partial Public Class 톙
                         document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
                     End If
                 Catch ex As Exception
-                    톣.퇎(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message.Trim & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                    Program.WriteLog(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message.Trim & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
                 End Try
 
 
-                If 톣.톀 And counter >= 1 Then '만약 부분 실행이면 여기
+                If Program.IsTrial And counter >= 1 Then '만약 부분 실행이면 여기
                     Return True
                 End If
                 '###################################################
@@ -125,22 +125,36 @@ Partial Public Class 톙
                         GC.Collect()
                     End If
                 Catch ex As Exception
-                    톣.퇎(a.f.톖텸() & ex.Message)
+                    Program.WriteLog(a.f.톖텸() & ex.Message)
                 End Try
             Next
             Return True
         End If
     End Function
 
+    ''' <summary>
+    ''' The documents that copy mode makes new ones from; Nothing lets 퇎() take them from the filter.
+    ''' </summary>
+    Private copySources As DataTable
+
+    ''' <summary>
+    ''' Copy mode: a new document for each listed document (the earlier failures when fixedSize),
+    ''' made by the steps of 퇎().
+    ''' </summary>
+    Public Function 톖(ByVal fixedSize As Boolean)
+        copySources = If(fixedSize, 텶(), 톖())
+        Return 퇎()
+    End Function
+
     Public Function 퇔(ByVal fixedSize As Boolean) '프로시저 목록을 통해 문서 생성
 
-        If 톣.톂.퇎(False) = False Then
+        If Program.ERPSession.aCalbeVik_połacz_z_GT(False) = False Then
             Return False
         Else
             If 퇛 <> Nothing Then
                 If 퇛 < Date.Today Then
-                    톣.퇎(a.f.톖퇈() & 톒 & a.f.톖톤())
-                    퇯.퇆.Add(a.f.톖퇇())
+                    Program.WriteLog(a.f.톖퇈() & 톒 & a.f.톖톤())
+                    MailReport.ReportLines.Add(a.f.톖퇇())
                     Return True
                 End If
             End If
@@ -163,19 +177,19 @@ Partial Public Class 톙
             End If
 
             Dim counter = 1
-            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
 
             For Each row As DataRow In sources.Rows
                 Dim details As DataRow = 톖(CInt(row(a.f.퇏())))
                 Dim success As Boolean = True
 
-                Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
                 Try
                     ''''''' dokument
                     With document
                         .AutoPrzeliczanie = True
 
-                        If 톣.퇰(a.f.톖톐()) = 1 Then
+                        If Program.SettingValues(a.f.톖톐()) = 1 Then
                             .LiczonyOdCenNetto = False
                             .LiczonyOdCenBrutto = True
                         Else
@@ -224,7 +238,7 @@ Partial Public Class 톙
                                 .IloscJm = positionRow(a.f.톖톡())
                                 .Jm = positionRow(a.f.톖톬())
 
-                                If 톣.퇰(a.f.톖톐()) Then
+                                If Program.SettingValues(a.f.톖톐()) Then
                                     .CenaBruttoPrzedRabatem = positionRow(a.f.톖퇫())
                                 Else
                                     .CenaNettoPrzedRabatem = positionRow(a.f.톖퇫())
@@ -256,24 +270,24 @@ Partial Public Class 톙
                         End If
                     End With
                     document.Zapisz()
-                    톣.퇎(a.f.톖퇢() & row(a.f.톖톋()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
+                    Program.WriteLog(a.f.톖퇢() & row(a.f.톖톋()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
                 Catch ex As Exception
-                    톣.퇎(a.f.톖톏() & 톒 & a.f.톖텿() & row(a.f.톖톋()) & a.f.톖퇛() & ex.Message)
+                    Program.WriteLog(a.f.톖톏() & 톒 & a.f.톖텿() & row(a.f.톖톋()) & a.f.톖퇛() & ex.Message)
                     퇝.Add(row(a.f.퇏()))
                     success = False 'nie udało się
                 End Try
 
-                퇯.퇆.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖톋()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
-                Dim entry As New 퇂 With {
-                    .톇 = 톒,
-                    .톼 = 퇟,
-                    .퇄 = row(a.f.톖톋()),
-                    .톸 = document.NumerPelny,
-                    .텾 = 퇡,
-                    .톯 = document.KwotaDoZaplaty,
-                    .톛 = document.WalutaSymbol,
-                    .퇈 = success}
-                entry.퇎()
+                MailReport.ReportLines.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖톋()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
+                Dim entry As New Klasy.Historia With {
+                    .Nazwa = 톒,
+                    .MagazynId = 퇟,
+                    .Zrodlo = row(a.f.톖톋()),
+                    .NumerDokumentu = document.NumerPelny,
+                    .TypDokumentu = 퇡,
+                    .Kwota = document.KwotaDoZaplaty,
+                    .Waluta = document.WalutaSymbol,
+                    .Sukces = success}
+                entry.Zapisz()
                 'drukowanie
                 Try
                     If 텴 And success = True Then
@@ -285,10 +299,10 @@ Partial Public Class 톙
                         document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
                     End If
                 Catch ex As Exception
-                    톣.퇎(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                    Program.WriteLog(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
                 End Try
 
-                If 톣.톀 And counter >= 1 Then '만약 부분 실행이면 여기
+                If Program.IsTrial And counter >= 1 Then '만약 부분 실행이면 여기
                     Return True
                 End If
                 '###################################################
@@ -301,7 +315,7 @@ Partial Public Class 톙
                         GC.Collect()
                     End If
                 Catch ex As Exception
-                    톣.퇎(a.f.톖텸() & ex.Message)
+                    Program.WriteLog(a.f.톖텸() & ex.Message)
                 End Try
             Next
 
@@ -337,7 +351,7 @@ Partial Public Class 톙
             Dim connectionString As String = 톈.퇎()
             Dim query As String = a.f.퇎()
 
-            If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+            If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Or Not Program.ConnectionOk Then
                 Return result
             End If
 
@@ -361,9 +375,9 @@ Partial Public Class 톙
 
                 connection.Close()
             Catch ex As SqlException
-                톣.퇎(a.f.퇔퇮() & ex.ToString)
+                Program.WriteLog(a.f.퇔퇮() & ex.ToString)
             Catch ex As Exception
-                톣.퇎(a.f.퇔텶() & ex.ToString)
+                Program.WriteLog(a.f.퇔텶() & ex.ToString)
             End Try
         Else
             result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.톄)
@@ -386,8 +400,8 @@ Partial Public Class 톙
             result.Columns.Add(a.f.톖퇒())
             result.Columns.Add(a.f.톖퇩())
 
-            CallByName(톣.톂.퇒, a.f.톖퇟(), CallType.Let, 퇟)
-            Dim document As SuDokument = CallByName(CallByName(톣.톂.퇒, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, 텳.ToString)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
+            Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, 텳.ToString)
             For Each position As SuPozycja In document.Pozycje
                 result.Rows.Add(
                     If(position.UslugaJednorazowa, a.f.퇔퇜(), a.f.톖톰()),
@@ -396,7 +410,7 @@ Partial Public Class 톙
                     position.Opis,
                     position.Ilosc,
                     position.Jm,
-                    If(톣.퇰(a.f.톖톐()) = 1, position.CenaBruttoPrzedRabatem, position.CenaNettoPrzedRabatem),
+                    If(Program.SettingValues(a.f.톖톐()) = 1, position.CenaBruttoPrzedRabatem, position.CenaNettoPrzedRabatem),
                     position.VatProcent,
                     position.RabatProcent,
                     position.TowarId
@@ -409,11 +423,11 @@ Partial Public Class 톙
         If 톶 Then
             For Each row As Object In result.Rows
                 If row(a.f.톖톉()) = a.f.톖톰() Then
-                    Dim product As Towar = CType(CallByName(톣.톂.퇒, a.f.퇔톈(), CallType.Get), Towary).Wczytaj(row(a.f.톖퇬()))
+                    Dim product As Towar = CType(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.퇔톈(), CallType.Get), Towary).Wczytaj(row(a.f.톖퇬()))
                     Dim price As Object = product.CenaKartotekowa
                     If 톁 > 0 Then
                         Dim prices As TwCeny = product.Ceny
-                        If 톣.퇰(a.f.톖톐()) = 1 Then
+                        If Program.SettingValues(a.f.톖톐()) = 1 Then
                             price = CallByName(prices(톁), a.f.퇔톾(), CallType.Get)
                         Else
                             price = CallByName(prices(톁), a.f.퇔톣(), CallType.Get)
@@ -486,7 +500,7 @@ Partial Public Class 톙
                 End While
 
             Catch ex As SqlException
-                톣.퇎(ex.Message)
+                Program.WriteLog(ex.Message)
                 Return False
             End Try
         End Using
@@ -519,10 +533,10 @@ Partial Public Class 톙
                 connection.Open()
                 command.ExecuteNonQuery()
             Catch ex As SqlException
-                톣.퇎(ex.Message)
+                Program.WriteLog(ex.Message)
                 Return False
             Catch ex As Exception
-                톣.퇎(ex.Message)
+                Program.WriteLog(ex.Message)
                 Return False
             End Try
         End Using
@@ -535,7 +549,7 @@ Partial Public Class 톙
         Dim connection As SqlConnection
         Dim table As New DataTable
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Or Not Program.ConnectionOk Then
             Return table.AsEnumerable.ElementAtOrDefault(0)
         End If
 
@@ -546,7 +560,7 @@ Partial Public Class 톙
                 query = a.f.퇔텺() & key.ToString.Replace("'", "''") & a.f.퇍()
             End If
         Catch
-            톣.퇎(a.f.퇔퇐())
+            Program.WriteLog(a.f.퇔퇐())
         End Try
 
         Try
@@ -560,9 +574,9 @@ Partial Public Class 톙
 
             connection.Close()
         Catch ex As SqlException
-            톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
-            톣.퇎(a.f.퇔텶() & ex.ToString)
+            Program.WriteLog(a.f.퇔텶() & ex.ToString)
         End Try
 
         Return table.AsEnumerable.ElementAtOrDefault(0)
@@ -598,7 +612,7 @@ Partial Public Class 톙
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return result
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
         If 텻 Is Nothing Then Return result
 
         query = a.f.퇔톟() & 텻 & a.f.퇔퇦()
@@ -613,9 +627,9 @@ Partial Public Class 톙
 
             connection.Close()
         Catch ex As SqlException
-            톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
-            톣.퇎(a.f.퇔텶() & ex.ToString)
+            Program.WriteLog(a.f.퇔텶() & ex.ToString)
         End Try
 
         Return result
@@ -626,7 +640,7 @@ Partial Public Class 톙
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return result
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
         If 텻 Is Nothing Then Return result
 
         query = a.f.퇔퇖() & 텻 & a.f.퇔톅()
@@ -641,9 +655,9 @@ Partial Public Class 톙
 
             connection.Close()
         Catch ex As SqlException
-            톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
-            톣.퇎(a.f.퇔텶() & ex.ToString)
+            Program.WriteLog(a.f.퇔텶() & ex.ToString)
         End Try
 
         Return result
@@ -654,10 +668,10 @@ Partial Public Class 톙
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return table
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return table
 
         Dim source As String = a.f.퇎()
-        If CBool(톣.퇰(a.f.퇔톃())) Then
+        If CBool(Program.SettingValues(a.f.퇔톃())) Then
             source = a.f.퇔톮()
         Else
             source = a.f.퇔톨()
@@ -689,9 +703,9 @@ Partial Public Class 톙
 
             Return result
         Catch ex As SqlException
-            톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
-            톣.퇎(a.f.퇔텶() & ex.ToString)
+            Program.WriteLog(a.f.퇔텶() & ex.ToString)
         End Try
 
         Return table
@@ -702,7 +716,7 @@ Partial Public Class 톙
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Then Return table
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return table
 
         query = a.f.퇔톸()
         Try
@@ -725,9 +739,9 @@ Partial Public Class 톙
 
             Return result
         Catch ex As SqlException
-            톣.퇎(a.f.퇔퇮() & ex.ToString)
+            Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
-            톣.퇎(a.f.퇔텶() & ex.ToString)
+            Program.WriteLog(a.f.퇔텶() & ex.ToString)
         End Try
 
         Return table
@@ -768,7 +782,7 @@ Partial Public Class 톙
             joinClause = a.f.퇔톒()
         End If
 
-        If 톣.퇰(a.f.톃()).Length = 0 Or 톣.퇰(a.f.톮()).Length = 0 Or 톣.퇰(a.f.텵()).Length = 0 Or Not 톣.톻 Then
+        If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Or Not Program.ConnectionOk Then
             Return table
         End If
 
@@ -785,8 +799,8 @@ Partial Public Class 톙
 
             connection.Close()
         Catch ex As Exception
-            톣.퇎(a.f.퇔퇅())
-            톣.퇎(ex.Message)
+            Program.WriteLog(a.f.퇔퇅())
+            Program.WriteLog(ex.Message)
             Return table
         End Try
 

@@ -12,6 +12,18 @@ Module Program
     Public IsTrial As Boolean = False
     Public ExitHandler As New 퇞
     Public ConnectionOk As Boolean = True
+    Friend ERPSessionValue As CalbeVik.PolaczenieGT
+
+    ''' <summary>
+    ''' The ERP session, made when a schedule first needs it: making it reaches the ERP's COM
+    ''' classes, so nothing makes it at start.
+    ''' </summary>
+    Public ReadOnly Property ERPSession As CalbeVik.PolaczenieGT
+        Get
+            If ERPSessionValue Is Nothing Then ERPSessionValue = New CalbeVik.PolaczenieGT
+            Return ERPSessionValue
+        End Get
+    End Property
 
     Sub OnUnhandledException(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs)
         Dim ex As Exception = CType(e.ExceptionObject, Exception)
@@ -206,7 +218,7 @@ Public Class MailReport
                 ' The security setting is read as a number: 0 means no TLS, 1 means STARTTLS, and
                 ' any larger value means TLS from the start. A non-numeric value throws and is
                 ' logged by the general catch.
-                client.Connect(Program.SettingValues(a.f.톶), Program.SettingValues(a.f.텸), If(Program.SettingValues(a.f.텻) > 0, If(Program.SettingValues(a.f.텻) = 1, MailKit.Security.SecureSocketOptions.StartTls, MailKit.Security.SecureSocketOptions.SslOnConnect), MailKit.Security.SecureSocketOptions.None))
+                client.Connect(Program.SettingValues(a.f.톶), CInt(Program.SettingValues(a.f.텸)), If(Program.SettingValues(a.f.텻) > 0, If(Program.SettingValues(a.f.텻) = 1, MailKit.Security.SecureSocketOptions.StartTls, MailKit.Security.SecureSocketOptions.SslOnConnect), MailKit.Security.SecureSocketOptions.None))
                 client.Authenticate(Program.SettingValues(a.f.퇥), Program.SettingValues(a.f.퇕))
                 client.Send(message)
                 client.Disconnect(True)

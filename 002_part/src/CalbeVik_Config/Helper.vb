@@ -24,10 +24,10 @@ Public Class Helper
             'Define the trigger and start time
             Dim taskTrigger As Object = Nothing
 
-            If Frequency = "Daily" Then
+            If Frequency <> "weekly" Then
 
-                ' The interval of 1 is overwritten below by FrequencyDays, which must convert to a
-                ' whole number of days.
+                ' The interval of 1 is overwritten below by FrequencyDays, a whole number of days
+                ' ("weekly.day1") or of weeks ("weekly.day7").
                 taskTrigger = New DailyTrigger(1)
 
                 'Start at the specified date and time
@@ -35,7 +35,7 @@ Public Class Helper
 
                 'Set the desired task frequency
                 'Frequency of the task is specified in days
-                taskTrigger.DaysInterval = CInt(FrequencyDays)
+                taskTrigger.DaysInterval = CInt(FrequencyDays) * If(Frequency = "weekly.day7", 7, 1)
 
                 'Set the trigger ID to the cyklistaConfig ID so that the trigger can be matched
                 'later on during loading of cyklistaConfig form and processing existing triggers
@@ -44,7 +44,7 @@ Public Class Helper
             End If
 
             'Weekly Trigger 매주마다
-            If Frequency = "Weekly" Then
+            If Frequency = "weekly" Then
 
                 'Task frequency means a weekly trigger occuring every 1 week on the specified DaysOfTheWeek
                 taskTrigger = New WeeklyTrigger(DaysOfTheWeek.Sunday, 1)

@@ -82,7 +82,7 @@ Partial Public Class CyklGT
     Public Function WykonajNaPodstawie(Optional ByRef as_Liczba_Dodanych_Dokumentow As Object = Nothing, Optional ByRef ba_Postep As Object = Nothing) As Object
         Dim dtb_Z_Bazy As Object
 
-        If Wspolne.Sfera.Polacz(False) = False Then
+        If 늑.늳뉵.Polacz(False) = False Then
             Return False
         End If
 
@@ -111,7 +111,7 @@ Partial Public Class CyklGT
 
         ' The warehouse is set on the session object before any document in the loop is loaded or
         ' created.
-        CallByName(Wspolne.Sfera.Obiekt, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+        CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
         ' Because i starts at 1, the test-mode checks below are true on the first row. Only one
         ' document is created per run in test mode.
@@ -126,10 +126,10 @@ Partial Public Class CyklGT
 
             ' Loading the source and creating the new document sit outside the Try. An unknown
             ' number or an unusable TypDokumentu raises out of Wykonaj and stops the whole run.
-            Dim su_Zrodlowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, r(StringTable.KolNumerDokumentu()).ToString())
+            Dim su_Zrodlowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, r(StringTable.KolNumerDokumentu()).ToString())
             ' The creating method is called by name, as the prefix plus TypDokumentu. TypDokumentu
             ' must therefore be exactly the suffix of a method on that object.
-            Dim su_Wynikowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
+            Dim su_Wynikowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
 
             Try
                 ' NaPodstawie copies the source first. Automatic recalculation is then turned off,
@@ -180,7 +180,7 @@ Partial Public Class CyklGT
 
                 su_Wynikowy.Zapisz()
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBladDokumentu() & Nazwa & StringTable.MsgBladZrodlo() & r(StringTable.KolNumerDokumentu()) & StringTable.MsgSeparator() & ex.Message)
+                WriteLog(StringTable.MsgBladDokumentu() & Nazwa & StringTable.MsgBladZrodlo() & r(StringTable.KolNumerDokumentu()) & StringTable.MsgSeparator() & ex.Message)
                 If ba_Postep IsNot Nothing Then
                     CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgBlad() & ex.Message.Trim())
                 End If
@@ -217,7 +217,7 @@ Partial Public Class CyklGT
                         CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgDrukowanie() & su_Wynikowy.NumerPelny)
                     End If
 
-                    Dim Nazwa_Pliku = Wspolne.NazwaPliku(su_Wynikowy.NumerPelny) & StringTable.RozszerzeniePdf()
+                    Dim Nazwa_Pliku = CleanText(su_Wynikowy.NumerPelny) & StringTable.RozszerzeniePdf()
 
                     If IO.File.Exists(KatalogPdf & StringTable.SeparatorSciezki() & Nazwa_Pliku) Then
                         IO.File.Delete(KatalogPdf & StringTable.SeparatorSciezki() & Nazwa_Pliku)
@@ -228,13 +228,13 @@ Partial Public Class CyklGT
                 End If
 
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBladDruku() & Nazwa & StringTable.MsgBladDrukuDokument() & su_Wynikowy.NumerPelny & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
+                WriteLog(StringTable.MsgBladDruku() & Nazwa & StringTable.MsgBladDrukuDokument() & su_Wynikowy.NumerPelny & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
             End Try
 
 
             ' In test mode this returns after the first row. It returns before the documents are
             ' closed and before the final progress text is set.
-            If Wspolne.TrybTestowy And i >= 1 Then
+            If Not 늑.늳닜.t() And i >= 1 Then
                 Return True
             End If
             i += 1
@@ -253,7 +253,7 @@ Partial Public Class CyklGT
                     GC.Collect()
                 End If
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBlad() & ex.Message)
+                WriteLog(StringTable.MsgBlad() & ex.Message)
             End Try
 
 
@@ -278,7 +278,7 @@ Partial Public Class CyklGT
         Dim Dr_Aktualny_wiersz_Pozycje As DataRow
         Dim cdn_sueWynikowy As InsERT.SuDokument
 
-        If Wspolne.Sfera.Polacz(False) = False Then
+        If 늑.늳뉵.Polacz(False) = False Then
             Return False
         End If
 
@@ -298,7 +298,7 @@ Partial Public Class CyklGT
         End If
 
 
-        CallByName(Wspolne.Sfera.Obiekt, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+        CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
         Dim i As Integer = 1
         For Each dr_wiersz_glowne As DataRow In dt_glowne.Rows
@@ -313,14 +313,14 @@ Partial Public Class CyklGT
                 CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgTworzenie() & dr_wiersz_glowne(StringTable.KolNazwa()))
             End If
 
-            cdn_sueWynikowy = CallByName(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
+            cdn_sueWynikowy = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
 
             Try
                 cdn_sueWynikowy.AutoPrzeliczanie = True
 
                 ' Setting value 1 means gross prices. This choice must match the price property
                 ' filled at each position and the price column read in PobierzPozycje.
-                If Wspolne.Ustawienia(StringTable.UstCenyNaDokumencie()) = 1 Then
+                If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
                     cdn_sueWynikowy.LiczonyOdCenNetto = False
                     cdn_sueWynikowy.LiczonyOdCenBrutto = True
                 Else
@@ -367,16 +367,16 @@ Partial Public Class CyklGT
                             sup_Aktualna_pozycja = .Pozycje.Dodaj(CInt(dr_Wiersz_Pozycje(StringTable.KolTowarId())))
                         Else
                             sup_Aktualna_pozycja = .Pozycje.DodajUslugeJednorazowa()
-                            sup_Aktualna_pozycja.UslJednNazwa = Wspolne.Skroc(dr_Wiersz_Pozycje(StringTable.KolNazwa()).ToString(), 50)
+                            sup_Aktualna_pozycja.UslJednNazwa = TruncateText(dr_Wiersz_Pozycje(StringTable.KolNazwa()).ToString(), 50)
                         End If
 
                         With sup_Aktualna_pozycja
                             ' Variables are substituted before truncation, so the 183-character
                             ' limit applies to the final text.
-                            .Opis = Wspolne.Skroc(CStr(PodstawZmienne(dr_Wiersz_Pozycje(StringTable.KolOpis()).ToString())), 183)
+                            .Opis = TruncateText(CStr(PodstawZmienne(dr_Wiersz_Pozycje(StringTable.KolOpis()).ToString())), 183)
                             .IloscJm = dr_Wiersz_Pozycje(StringTable.KolIlosc())
                             .Jm = dr_Wiersz_Pozycje(StringTable.KolJm())
-                            If Wspolne.Ustawienia(StringTable.UstCenyNaDokumencie()) = 1 Then
+                            If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
                                 .CenaBruttoPrzedRabatem = dr_Wiersz_Pozycje(StringTable.KolCena()).ToString()
                             Else
                                 .CenaNettoPrzedRabatem = dr_Wiersz_Pozycje(StringTable.KolCena()).ToString()
@@ -415,7 +415,7 @@ Partial Public Class CyklGT
                 End With
                 cdn_sueWynikowy.Zapisz()
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBladDokumentu() & Nazwa & StringTable.MsgBladKontrahent() & dr_wiersz_glowne(StringTable.KolNazwa()) & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
+                WriteLog(StringTable.MsgBladDokumentu() & Nazwa & StringTable.MsgBladKontrahent() & dr_wiersz_glowne(StringTable.KolNazwa()) & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
                 If ba_Postep IsNot Nothing Then
                     CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgBlad() & ex.Message.Trim())
                 End If
@@ -444,7 +444,7 @@ Partial Public Class CyklGT
                         CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgDrukowanie() & cdn_sueWynikowy.NumerPelny)
                     End If
 
-                    Dim Nazwa_Pliku = Wspolne.NazwaPliku(cdn_sueWynikowy.NumerPelny) & StringTable.RozszerzeniePdf()
+                    Dim Nazwa_Pliku = CleanText(cdn_sueWynikowy.NumerPelny) & StringTable.RozszerzeniePdf()
 
                     If IO.File.Exists(KatalogPdf & StringTable.SeparatorSciezki() & Nazwa_Pliku) Then
                         IO.File.Delete(KatalogPdf & StringTable.SeparatorSciezki() & Nazwa_Pliku)
@@ -453,13 +453,13 @@ Partial Public Class CyklGT
                     cdn_sueWynikowy.DrukujDoPliku(KatalogPdf & StringTable.SeparatorSciezki() & Nazwa_Pliku, InsERT.TypPlikuEnum.PlikPdf)
                 End If
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBladDruku() & Nazwa & StringTable.MsgBladDrukuDokument() & cdn_sueWynikowy.NumerPelny & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
+                WriteLog(StringTable.MsgBladDruku() & Nazwa & StringTable.MsgBladDrukuDokument() & cdn_sueWynikowy.NumerPelny & StringTable.MsgSeparator() & ex.Message.Trim() & StringTable.MsgNowaLinia() & ex.StackTrace)
 
             End Try
 
             ' This applies the same one-document rule in test mode. Exit For still reaches the
             ' final progress text, but this document is not closed.
-            If Wspolne.TrybTestowy And i >= 1 Then
+            If Not 늑.늳닜.t() And i >= 1 Then
                 Exit For
             End If
             i += 1
@@ -472,7 +472,7 @@ Partial Public Class CyklGT
                 End If
 
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBlad() & ex.Message)
+                WriteLog(StringTable.MsgBlad() & ex.Message)
             End Try
         Next
 
@@ -481,6 +481,14 @@ Partial Public Class CyklGT
         End If
 
         Return True
+    End Function
+
+    ''' <summary>
+    ''' Copy mode: a new document for each document listed in DokumentyJson. The based-on steps
+    ''' make it, since they take the listed documents first.
+    ''' </summary>
+    Public Function WykonajKopie(Optional ByRef as_Liczba_Dodanych_Dokumentow As Object = Nothing, Optional ByRef ba_Postep As Object = Nothing) As Object
+        Return WykonajNaPodstawie(as_Liczba_Dodanych_Dokumentow, ba_Postep)
     End Function
 
     ''' <summary>
@@ -520,10 +528,10 @@ Partial Public Class CyklGT
     Public Function PobierzKontrahentow() As Object
         Dim dt As New DataTable
         If FiltrCechaId > 0 Or FiltrGrupaId > 0 Then
-            Dim conString As String = Polaczenia.ConnectionString()
+            Dim conString As String = 늇.닏()
             Dim SelectCommand As String = StringTable.Pusty()
 
-            If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+            If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
                 Return dt
             End If
 
@@ -545,7 +553,7 @@ Partial Public Class CyklGT
 
 
             Catch ex As Exception
-                Wspolne.Komunikat(StringTable.MsgBladZapytania())
+                WriteLog(StringTable.MsgBladZapytania())
             End Try
 
 
@@ -563,9 +571,9 @@ Partial Public Class CyklGT
                 End With
 
             Catch myerror As SqlException
-                Wspolne.Komunikat(StringTable.MsgBladSql() & myerror.ToString)
+                WriteLog(StringTable.MsgBladSql() & myerror.ToString)
             Catch myerror As Exception
-                Wspolne.Komunikat(StringTable.MsgBladOgolny() & myerror.ToString)
+                WriteLog(StringTable.MsgBladOgolny() & myerror.ToString)
             End Try
         Else
             dt = JsonConvert.DeserializeObject(Of DataTable)(KontrahenciJson)
@@ -594,13 +602,13 @@ Partial Public Class CyklGT
             dt.Columns.Add(StringTable.KolTowarId())
 
             ' The warehouse is set before the source document is loaded.
-            CallByName(Wspolne.Sfera.Obiekt, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+            CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
-            Dim sueZrodlowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, DokumentZrodlowy.ToString())
+            Dim sueZrodlowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, DokumentZrodlowy.ToString())
             For Each spo_Pozycja As InsERT.SuPozycja In sueZrodlowy.Pozycje
                 ' The price column holds the gross or net price before discount, following the
                 ' same setting template mode uses when writing prices.
-                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(Wspolne.Ustawienia(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatProcent, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
+                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatProcent, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
             Next
 
         Else
@@ -614,11 +622,11 @@ Partial Public Class CyklGT
             For Each r As Object In dt.Rows
                 If r(StringTable.KolTyp()) = StringTable.TypTowar() Then
                     Dim Towar As InsERT.Towar
-                    Towar = CType(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropTowary(), CallType.Get), InsERT.Towary).Wczytaj(r(StringTable.KolSymbol()))
+                    Towar = CType(CallByName(늑.늳뉵.Podmiot, StringTable.PropTowary(), CallType.Get), InsERT.Towary).Wczytaj(r(StringTable.KolSymbol()))
                     Dim NewPrice = Towar.CenaKartotekowa
                     If PoziomCeny > 0 Then
                         Dim Ceny As InsERT.TwCeny = Towar.Ceny
-                        If Wspolne.Ustawienia(StringTable.UstCenyNaDokumencie()) = 1 Then
+                        If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
                             NewPrice = CallByName(Ceny(PoziomCeny), StringTable.PropCenaDlaBrutto(), CallType.Get)
                         Else
                             NewPrice = CallByName(Ceny(PoziomCeny), StringTable.PropCenaDlaNetto(), CallType.Get)
@@ -638,12 +646,12 @@ Partial Public Class CyklGT
     ''' missing.
     ''' </summary>
     Public Function PobierzKontrahenta(ByVal as_IdentyfikatorGZeGrupy_src_text As Object) As DataRow
-        Dim conString As String = Polaczenia.ConnectionString()
+        Dim conString As String = 늇.닏()
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.Pusty()
         Dim ConSqlDoCDN As SqlConnection
         Dim dt As New DataTable
 
-        If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
             Return dt.AsEnumerable().ElementAtOrDefault(0)
         End If
 
@@ -656,7 +664,7 @@ Partial Public Class CyklGT
 
 
         Catch ex As Exception
-            Wspolne.Komunikat(StringTable.MsgBladZapytania())
+            WriteLog(StringTable.MsgBladZapytania())
         End Try
 
         Try
@@ -673,9 +681,9 @@ Partial Public Class CyklGT
             End With
 
         Catch myerror As SqlException
-            Wspolne.Komunikat(StringTable.MsgBladSql() & myerror.ToString)
+            WriteLog(StringTable.MsgBladSql() & myerror.ToString)
         Catch myerror As Exception
-            Wspolne.Komunikat(StringTable.MsgBladOgolny() & myerror.ToString)
+            WriteLog(StringTable.MsgBladOgolny() & myerror.ToString)
         End Try
         Return dt.AsEnumerable().ElementAtOrDefault(0)
     End Function
@@ -683,7 +691,7 @@ Partial Public Class CyklGT
 
     Public Function Dodaj() As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlDodaj()
-        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
+        Using fsm As SqlConnection = New SqlConnection(늇.닏())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -736,7 +744,7 @@ Partial Public Class CyklGT
 
 
                 Catch ex As SqlException
-                    Wspolne.Komunikat(ex.Message)
+                    WriteLog(ex.Message)
                     Return False
 
                 End Try
@@ -753,7 +761,7 @@ Partial Public Class CyklGT
     ''' </summary>
     Public Function Wczytaj(ByVal as_editingId As Integer) As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlWczytaj()
-        Dim fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
+        Dim fsm As SqlConnection = New SqlConnection(늇.닏())
         Try
             Dim cmd As SqlCommand = New SqlCommand()
             Try
@@ -819,7 +827,7 @@ Partial Public Class CyklGT
                         Loop
 
                     Catch ex As SqlException
-                        Wspolne.Komunikat(ex.Message)
+                        WriteLog(ex.Message)
                         Return False
                     End Try
                 End With
@@ -836,7 +844,7 @@ Partial Public Class CyklGT
 
     Public Function Aktualizuj(ByVal as_Id As Integer) As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlAktualizuj()
-        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
+        Using fsm As SqlConnection = New SqlConnection(늇.닏())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -881,7 +889,7 @@ Partial Public Class CyklGT
 
                     Catch ex As SqlException
 
-                        Wspolne.Komunikat(ex.Message)
+                        WriteLog(ex.Message)
                         Return False
                     End Try
                 End With
@@ -902,7 +910,7 @@ Partial Public Class CyklGT
         If (as_id <= 0) Then Return False
 
         Pobierz_Naglowki_KOMENDA = StringTable.SqlUsun()
-        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
+        Using fsm As SqlConnection = New SqlConnection(늇.닏())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -914,7 +922,7 @@ Partial Public Class CyklGT
                         cmd.ExecuteNonQuery()
 
                     Catch ex As SqlException
-                        Wspolne.Komunikat(ex.Message)
+                        WriteLog(ex.Message)
                         Return False
 
                     End Try
@@ -982,12 +990,12 @@ Partial Public Class CyklGT
         ' Runs the schema steps before the schedules are queried.
         PrzygotujBaze()
 
-        If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
             Return Nothing
         End If
 
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlInterwaly()
-        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
+        Using fsm As SqlConnection = New SqlConnection(늇.닏())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     Dim sdr As SqlDataReader
@@ -1019,7 +1027,7 @@ Partial Public Class CyklGT
 
                         Loop
                     Catch ex As SqlException
-                        Wspolne.Komunikat(ex.Message)
+                        WriteLog(ex.Message)
                         Return Nothing
 
                     End Try
@@ -1038,11 +1046,11 @@ Partial Public Class CyklGT
         PrzygotujBaze()
 
 
-        Dim conString As String = Polaczenia.ConnectionString()
+        Dim conString As String = 늇.닏()
         Dim SelectCommand As String = StringTable.Pusty()
         Dim dt As New DataTable
 
-        If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
             Return dt
         End If
 
@@ -1070,7 +1078,7 @@ Partial Public Class CyklGT
         Try
             SelectCommand = StringTable.SqlListaSelect() & TekstDouser_Grupa_ID & TekstDouser_Grupa & TekstDouser_User & TekstDouser_Grupa & TekstDouser_ID & StringTable.SqlListaKoniec()
         Catch ex As Exception
-            Wspolne.Komunikat(StringTable.MsgBladZapytania())
+            WriteLog(StringTable.MsgBladZapytania())
         End Try
 
         Try
@@ -1151,9 +1159,9 @@ Partial Public Class CyklGT
 
             Return NowaTabela
         Catch myerror As SqlException
-            Wspolne.Komunikat(StringTable.MsgBladSql() & myerror.ToString)
+            WriteLog(StringTable.MsgBladSql() & myerror.ToString)
         Catch myerror As Exception
-            Wspolne.Komunikat(StringTable.MsgBladOgolny() & myerror.ToString)
+            WriteLog(StringTable.MsgBladOgolny() & myerror.ToString)
         End Try
 
 
@@ -1167,7 +1175,7 @@ Partial Public Class CyklGT
     ''' link is cleared only after the delete succeeds, so a failed delete leaves it in place.
     ''' </summary>
     Public Shared Function UsunDokument(ByVal as_tekst As String) As Object
-        If Wspolne.Sfera.Polacz(False) = False Then
+        If 늑.늳뉵.Polacz(False) = False Then
             Return False
         End If
 
@@ -1177,7 +1185,7 @@ Partial Public Class CyklGT
             End If
 
             Dim sue_Do_Usuniecia As InsERT.SuDokument
-            sue_Do_Usuniecia = CallByName(CallByName(Wspolne.Sfera.Obiekt, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, as_tekst.ToString())
+            sue_Do_Usuniecia = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, as_tekst.ToString())
             If Not sue_Do_Usuniecia.MoznaUsunac Then
                 Return False
             End If
@@ -1185,7 +1193,7 @@ Partial Public Class CyklGT
             Historia.Dokument(as_tekst, DBNull.Value)
 
         Catch ex As Exception
-            Wspolne.Komunikat(StringTable.MsgBladUsuwania() & ex.Message)
+            WriteLog(StringTable.MsgBladUsuwania() & ex.Message)
             Return False
         End Try
         Return True
@@ -1233,13 +1241,13 @@ Partial Public Class CyklGT
             TekstDouser_User = StringTable.SqlKontrJoinCechy()
         End If
 
-        If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
             Return dt
         End If
 
         Try
 
-            Dim conString As String = Polaczenia.ConnectionString()
+            Dim conString As String = 늇.닏()
             Dim SelectCommand As String = StringTable.SqlKontrSelect() & TekstDouser_User & StringTable.SqlKontrTop() & as_IloscEkranowDoPobrania & StringTable.SqlKontrFrom() & TekstDouser_ID & TekstDouser_Grupa & TekstDouser_Warunki & TekstDouser_Grupa_ID & TekstDouser_antyaktywowane & StringTable.SqlKontrKoniec()
 
             Dim myConnection As SqlConnection
@@ -1251,8 +1259,8 @@ Partial Public Class CyklGT
             End Using
             myConnection.Close()
         Catch ex As Exception
-            Wspolne.Komunikat(StringTable.MsgBladKontrahentow())
-            Wspolne.Komunikat(ex.Message)
+            WriteLog(StringTable.MsgBladKontrahentow())
+            WriteLog(ex.Message)
             Return dt
         End Try
         Return dt
@@ -1263,12 +1271,12 @@ Partial Public Class CyklGT
     ''' still return True. False means only that connection settings are missing.
     ''' </summary>
     Public Shared Function PrzygotujBaze() As Object
-        If Wspolne.Ustawienia(StringTable.UstSerwer()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstBaza()).Length = 0 Or Wspolne.Ustawienia(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql Then
+        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
             Return False
         End If
 
         Try
-            Dim conString As String = Polaczenia.ConnectionString()
+            Dim conString As String = 늇.닏()
             Dim dt As New DataTable
             Dim myConnection As SqlConnection
             myConnection = New SqlConnection(conString)

@@ -29,11 +29,11 @@ Public Class Konekcja
         End If
         Try
             Dodatki = CreateObject(StringTable.닪, StringTable.닟)
-            ' When 늑.늳닅.닝늹 is set, that instance is reused and the stored server, database and
+            ' When 늑.늳닅.InstanceText is set, that instance is reused and the stored server, database and
             ' credentials are not read.
-            If 늑.늳닅.닝늹 IsNot Nothing Then
+            If 늑.늳닅.InstanceText IsNot Nothing Then
                 Podmiot = New InsERT.Navireo
-                Podmiot.화면(늑.늳닅.닝늹)
+                Podmiot.화면(늑.늳닅.InstanceText)
             Else
                 Gt = CreateObject(StringTable.닛, StringTable.닟)
                 If Gt Is Nothing Then MsgBox(StringTable.닊, MsgBoxStyle.Exclamation) : Return False
@@ -59,7 +59,7 @@ Public Class Konekcja
             ' polaczono stays False here, so the next call tries again.
             KodBledu = ex.HResult
             OpisBledu = ex.Message
-            늑.늛(StringTable.늳닏 & ex.HResult & StringTable.늳늅 & ex.Message)
+            WriteLog(StringTable.늳닏 & ex.HResult & StringTable.늳늅 & ex.Message)
             Return False
         End Try
         polaczono = True

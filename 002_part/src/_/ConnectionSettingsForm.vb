@@ -4,13 +4,13 @@ Namespace 닏
 
         Private Sub Configuration() Handles Me.Load
             On Error Resume Next
-            If Not XL.tryToConnect Then
+            If Not 늑.늅() Then
                 MessageBox.Show("Wystąpił błąd połączenia z bazą. Sprawdź ustawienia.")
                 Me.Close()
             Else
                 If XL.enova(XL.XLKey.DbServer).Length > 0 And XL.enova(XL.XLKey.DbUsername).Length > 0 Then
-                    Me.selDbDatabase.DataSource = XL.getDatabases(XL.enova(XL.XLKey.DbServer), XL.enova(XL.XLKey.DbUsername), XL.enova(XL.XLKey.DbPassword))
-                    Me.cbSferaUsername.DataSource = New BindingSource(XL.getOperators(XL.enova(XL.XLKey.DbServer), XL.enova(XL.XLKey.DbDatabase), XL.enova(XL.XLKey.DbUsername), XL.enova(XL.XLKey.DbPassword)), Nothing)
+                    Me.selDbDatabase.DataSource = GetBuildList(XL.enova(XL.XLKey.DbServer), XL.enova(XL.XLKey.DbUsername), XL.enova(XL.XLKey.DbPassword))
+                    Me.cbSferaUsername.DataSource = New BindingSource(GetFormattedList(XL.enova(XL.XLKey.DbServer), XL.enova(XL.XLKey.DbDatabase), XL.enova(XL.XLKey.DbUsername), XL.enova(XL.XLKey.DbPassword)), Nothing)
                     Me.cbSferaUsername.DisplayMember = "Predefiniowany"
                     Me.cbSferaUsername.ValueMember = "Predefiniowany"
                 End If
@@ -18,7 +18,7 @@ Namespace 닏
                 Me.txtDbServer.Text = XL.enova(XL.XLKey.DbServer)
                 Me.txtDbUsername.Text = XL.enova(XL.XLKey.DbUsername)
                 Me.txtDbPassword.Text = XL.enova(XL.XLKey.DbPassword)
-                Me.selDbDatabase.Text = XL.enovaReversed(XL.enova(XL.XLKey.DbDatabase))
+                Me.selDbDatabase.Text = BuildIdToName(XL.enova(XL.XLKey.DbDatabase))
 
                 Me.cbSferaUsername.Text = XL.enova(XL.XLKey.sferaUsername)
                 Me.txtSferaPassword.Text = XL.enova(XL.XLKey.sferaPassword)
@@ -44,15 +44,15 @@ Namespace 닏
                 XL.enova(XL.XLKey.DbPassword) = Me.txtDbPassword.Text
                 ' Stored through enovaRV; Configuration shows it back through enovaReversed, so
                 ' the two conversions must stay paired.
-                XL.enova(XL.XLKey.DbDatabase) = XL.enovaRV(Me.selDbDatabase.SelectedItem)
+                XL.enova(XL.XLKey.DbDatabase) = BuildNameToId(Me.selDbDatabase.SelectedItem)
 
 
                 XL.enova(XL.XLKey.sferaUsername) = Me.cbSferaUsername.SelectedValue
                 XL.enova(XL.XLKey.sferaPassword) = Me.txtSferaPassword.Text
 
-                XL.LogCounter.LogOK = True
-                XL.LogCounter.SaveCounters()
-                Mainf.XLdb.enableControls(False, False)
+                ServerConnected = True
+                늑.늳늷.Save(True)
+                My.Forms.MainForm.enableControls(False, False)
 
                 Me.Close()
             End If
@@ -71,11 +71,11 @@ Namespace 닏
                 Dim insertDrow As InsERT.Dodatki = CreateObject("InsERT.Dodatki")
                 Dim nexo As Object
 
-                ' A login ID already held by XL.SferaLogin is reused, so the server, operator and
+                ' A login ID already held by the profile is reused, so the server, operator and
                 ' password on the form are not tested.
-                If XL.SferaLogin.UsernameID IsNot Nothing Then
+                If 늑.늳닅.InstanceText IsNot Nothing Then
                     nexo = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("52553002-FE43-4E3F-A7A0-A2DC833E7593"))), InsERT.Navireo)
-                    nexo.OpenWithLoginID(XL.SferaLogin.UsernameID)
+                    nexo.OpenWithLoginID(늑.늳닅.InstanceText)
                 ElseIf gt Is Nothing Then
                     MsgBox("Baza Comarch ERP Optima nie zainstalowana. Funckja Sfera nie będzie działać.", MsgBoxStyle.Exclamation)
                     Me.Cursor = Cursors.Default
@@ -84,7 +84,7 @@ Namespace 닏
                     With gt
                         .Produkt = 7
                         .Serwer = Me.txtDbServer.Text
-                        .Baza = XL.enovaRV(Me.selDbDatabase.SelectedValue)
+                        .Baza = BuildNameToId(Me.selDbDatabase.SelectedValue)
                         .Autentykacja = 1
                         .Uzytkownik = Me.txtDbUsername.Text
                         .UzytkownikHaslo = insertDrow.Szyfruj(Me.txtDbPassword.Text)
@@ -142,7 +142,7 @@ Namespace 닏
             Me.cbSferaUsername.ValueMember = "Predefiniowany"
             If Not (Me.txtDbServer.Text.Length = 0 Or Me.txtDbUsername.Text.Length = 0) Then
                 Try
-                    Me.cbSferaUsername.DataSource = New BindingSource(XL.getOperators(Me.txtDbServer.Text, XL.enovaRV(Me.selDbDatabase.SelectedValue), Me.txtDbUsername.Text, Me.txtDbPassword.Text), Nothing)
+                    Me.cbSferaUsername.DataSource = New BindingSource(GetFormattedList(Me.txtDbServer.Text, BuildNameToId(Me.selDbDatabase.SelectedValue), Me.txtDbUsername.Text, Me.txtDbPassword.Text), Nothing)
 
                 Catch
                 End Try
@@ -161,7 +161,7 @@ Namespace 닏
                 Dim op As String = Me.selDbDatabase.Text
                 ' Setting DataSource changes the selection, which fires RefreshOperatorsS and
                 ' reloads the operators for the new list.
-                Me.selDbDatabase.DataSource = XL.getDatabases(Me.txtDbServer.Text, Me.txtDbUsername.Text, Me.txtDbPassword.Text)
+                Me.selDbDatabase.DataSource = GetBuildList(Me.txtDbServer.Text, Me.txtDbUsername.Text, Me.txtDbPassword.Text)
 
                 ' The previous choice is kept only when the new server still lists a database of
                 ' that name.
@@ -169,7 +169,7 @@ Namespace 닏
                     Me.selDbDatabase.Text = op
                 End If
 
-                Dim comVer As String = XL.getVersion(Me.txtDbServer.Text, Me.txtDbUsername.Text, Me.txtDbPassword.Text)
+                Dim comVer As String = GetServerInfo(Me.txtDbServer.Text, Me.txtDbUsername.Text, Me.txtDbPassword.Text)
                 ' The part before the first dot is the major version: "10.5" warns, "12.0" does
                 ' not. A non-numeric major makes CInt fail, and On Error Resume Next skips the
                 ' warning.
@@ -198,7 +198,7 @@ Namespace 닏
         Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Me.Shown
             On Error Resume Next
             If XL.enova(XL.XLKey.DbServer).Length = 0 Or XL.enova(XL.XLKey.DbUsername).Length = 0 Or XL.enova(XL.XLKey.DbDatabase).Length = 0 Then
-                Dim ed As Dictionary(Of String, String) = XL.getEnovaDefaults
+                Dim ed As Dictionary(Of String, String) = GetBuildInfo()
 
                 If XL.enova(XL.XLKey.DbServer).Length = 0 Then
                     txtDbServer.Text = ed("server")
@@ -215,7 +215,7 @@ Namespace 닏
                     ' The default database name is set only after CheckVersion has loaded the
                     ' list, because a DropDownList combo accepts Text only when it matches an
                     ' item.
-                    Me.selDbDatabase.Text = XL.enovaReversed(ed("database"))
+                    Me.selDbDatabase.Text = BuildIdToName(ed("database"))
                 End If
             End If
 

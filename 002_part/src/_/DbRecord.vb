@@ -17,7 +17,7 @@ Public Class DbRecord
     Public Function Insert()
         Dim sqlText As String = StringTable.InsertRecordSql()
 
-        Using inSqlConnection As New SqlConnection(ConnectionProvider.GetConnectionString())
+        Using inSqlConnection As New SqlConnection(늇.닏())
             Using inCommand As New SqlCommand
                 With inCommand
                     .Connection = inSqlConnection
@@ -42,10 +42,10 @@ Public Class DbRecord
                         inSqlConnection.Open()
                         .ExecuteNonQuery()
                     Catch Chyba As SqlException
-                        Globals.WriteLog(Chyba.Message)
+                        WriteLog(Chyba.Message)
                         Return False
                     Catch Chyba As Exception
-                        Globals.WriteLog(Chyba.Message)
+                        WriteLog(Chyba.Message)
                         Return False
                     End Try
                 End With
@@ -56,21 +56,21 @@ Public Class DbRecord
     End Function
 
     Public Shared Function GetTop(ByVal source As String, Optional ByVal count As Integer = 1000)
-        Dim Text As String = ConnectionProvider.GetConnectionString()
+        Dim Text As String = 늇.닏()
         Dim sDBName As String = StringTable.EmptyText()
         Dim dtProcesText As New DataTable
 
-        If (Globals.Settings(StringTable.KeyServer()).Length = 0 Or
-           Globals.Settings(StringTable.KeyPort()).Length = 0 Or
-           Globals.Settings(StringTable.KeyDatabase()).Length = 0 Or
-           Globals.DbEnabled = False) Then
+        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
+           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
+           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
+           늑.늅() = False) Then
             Return dtProcesText
         End If
 
         Try
             sDBName = StringTable.TopQueryStart() & count & StringTable.TopQueryMiddle() & source & StringTable.TopQueryEnd()
         Catch
-            Globals.WriteLog(StringTable.MsgQueryBuildError())
+            WriteLog(StringTable.MsgQueryBuildError())
         End Try
 
         Try
@@ -113,22 +113,22 @@ Public Class DbRecord
 
             Return resultTable
         Catch Chyba As SqlException
-            Globals.WriteLog(StringTable.MsgSqlError() & Chyba.ToString())
+            WriteLog(StringTable.MsgSqlError() & Chyba.ToString())
         End Try
 
         Return dtProcesText
     End Function
 
     Public Shared Function GetValue(ByVal key As String)
-        If (Globals.Settings(StringTable.KeyServer()).Length = 0 Or
-           Globals.Settings(StringTable.KeyPort()).Length = 0 Or
-           Globals.Settings(StringTable.KeyDatabase()).Length = 0 Or
-           Globals.DbEnabled = False) Then
+        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
+           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
+           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
+           늑.늅() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = ConnectionProvider.GetConnectionString()
+            Dim Text As String = 늇.닏()
             Dim PřipojeníSQL As New SqlConnection(Text)
 
             Dim myCommand As SqlCommand = PřipojeníSQL.CreateCommand
@@ -155,15 +155,15 @@ Public Class DbRecord
     End Function
 
     Public Shared Function SetValue(ByVal key As String, ByVal value As Object)
-        If (Globals.Settings(StringTable.KeyServer()).Length = 0 Or
-            Globals.Settings(StringTable.KeyPort()).Length = 0 Or
-            Globals.Settings(StringTable.KeyDatabase()).Length = 0 Or
-            Globals.DbEnabled = False) Then
+        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
+            늑.늳늎(StringTable.KeyPort()).Length = 0 Or
+            늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
+            늑.늅() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = ConnectionProvider.GetConnectionString()
+            Dim Text As String = 늇.닏()
             Dim PřipojeníSQL As New SqlConnection(Text)
             Dim myCommand = PřipojeníSQL.CreateCommand
             myCommand.CommandText = StringTable.UpdateValueSql()
@@ -189,7 +189,7 @@ Public Class DbRecord
     Public Function GetByRange(ByVal startDate As Date, ByVal endDate As Date, Optional ByVal whereValue As String = "", Optional ByVal limit As Integer = 0, Optional ByVal topColumn As String = "") As DataTable
         RefreshData()
 
-        Dim Text As String = ConnectionProvider.GetConnectionString()
+        Dim Text As String = 늇.닏()
         Dim sDBName As String = StringTable.EmptyText()
         Dim dtProcesText As New DataTable
         Dim PřipojeníSQL As SqlConnection
@@ -197,10 +197,10 @@ Public Class DbRecord
         Dim SDBName_where As String = StringTable.EmptyText()
         Dim SDBName_limit As String = StringTable.EmptyText()
 
-        If (Globals.Settings(StringTable.KeyServer()).Length = 0 Or
-           Globals.Settings(StringTable.KeyPort()).Length = 0 Or
-           Globals.Settings(StringTable.KeyDatabase()).Length = 0 Or
-           Globals.DbEnabled = False) Then
+        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
+           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
+           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
+           늑.늅() = False) Then
             Return dtProcesText
         End If
 
@@ -263,7 +263,7 @@ Public Class DbRecord
 
             Return resultTable
         Catch Chyba As SqlException
-            Globals.WriteLog(StringTable.MsgSqlError() & Chyba.ToString())
+            WriteLog(StringTable.MsgSqlError() & Chyba.ToString())
         End Try
 
         Return dtProcesText
@@ -272,7 +272,7 @@ Public Class DbRecord
 
     Public Function PrepareData()
         Try
-            Dim connectionText As String = ConnectionProvider.GetConnectionString()
+            Dim connectionText As String = 늇.닏()
             Dim PřipojeníSQL As New SqlConnection(connectionText)
 
             Dim command As SqlCommand = PřipojeníSQL.CreateCommand
@@ -290,15 +290,15 @@ Public Class DbRecord
     End Function
 
     Public Shared Function RefreshData()
-        If (Globals.Settings(StringTable.KeyServer()).Length = 0 Or
-           Globals.Settings(StringTable.KeyPort()).Length = 0 Or
-           Globals.Settings(StringTable.KeyDatabase()).Length = 0 Or
-           Globals.DbEnabled = False) Then
+        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
+           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
+           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
+           늑.늅() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = ConnectionProvider.GetConnectionString()
+            Dim Text As String = 늇.닏()
             Dim PřipojeníSQL As New SqlConnection(Text)
             Dim myCommand As SqlCommand = PřipojeníSQL.CreateCommand
 

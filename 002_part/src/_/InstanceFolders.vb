@@ -31,7 +31,7 @@ Public Class InstanceFolders
             Me.InstanceName = name
         End If
 
-        If System.IO.File.Exists(Globals.Folders.InstancePath & StringTable.InstanceTextFileName()) Then Me.InstanceText = System.IO.File.ReadAllText(Globals.Folders.InstancePath & StringTable.InstanceTextFileName()).Trim
+        If System.IO.File.Exists(늑.늳닅.InstancePath & StringTable.InstanceTextFileName()) Then Me.InstanceText = System.IO.File.ReadAllText(늑.늳닅.InstancePath & StringTable.InstanceTextFileName()).Trim
     End Sub
 
     Public Function ApplyInstance(ByVal aKey As String)
@@ -42,25 +42,25 @@ Public Class InstanceFolders
                 Return False
             End If
 
-            Globals.Folders.SelectInstance(aKey)
-            Globals.ConfigFile.Load()
+            늑.늳닅.SelectInstance(aKey)
+            늑.늳늷.Load()
 
-            If CBool(Globals.Settings(StringTable.KeyScheduleEnabled())) Then
-                If CBool(TaskPlanner.TaskExists(aKey)) Then TaskPlanner.DeleteTask(aKey)
+            If CBool(늑.늳늎(StringTable.KeyScheduleEnabled())) Then
+                If CBool(CalbeVik_Config.Helper.TaskExists(aKey)) Then CalbeVik_Config.Helper.DeleteTask(aKey)
 
-                If CBool(Globals.Settings(StringTable.KeyScheduleExtended())) Then
-                    TaskPlanner.CreateTask(Globals.Folders.InstanceName, Globals.Settings(StringTable.KeyScheduleType()), If(Globals.Settings(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), Globals.Settings(StringTable.KeyScheduleValueA()), Globals.Settings(StringTable.KeyScheduleValueB())), Globals.Settings(StringTable.KeyScheduleArg1()), Globals.Settings(StringTable.KeyScheduleArg2()), Globals.Settings(StringTable.KeyScheduleArg3()), Globals.Settings(StringTable.KeyScheduleArg4()))
+                If CBool(늑.늳늎(StringTable.KeyScheduleExtended())) Then
+                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName, 늑.늳늎(StringTable.KeyScheduleType()), If(늑.늳늎(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), 늑.늳늎(StringTable.KeyScheduleValueA()), 늑.늳늎(StringTable.KeyScheduleValueB())), 늑.늳늎(StringTable.KeyScheduleArg1()), 늑.늳늎(StringTable.KeyScheduleArg2()), 늑.늳늎(StringTable.KeyScheduleArg3()), 늑.늳늎(StringTable.KeyScheduleArg4()))
                 Else
-                    TaskPlanner.CreateTask(Globals.Folders.InstanceName, Globals.Settings(StringTable.KeyScheduleType()), If(Globals.Settings(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), Globals.Settings(StringTable.KeyScheduleValueA()), Globals.Settings(StringTable.KeyScheduleValueB())), Globals.Settings(StringTable.KeyScheduleArg1()), Globals.Settings(StringTable.KeyScheduleArg2()), Nothing, Nothing)
+                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName, 늑.늳늎(StringTable.KeyScheduleType()), If(늑.늳늎(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), 늑.늳늎(StringTable.KeyScheduleValueA()), 늑.늳늎(StringTable.KeyScheduleValueB())), 늑.늳늎(StringTable.KeyScheduleArg1()), 늑.늳늎(StringTable.KeyScheduleArg2()), Nothing, Nothing)
                 End If
             Else
-                TaskPlanner.DeleteTask(aKey)
+                CalbeVik_Config.Helper.DeleteTask(aKey)
             End If
 
             MsgBox(StringTable.MsgInstanceApplied(), MsgBoxStyle.Information)
         Catch ex As Exception
             MsgBox(StringTable.MsgApplyError() & ex.Message, MsgBoxStyle.Exclamation)
-            Globals.WriteLog(StringTable.LogApplyError() & ex.Message)
+            WriteLog(StringTable.LogApplyError() & ex.Message)
         End Try
 
         Return True
@@ -105,7 +105,7 @@ Public Class InstanceFolders
             If Not My.Computer.FileSystem.DirectoryExists(InstancesPath & StringTable.PathSeparator() & name) Then
                 ' CREATE DIRS ---------------------
                 Directory.CreateDirectory(InstancesPath & StringTable.PathSeparator() & name)
-                Globals.SetFolderAccess(InstancesPath & StringTable.PathSeparator() & name)
+                SetFolderPermissions(InstancesPath & StringTable.PathSeparator() & name)
                 Directory.CreateDirectory(InstancesPath & StringTable.PathSeparator() & name & StringTable.DataFolderName())
                 File.Create(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName()).Dispose()
                 File.Create(InstancesPath & StringTable.PathSeparator() & name & StringTable.InstanceFileName()).Dispose()
@@ -114,7 +114,7 @@ Public Class InstanceFolders
                 Dim writer As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName(), False)
                 writer.WriteLine(StringTable.ConfigInitialLine())
                 writer.Close()
-                Globals.ConfigFile.CreateDefault(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName())
+                늑.늳늷.CreateDefault(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName())
 
                 ' COPY CONFIG FILE FOR APPLIKATION
                 Dim appFolder As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.CodeBase)
@@ -123,8 +123,8 @@ Public Class InstanceFolders
             End If
         Catch Chyba As Exception
             MsgBox(StringTable.MsgCreateInstanceError() & name, MsgBoxStyle.Critical)
-            Globals.WriteLog(StringTable.LogCreateInstanceError())
-            Globals.WriteLog(Chyba.ToString)
+            WriteLog(StringTable.LogCreateInstanceError())
+            WriteLog(Chyba.ToString)
         End Try
     End Sub
 
@@ -133,7 +133,7 @@ Public Class InstanceFolders
             System.IO.Directory.Delete(InstancesPath & StringTable.PathSeparator() & name, True)
         Catch
             MsgBox(StringTable.MsgDeleteInstanceError(), MsgBoxStyle.OkOnly)
-            Globals.WriteLog(StringTable.LogDeleteInstanceError() & name)
+            WriteLog(StringTable.LogDeleteInstanceError() & name)
         End Try
     End Sub
 
@@ -191,20 +191,20 @@ Public Class InstanceFolders
             System.IO.Directory.Move(InstancesPath & StringTable.PathSeparator() & name_old, InstancesPath & StringTable.PathSeparator() & name_new)
         Catch
             MsgBox(StringTable.MsgRenameError(), MsgBoxStyle.Critical)
-            Globals.WriteLog(StringTable.LogRenameError() & name_old)
+            WriteLog(StringTable.LogRenameError() & name_old)
         End Try
     End Sub
 
     Public Sub Initialize()
         Try
             If Not (My.Computer.FileSystem.DirectoryExists(RootPath)) Then System.IO.Directory.CreateDirectory(RootPath)
-            If Not (My.Computer.FileSystem.DirectoryExists(SharedPath)) Then IO.Directory.CreateDirectory(SharedPath) : Globals.SetFolderAccess(SharedPath)
+            If Not (My.Computer.FileSystem.DirectoryExists(SharedPath)) Then IO.Directory.CreateDirectory(SharedPath) : SetFolderPermissions(SharedPath)
             If Not (My.Computer.FileSystem.DirectoryExists(InstancesPath)) Then IO.Directory.CreateDirectory(InstancesPath)
 
-            Globals.Folders.CreateInstance(StringTable.DefaultInstanceName())
+            늑.늳닅.CreateInstance(StringTable.DefaultInstanceName())
         Catch
             MsgBox(StringTable.MsgInitializeError(), MsgBoxStyle.Critical)
-            Globals.WriteLog(StringTable.LogInitializeError())
+            WriteLog(StringTable.LogInitializeError())
         End Try
     End Sub
 End Class

@@ -51,9 +51,9 @@ Public Class MailSettingsForm
         늑.늳늎(StringTable.늅늛()) = CStr(Me.cmbMailEncryption.SelectedValue)
         늑.늳늎(StringTable.닄()) = Me.txtMailPort.Text
         늑.늳늎(StringTable.늅닡()) = Me.txtReportEmail.Text
-        늑.늳늷.닏(True)
-        늑.늳늷.늅()
-        Global.닏.늛.닠늛.닡().닏(False, False)
+        늑.늳늷.Save(True)
+        늑.늳늷.Load()
+        My.Forms.MainForm.enableControls(False, False)
         Me.Close()
     End Sub
 
@@ -62,7 +62,7 @@ Public Class MailSettingsForm
     End Sub
 
     Private Sub btnMailTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMailTest.Click
-        Dim validator As 닢 = New 닢()
+        Dim validator As New 퇎.EmailValidator()
         Dim recipient As String
 
         ' Checks the four fields needed to log in. The report address is not required here.
@@ -71,9 +71,9 @@ Public Class MailSettingsForm
             Exit Sub
         End If
 
-        ' If 닢.닏 accepts the username, the test mail goes to the login account. Otherwise it goes
+        ' If the validator accepts the username, the test mail goes to the login account. Otherwise it goes
         ' to the report address.
-        If validator.닏(Me.txtMailUsername.Text) = True Then
+        If validator.IsValidEmail(Me.txtMailUsername.Text) = True Then
             recipient = Me.txtMailUsername.Text
         Else
             recipient = Me.txtReportEmail.Text
@@ -123,16 +123,16 @@ Public Class MailSettingsForm
 
             ' Reached only after send and disconnect both succeed.
             MsgBox(StringTable.늅닇(), MsgBoxStyle.Information)
-            늑.늛(StringTable.늅늵() & String.Join(StringTable.늅닯(), New String() {recipient}) & StringTable.늅늏())
+            WriteLog(StringTable.늅늵() & String.Join(StringTable.늅닯(), New String() {recipient}) & StringTable.늅늏())
         Catch ex As MailKit.Security.AuthenticationException
             MsgBox(StringTable.늅늦(), MsgBoxStyle.Critical)
-            늑.늛(StringTable.늅닚() & ex.ToString)
+            WriteLog(StringTable.늅닚() & ex.ToString)
         Catch ex As MailKit.Security.SslHandshakeException
             MsgBox(StringTable.늅늟(), MsgBoxStyle.Critical)
-            늑.늛(StringTable.늅늧() & ex.ToString)
+            WriteLog(StringTable.늅늧() & ex.ToString)
         Catch ex As Exception
             MsgBox(StringTable.늅늄() & ex.Message, MsgBoxStyle.Critical)
-            늑.늛(StringTable.늅늯() & ex.ToString)
+            WriteLog(StringTable.늅늯() & ex.ToString)
         End Try
     End Sub
 End Class

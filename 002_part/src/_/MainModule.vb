@@ -29,9 +29,9 @@ Namespace 닏
         Public GeneralTools As New 늍
         Public AppPaths As New 늓
         Public ConnectionInfo As New 늇
-        Public TimeTracker As New 닒
-        Public TaskTracker As New 느
-        Public Utilities As New 닢
+        Public TimeTracker As New Klasy.CyklGT
+        Public TaskTracker As New Klasy.Historia
+        Public Utilities As New 퇎.EmailValidator
         Public UserInfo As New 늏
 #End Region
 

@@ -58,14 +58,14 @@ Public Class PaymentEditForm
         cbFlag.ValueMember = "Key"
         cbPaymentDeadline.DisplayMember = "Value"
         cbPaymentDeadline.ValueMember = "Key"
-        cbStash.DataSource = New BindingSource(ConfigurationManager.SelectStash(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
-        cbTreat.DataSource = New BindingSource(ConfigurationManager.SelectTreat(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
-        cbGroup.DataSource = New BindingSource(ConfigurationManager.SelectGroup(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
-        cbFlag.DataSource = New BindingSource(ConfigurationManager.SelectFlag(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"), 8), Nothing)
+        cbStash.DataSource = New BindingSource(늑.닡(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
+        cbTreat.DataSource = New BindingSource(GetControlMakeList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
+        cbGroup.DataSource = New BindingSource(GetMakeModelList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
+        cbFlag.DataSource = New BindingSource(GetListById(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"), 8), Nothing)
         ' Union keeps the -1 "both" pair first, so SelectedIndex 0 below selects it. ToDictionary
         ' throws if the lookup also returns key -1 with a different text.
-        cbCategory.DataSource = New BindingSource(AllDict.Union(ConfigurationManager.SelectCategory(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"))).ToDictionary(Function(item) item.Key, Function(item) item.Value), Nothing)
-        cbPaymentDeadline.DataSource = New BindingSource(AllDict.Union(ConfigurationManager.SelectPaymentDeadline(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"))).ToDictionary(Function(item) item.Key, Function(item) item.Value), Nothing)
+        cbCategory.DataSource = New BindingSource(AllDict.Union(GetVersionList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"))).ToDictionary(Function(item) item.Key, Function(item) item.Value), Nothing)
+        cbPaymentDeadline.DataSource = New BindingSource(AllDict.Union(GetTypeList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"))).ToDictionary(Function(item) item.Key, Function(item) item.Value), Nothing)
         cbDocType.SelectedIndex = 0
         cbPaymentDeadline.SelectedIndex = 0
         cbPaymentMethod.SelectedIndex = 0
@@ -77,9 +77,9 @@ Public Class PaymentEditForm
         ' the current tile only when the tile ID is positive.
         If Not isTemplate Then
             TabControl1.TabPages.Remove(TabPage4)
-            If ConfigurationManager.SelectedTileID <> 0 AndAlso ConfigurationManager.SelectedTileID > 0 Then
-                If Me.cbStash.Items.Contains(ConfigurationManager.TileNames(ConfigurationManager.SelectedTileID)) Then
-                    Me.cbStash.Text = ConfigurationManager.TileNames(ConfigurationManager.SelectedTileID)
+            If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 Then
+                If Me.cbStash.Items.Contains(늑.늳닩(늑.늳닆)) Then
+                    Me.cbStash.Text = 늑.늳닩(늑.늳닆)
                 End If
             End If
         End If
@@ -87,41 +87,41 @@ Public Class PaymentEditForm
         ' In edit mode the board cannot be changed, and the history shows at most 1000 runs.
         If isTemplate Then
             Text = Messages.ContractFormContractTemplate
-            Dim contract = New clContract()
-            contract.Load(contractID)
-            Me.txtName.Text = contract.Name
-            cbStash.Text = ConfigurationManager.TileNames(contract.StashID)
-            cbPaymentMethod.SelectedValue = contract.DeadLinePaymentID
-            cbPaymentDeadline.SelectedValue = contract.DeadLineDateID
-            cbDocType.SelectedValue = contract.DocumentTypeID
-            cbCategory.SelectedValue = contract.Category
-            cbFlag.SelectedValue = contract.Flag
-            cbGroup.SelectedValue = contract.GroupID
-            cbTreat.SelectedValue = contract.TreatID
-            Me.txtRemarksContains.Text = contract.RemarkContains
-            Me.chkPayed.Checked = contract.NotPayed
-            Me.chkDeadlineExpired.Checked = contract.DeadLineExpired
-            Me.txtRemarks.Text = contract.Remarks
+            Dim contract = New Klasy.CyklGT()
+            contract.Wczytaj(contractID)
+            Me.txtName.Text = contract.Nazwa
+            cbStash.Text = 늑.늳닩(contract.MagazynId)
+            cbPaymentMethod.SelectedValue = contract.FormaPlatnosci
+            cbPaymentDeadline.SelectedValue = contract.KredytId
+            cbDocType.SelectedValue = contract.TypDokumentu
+            cbCategory.SelectedValue = contract.Kategoria
+            cbFlag.SelectedValue = contract.FiltrCechaId
+            cbGroup.SelectedValue = contract.FiltrGrupaId
+            cbTreat.SelectedValue = contract.FiltrPodgrupaId
+            Me.txtRemarksContains.Text = contract.FiltrTekst
+            Me.chkPayed.Checked = contract.FiltrPodgrupy
+            Me.chkDeadlineExpired.Checked = contract.FiltrNieaktywne
+            Me.txtRemarks.Text = contract.UwagiSzablon
             ' StashStatus is stored as a position in the fixed cbStashStatus list (0 bieżąca, 1
             ' zaległa, 2 wszystkie), both here and on save, so reordering those items changes the
             ' meaning of stored tasks.
-            Me.cbStashStatus.SelectedIndex = contract.StashStatus
-            Me.numInterval.Value = contract.Interval
-            Me.cbPeriod.SelectedValue = contract.IntervalPeriod
-            Me.chkAlignToLastDay.Checked = contract.AlignToEndOfPeriod
-            Me.dtStart.Value = contract.StartDate
-            Me.chkPDF.Checked = contract.SaveAsPDF
-            Me.txtPDFFolder.Text = contract.PDFFileName
+            Me.cbStashStatus.SelectedIndex = contract.Status
+            Me.numInterval.Value = contract.Interwal
+            Me.cbPeriod.SelectedValue = contract.JednostkaInterwalu
+            Me.chkAlignToLastDay.Checked = contract.KoniecMiesiaca
+            Me.dtStart.Value = contract.DataStartu
+            Me.chkPDF.Checked = contract.ZapisujPdf
+            Me.txtPDFFolder.Text = contract.KatalogPdf
             ' An EndDate of Nothing means the task has no end, which is shown as an unchecked end
             ' picker.
-            If contract.EndDate = Nothing Then
+            If contract.DataKonca = Nothing Then
                 Me.dtEnd.Checked = False
             Else
-                Me.dtEnd.Value = contract.EndDate
+                Me.dtEnd.Value = contract.DataKonca
                 Me.dtEnd.Checked = True
             End If
-            Me.chkActive.Checked = contract.Active
-            dgHistory.DataSource = New BindingSource(SQLData.getContractHistory(contract.Name, 1000), Nothing)
+            Me.chkActive.Checked = contract.Aktywny
+            dgHistory.DataSource = New BindingSource(Klasy.Historia.Lista(contract.Nazwa, 1000), Nothing)
             Me.cbStash.Enabled = False
         End If
     End Sub
@@ -137,45 +137,45 @@ Public Class PaymentEditForm
             Exit Sub
         End If
         ' The tiles map turns the selected board into the StashID that is saved.
-        If Not ConfigurationManager.tiles.ContainsKey(Me.cbStash.SelectedValue) Then
+        If Not 늑.늳닥.ContainsKey(Me.cbStash.SelectedValue) Then
             MsgBox(Messages.Please_select_a_valid_tile, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        Dim contract As New clContract()
-        contract.TaskType = 2
-        contract.Name = Me.txtName.Text
-        contract.StashID = ConfigurationManager.tiles.Item(Me.cbStash.SelectedValue)
-        contract.Interval = Me.numInterval.Value
-        contract.IntervalPeriod = (Me.cbPeriod.SelectedValue)
-        contract.DeadLineDateID = (Me.cbPaymentDeadline.SelectedValue)
-        contract.DeadLinePaymentID = (Me.cbPaymentMethod.SelectedValue)
-        contract.StashStatus = Me.cbStashStatus.SelectedIndex()
-        contract.Category = (Me.cbCategory.SelectedValue)
-        contract.GroupID = (Me.cbGroup.SelectedValue)
-        contract.TreatID = (Me.cbTreat.SelectedValue)
-        contract.RemarkContains = Me.txtRemarksContains.Text
-        contract.NotPayed = Me.chkPayed.Checked
-        contract.DeadLineExpired = Me.chkDeadlineExpired.Checked
-        contract.Remarks = Me.txtRemarks.Text
-        contract.AlignToEndOfPeriod = Me.chkAlignToLastDay.Checked
+        Dim contract As New Klasy.CyklGT()
+        contract.Tryb = 2
+        contract.Nazwa = Me.txtName.Text
+        contract.MagazynId = 늑.늳닥.Item(Me.cbStash.SelectedValue)
+        contract.Interwal = Me.numInterval.Value
+        contract.JednostkaInterwalu = (Me.cbPeriod.SelectedValue)
+        contract.KredytId = (Me.cbPaymentDeadline.SelectedValue)
+        contract.FormaPlatnosci = (Me.cbPaymentMethod.SelectedValue)
+        contract.Status = Me.cbStashStatus.SelectedIndex()
+        contract.Kategoria = (Me.cbCategory.SelectedValue)
+        contract.FiltrGrupaId = (Me.cbGroup.SelectedValue)
+        contract.FiltrPodgrupaId = (Me.cbTreat.SelectedValue)
+        contract.FiltrTekst = Me.txtRemarksContains.Text
+        contract.FiltrPodgrupy = Me.chkPayed.Checked
+        contract.FiltrNieaktywne = Me.chkDeadlineExpired.Checked
+        contract.UwagiSzablon = Me.txtRemarks.Text
+        contract.KoniecMiesiaca = Me.chkAlignToLastDay.Checked
         ' Dates are saved as short date strings, which drops the time of day and uses the current
         ' culture's format.
-        contract.StartDate = Me.dtStart.Value.ToShortDateString
+        contract.DataStartu = Me.dtStart.Value.ToShortDateString
         If Me.dtEnd.Checked Then
-            contract.EndDate = Me.dtEnd.Value.ToShortDateString
+            contract.DataKonca = Me.dtEnd.Value.ToShortDateString
         Else
-            contract.EndDate = Nothing
+            contract.DataKonca = Nothing
         End If
-        contract.DocumentTypeID = (Me.cbDocType.SelectedValue)
-        contract.SaveAsPDF = Me.chkPDF.Checked
-        contract.PDFFileName = Me.txtPDFFolder.Text
-        contract.Active = Me.chkActive.Checked
+        contract.TypDokumentu = (Me.cbDocType.SelectedValue)
+        contract.ZapisujPdf = Me.chkPDF.Checked
+        contract.KatalogPdf = Me.txtPDFFolder.Text
+        contract.Aktywny = Me.chkActive.Checked
 
         ' Edit mode overwrites the loaded task. Otherwise a new one is inserted.
         If isTemplate Then
-            contract.Update(Me.contractID)
+            contract.Aktualizuj(Me.contractID)
         Else
-            contract.Insert()
+            contract.Dodaj()
         End If
         ' OK is returned only after a save. Cancel closes with the Cancel result set in the
         ' designer.

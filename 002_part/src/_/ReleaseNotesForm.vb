@@ -62,7 +62,7 @@ Public Class ReleaseNotesForm
     End Function
 
     Private Sub ReleaseNotesForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.txtCurrentVersion.Text = 늑.닏()
+        Me.txtCurrentVersion.Text = GetVersion()
         Dim randomId As Integer = GetRandomNumber(1, 100)
 
         webVersionHistory.Navigate("https://archive.example/versions/notes.php?id=" & randomId)

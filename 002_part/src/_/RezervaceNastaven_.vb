@@ -6,7 +6,7 @@ Public Class 닯
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' A failed read or conversion is skipped, leaving that control at its default.
         On Error Resume Next
-        If Not 늑.닏() Then
+        If Not 늑.늅() Then
             MessageBox.Show(StringTable.닓())
             Me.Close()
             Exit Sub
@@ -24,9 +24,9 @@ Public Class 닯
         늑.늳늎(StringTable.늅능()) = CStr(Me.chkResumeMissing.Checked)
         늑.늳늎(StringTable.늅늸()) = CStr(Me.chkRequireLogin.Checked)
         늑.늳늎(StringTable.늅닙()) = CStr(Me.cbPriceType.SelectedIndex)
-        늑.늳늷.닏(True)
-        늑.늳늷.늅()
-        Global.닏.늛.닠늛.닡().닏(False, False)
+        늑.늳늷.Save(True)
+        늑.늳늷.Load()
+        My.Forms.MainForm.enableControls(False, False)
         Me.Close()
     End Sub
 

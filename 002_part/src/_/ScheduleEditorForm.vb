@@ -79,20 +79,20 @@ Namespace 닏
             End If
             If 늛닏 = True Then
                 Text = StringTable.닡늪()
-                Dim schedule As New 닒
-                schedule.닏(늛늅)
-                txtName.Text = schedule.늛늕 : numInterval.Value = schedule.늛닣 : cbDocType.SelectedValue = schedule.늛닳 : cbPeriod.SelectedValue = schedule.늛늮 : dtStart.Value = schedule.늛닍 : chkAutoRetry.Checked = schedule.늛늆 : chkPDF.Checked = schedule.늛늠 : txtRemarks.Text = schedule.늛늡 : txtPDFFolder.Text = schedule.늛늴 : cbStash.Text = 늑.늳닩(schedule.늛늲) : chkAlignToLastDay.Checked = schedule.늛늋
+                Dim schedule As New Klasy.CyklGT
+                schedule.Wczytaj(늛늅)
+                txtName.Text = schedule.Nazwa : numInterval.Value = schedule.Interwal : cbDocType.SelectedValue = schedule.TypDokumentu : cbPeriod.SelectedValue = schedule.JednostkaInterwalu : dtStart.Value = schedule.DataStartu : chkAutoRetry.Checked = schedule.Wstrzymany : chkPDF.Checked = schedule.ZapisujPdf : txtRemarks.Text = schedule.UwagiSzablon : txtPDFFolder.Text = schedule.KatalogPdf : cbStash.Text = 늑.늳닩(schedule.MagazynId) : chkAlignToLastDay.Checked = schedule.KoniecMiesiaca
                 ' #12:00:00 AM# is the default Date value. btnSave_Click stores it when the end
                 ' date is unchecked, so here it means "no end date".
-                If schedule.늛뉾 = #12:00:00 AM# Then
+                If schedule.DataKonca = #12:00:00 AM# Then
                     dtEnd.Checked = False
                 Else
-                    dtEnd.Value = schedule.늛뉾 : dtEnd.Checked = True
+                    dtEnd.Value = schedule.DataKonca : dtEnd.Checked = True
                 End If
                 ' Replaces the table built above with the stored copy. This has to come before the
                 ' column check and before the binding below.
-                chkActive.Checked = schedule.늛닀 : documentsTable = JsonConvert.DeserializeObject(Of DataTable)(schedule.늛늊)
-                dgHistory.DataSource = New BindingSource(느.닏(schedule.늛늕, 1000), Nothing)
+                chkActive.Checked = schedule.Aktywny : documentsTable = JsonConvert.DeserializeObject(Of DataTable)(schedule.DokumentyJson)
+                dgHistory.DataSource = New BindingSource(Klasy.Historia.Lista(schedule.Nazwa, 1000), Nothing)
             End If
             ' An empty DataTable serializes as [] and deserializes with no columns, so the columns
             ' are added again here.
@@ -134,23 +134,23 @@ Namespace 닏
                 Exit Sub
             End If
 
-            Dim schedule As New 닒
-            schedule.늛닭 = 1 : schedule.늛늕 = txtName.Text : schedule.늛닳 = CStr(cbDocType.SelectedValue) : schedule.늛늲 = 늑.늳닥(CStr(cbStash.SelectedValue))
-            schedule.늛늊 = Newtonsoft.Json.JsonConvert.SerializeObject(documentsTable)
+            Dim schedule As New Klasy.CyklGT
+            schedule.Tryb = 1 : schedule.Nazwa = txtName.Text : schedule.TypDokumentu = CStr(cbDocType.SelectedValue) : schedule.MagazynId = 늑.늳닥(CStr(cbStash.SelectedValue))
+            schedule.DokumentyJson = Newtonsoft.Json.JsonConvert.SerializeObject(documentsTable)
             ' The round trip through ToShortDateString drops the time of day. For example, a
             ' picker value of 14:30 is stored as midnight of the same day.
-            schedule.늛닣 = CInt(numInterval.Value) : schedule.늛늮 = CInt(cbPeriod.SelectedValue) : schedule.늛늡 = txtRemarks.Text : schedule.늛늋 = chkAlignToLastDay.Checked : schedule.늛닍 = CDate(dtStart.Value.ToShortDateString)
+            schedule.Interwal = CInt(numInterval.Value) : schedule.JednostkaInterwalu = CInt(cbPeriod.SelectedValue) : schedule.UwagiSzablon = txtRemarks.Text : schedule.KoniecMiesiaca = chkAlignToLastDay.Checked : schedule.DataStartu = CDate(dtStart.Value.ToShortDateString)
             If dtEnd.Checked Then
-                schedule.늛뉾 = CDate(dtEnd.Value.ToShortDateString)
+                schedule.DataKonca = CDate(dtEnd.Value.ToShortDateString)
             Else
-                schedule.늛뉾 = #12:00:00 AM#
+                schedule.DataKonca = #12:00:00 AM#
             End If
-            schedule.늛늠 = chkPDF.Checked : schedule.늛늴 = txtPDFFolder.Text : schedule.늛늆 = chkAutoRetry.Checked : schedule.늛닀 = chkActive.Checked
+            schedule.ZapisujPdf = chkPDF.Checked : schedule.KatalogPdf = txtPDFFolder.Text : schedule.Wstrzymany = chkAutoRetry.Checked : schedule.Aktywny = chkActive.Checked
 
             If 늛닏 = True Then
-                schedule.늅(늛늅)
+                schedule.Aktualizuj(늛늅)
             Else
-                schedule.늛()
+                schedule.Dodaj()
             End If
             ' DialogResult is OK only after a save, so the caller can tell a save from a cancel.
             Me.DialogResult = DialogResult.OK
@@ -180,16 +180,16 @@ Namespace 닏
         End Sub
 
         Private Sub btnCopyBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyBrowse.Click
-            If 늑.늳뉵.닏(False) = False Then
-                MsgBox(StringTable.닡닊() & 늑.늳뉵.늛늝, vbCritical + vbOKOnly)
+            If 늑.늳뉵.Polacz(False) = False Then
+                MsgBox(StringTable.닡닊() & 늑.늳뉵.OpisBledu, vbCritical + vbOKOnly)
                 Exit Sub
             End If
 
             ' These calls are late-bound, so a wrong member name fails only at run time, when the
             ' button is clicked.
-            CallByName(늑.늳뉵.늛닟, StringTable.닡늒(), CallType.Let, 늑.늳닥(CStr(cbStash.SelectedValue)))
-            CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닱(), CallType.Get), StringTable.닔(), CallType.Let, False)
-            Dim documentFilter As Object = CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닡닱(), CallType.Get), StringTable.닡닔(), CallType.Get)
+            CallByName(늑.늳뉵.Podmiot, StringTable.닡늒(), CallType.Let, 늑.늳닥(CStr(cbStash.SelectedValue)))
+            CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닱(), CallType.Get), StringTable.닔(), CallType.Let, False)
+            Dim documentFilter As Object = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닡닱(), CallType.Get), StringTable.닡닔(), CallType.Get)
             ' The first two document types filter sales and the third filters purchases. Any other
             ' value leaves the filter option unchanged.
             Select Case cbDocType.SelectedValue
@@ -203,7 +203,7 @@ Namespace 닏
             CallByName(documentFilter, StringTable.닡늕(), CallType.Let, InsERT.FiltrOkresEnum.Dowolny) : CallByName(documentFilter, StringTable.닡닭(), CallType.Let, True) : CallByName(documentFilter, StringTable.닡늫(), CallType.Method)
             Cursor = Cursors.WaitCursor
             For Each document As InsERT.SuDokument In CallByName(documentFilter, StringTable.닡늊(), CallType.Get)
-                Dim contractor As InsERT.Kontrahent = CallByName(CallByName(늑.늳뉵.늛닟, StringTable.닡늾(), CallType.Get), StringTable.닡늲(), CallType.Get, CLng(document.KontrahentId))
+                Dim contractor As InsERT.Kontrahent = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닡늾(), CallType.Get), StringTable.닡늲(), CallType.Get, CLng(document.KontrahentId))
                 ' Documents already in the list are skipped, including rows loaded from a saved
                 ' task. The hidden first column holds document.Numer.
                 If documentsBinding.Find(StringTable.닡늞(), document.Numer) = -1 Then

@@ -80,7 +80,7 @@ Namespace 닏
             ConfigData("TaskPassword") = txtTaskPassword.Text
             ' The elevated process below receives only the task name, so the schedule is saved
             ' before it starts.
-            Config.Save(False)
+            늑.늳늷.Save(False)
 
             ' This is only a warning; the task is still created.
             If ConfigData("TaskScheduleEnabled") AndAlso (ConfigData("TaskScheduleRepeatOn") = "weekly.day1" And CheckIfDayIsCorrect(ConfigData("TaskScheduleDayInterval")) = False) Then
@@ -88,28 +88,7 @@ Namespace 닏
             End If
 
             If My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) Then
-                If chkTask.Checked Then
-                    ' The old task is removed first so the new settings replace it rather than
-                    ' conflict with it.
-                    If Tasks.TaskExists(TaskName.CalbeVik_Check) Then Tasks.DeleteTask(TaskName.CalbeVik_Check)
-
-                    If ConfigData("TaskRunWithPrivileges") Then 'Tworzenie taska
-                        ' The third argument is the weekday list for "weekly" and the day count
-                        ' otherwise.
-                        Tasks.CreateUpdateTask(TaskName.CalbeVik_Check,
-                                           ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
-                                       ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
-                                       ConfigData("TaskUsername"), ConfigData("TaskPassword"))
-                    Else
-                        Tasks.CreateUpdateTask(TaskName.CalbeVik_Check,
-                                           ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
-                                       ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
-                                       Nothing, Nothing)
-                    End If
-
-                Else
-                    Tasks.DeleteTask(TaskName.CalbeVik_Check)
-                End If
+                UpdateTask()
             Else
                 ' Without administrator rights, the program restarts itself elevated to update the
                 ' task. If that start fails, the error is skipped and the dialog still closes.
@@ -118,11 +97,39 @@ Namespace 닏
                 elevatedProcess.WorkingDirectory = Environment.CurrentDirectory
                 elevatedProcess.FileName = Application.ExecutablePath
                 elevatedProcess.Verb = "runas"
-                elevatedProcess.Arguments = "/updatetask " + TaskName.CalbeVik_Check + ""
+                elevatedProcess.Arguments = "/updatetask " + 늑.늳닅.InstanceName + ""
 
                 Process.Start(elevatedProcess)
             End If
             Me.Close()
+        End Sub
+
+        ''' <summary>
+        ''' Creates, replaces or deletes the profile's scheduled task from its saved settings.
+        ''' </summary>
+        Public Shared Sub UpdateTask()
+            If ConfigData("TaskScheduleEnabled") Then
+                ' The old task is removed first so the new settings replace it rather than
+                ' conflict with it.
+                If CalbeVik_Config.Helper.TaskExists(늑.늳닅.InstanceName) Then CalbeVik_Config.Helper.DeleteTask(늑.늳닅.InstanceName)
+
+                If ConfigData("TaskRunWithPrivileges") Then 'Tworzenie taska
+                    ' The third argument is the weekday list for "weekly" and the day count
+                    ' otherwise.
+                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName,
+                                       ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
+                                   ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
+                                   ConfigData("TaskUsername"), ConfigData("TaskPassword"))
+                Else
+                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName,
+                                       ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
+                                   ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
+                                   Nothing, Nothing)
+                End If
+
+            Else
+                CalbeVik_Config.Helper.DeleteTask(늑.늳닅.InstanceName)
+            End If
         End Sub
 
         Private Sub TaskScheduleForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

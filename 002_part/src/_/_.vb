@@ -17,7 +17,7 @@ Public Class 닇
             Return
         End If
 
-        Dim profiles As DataTable = 늑.늳닅.닏(True)
+        Dim profiles As DataTable = 늑.늳닅.GetInstances(True)
         ' Only the four designer columns are shown; they bind through DataPropertyName.
         Me.dgProfiles.AutoGenerateColumns = False
         Me.dgProfiles.DataSource = profiles
@@ -34,7 +34,7 @@ Public Class 닇
         If profileName = Global.Resources.StringTable.늅늩() Then
             MsgBox(Global.Resources.StringTable.늅늈(), vbExclamation)
             Return
-        ElseIf 늑.늳닅.닝닜 = profileName Then
+        ElseIf 늑.늳닅.InstanceName = profileName Then
             MsgBox(Global.Resources.StringTable.늅닰(), vbExclamation)
             Return
         End If
@@ -42,22 +42,22 @@ Public Class 닇
         Dim answer As DialogResult = MessageBox.Show(Global.Resources.StringTable.늅늞() & profileName & Global.Resources.StringTable.늅닎(), Global.Resources.StringTable.늅닗(), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
         If answer = DialogResult.Yes Then
-            늑.늳닅.닝(profileName)
+            늑.늳닅.DeleteInstance(profileName)
             ' Column 3 is colSchedule. It is read before LoadProfiles rebinds the grid and the
             ' selection can change. It is compared with 닟 first because CBool throws on text that
             ' is not a Boolean.
             If (Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString() <> Global.Resources.StringTable.닟()) Then
                 If (CBool(Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString())) Then
-                    늙.닏(profileName)
+                    CalbeVik_Config.Helper.DeleteTask(profileName)
                 End If
             End If
             LoadProfiles(Nothing, Nothing)
             ' Items before index 3 are never compared. Exit For is needed after RemoveAt because
             ' the upper bound is fixed when the loop starts.
-            For index As Integer = 3 To Global.닏.늛.닠늛.닡().닝().DropDownItems.Count - 1
-                Dim menuItem As ToolStripMenuItem = Global.닏.늛.닠늛.닡().닝().DropDownItems(index)
+            For index As Integer = 3 To My.Forms.MainForm.mnuProfile.DropDownItems.Count - 1
+                Dim menuItem As ToolStripMenuItem = My.Forms.MainForm.mnuProfile.DropDownItems(index)
                 If menuItem.Text = profileName Then
-                    Global.닏.늛.닠늛.닡().닝().DropDownItems.RemoveAt(index)
+                    My.Forms.MainForm.mnuProfile.DropDownItems.RemoveAt(index)
                     Exit For
                 End If
             Next
@@ -71,7 +71,7 @@ Public Class 닇
         If profileName = Global.Resources.StringTable.늅늩() Then
             MsgBox(Global.Resources.StringTable.늅늎(), vbExclamation)
             Return
-        ElseIf 늑.늳닅.닝닜 = profileName Then
+        ElseIf 늑.늳닅.InstanceName = profileName Then
             MsgBox(Global.Resources.StringTable.늅닰(), vbExclamation)
             Return
         End If
@@ -86,15 +86,15 @@ Public Class 닇
             Return
         End If
 
-        If 늑.늳닅.늼(newName) Then
+        If 늑.늳닅.InstanceExists(newName) Then
             MsgBox(Global.Resources.StringTable.늅뉴(), vbExclamation)
             Return
         End If
 
-        늑.늳닅.닏(profileName, newName)
+        늑.늳닅.RenameInstance(profileName, newName)
         If (Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString() <> Global.Resources.StringTable.닟()) Then
             If (CBool(Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString())) Then
-                늙.닏(profileName)
+                CalbeVik_Config.Helper.DeleteTask(profileName)
                 Dim startInfo As New ProcessStartInfo()
                 startInfo.UseShellExecute = True
                 startInfo.WorkingDirectory = Environment.CurrentDirectory
@@ -106,10 +106,10 @@ Public Class 닇
         End If
         LoadProfiles(Nothing, Nothing)
         ' The menu item is found by its old text, so this must run after the rename.
-        For index As Integer = 3 To Global.닏.늛.닠늛.닡().닝().DropDownItems.Count - 1
-            Dim menuItem As ToolStripMenuItem = Global.닏.늛.닠늛.닡().닝().DropDownItems(index)
+        For index As Integer = 3 To My.Forms.MainForm.mnuProfile.DropDownItems.Count - 1
+            Dim menuItem As ToolStripMenuItem = My.Forms.MainForm.mnuProfile.DropDownItems(index)
             If menuItem.Text = profileName Then
-                Global.닏.늛.닠늛.닡().닝().DropDownItems(index).Text = newName
+                My.Forms.MainForm.mnuProfile.DropDownItems(index).Text = newName
                 Exit For
             End If
         Next

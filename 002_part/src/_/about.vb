@@ -30,7 +30,7 @@ Public Class 님
         ' file still leaves the version and licence fields filled.
         On Error Resume Next
 
-        lblVersion.Text = "CalbeVik" & 늑.닏()
+        lblVersion.Text = "CalbeVik" & GetVersion()
 
         ' Only when 닙 equals 1 are the buttons swapped; otherwise the designer defaults stay, with
         ' activation enabled and deactivation disabled.

@@ -1,0 +1,8 @@
+Namespace CalbeVik
+''' <summary>
+''' Where the runner's program file lies: it is shipped beside this program.
+''' </summary>
+Public Module Uruchamiacz
+    Public ReadOnly Location As String = GetType(퇎.톾).Assembly.Location
+End Module
+End Namespace

@@ -1,0 +1,247 @@
+Imports Microsoft.Win32.TaskScheduler
+
+Namespace 닏
+''' <summary>
+''' The configuration program's globals: the profile's settings and settings file, its folders,
+''' the ERP session, the licence, the warehouses and the database check.
+''' </summary>
+Public Module 늑
+    Public 늳늎 As New Ustawienia
+    Public 늳늷 As New PlikUstawien
+    Public 늳닅 As New InstanceFolders
+    Public 늳뉵 As New Sql.Konekcja
+    Public 늳닜 As New 퇎.퇜
+    ''' <summary>Warehouses: id (as text) to id, id to name, and the one chosen in the main window.</summary>
+    Public 늳닥 As New Dictionary(Of String, Integer)
+    Public 늳닩 As New Dictionary(Of Integer, String)
+    Public 늳닆 As Integer
+    ''' <summary>Whether the ERP operator logged in to this program, with the operator's name and password.</summary>
+    Public 늳늁 As Boolean
+    Public 늳늹 As String = String.Empty
+    Public 늳닛 As String = String.Empty
+    Public Const contractsStash As String = "0"
+    Public Const archiveStash As String = "-1"
+
+    ''' <summary>
+    ''' The database check: True when the profile's database answers.
+    ''' </summary>
+    Public Function 늅() As Boolean
+        Return TestConnection(늳늎(XL.XLKey.DbServer), 늳늎(XL.XLKey.DbDatabase), 늳늎(XL.XLKey.DbUsername), 늳늎(XL.XLKey.DbPassword))
+    End Function
+
+    ''' <summary>
+    ''' The warehouses of the database, keeping the maps from their ids.
+    ''' </summary>
+    Public Function 닡(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
+        Dim lista = GetCellList(server, database, user, password)
+        늳닩 = New Dictionary(Of Integer, String)(CellIdToName)
+        늳닥 = CellIdToName.Keys.ToDictionary(Function(id) CStr(id), Function(id) id)
+        Return lista
+    End Function
+
+    ''' <summary>
+    ''' Windows' Task Scheduler 2.0 (Vista and later) is needed for the scheduled task.
+    ''' </summary>
+    Public Function AreTasksEnabled() As Boolean
+        Using ts As New TaskService
+            Return ts.HighestSupportedVersion >= New Version(1, 2)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' A daily schedule is meant for every 1, 2 or 3 days.
+    ''' </summary>
+    Public Function CheckIfDayIsCorrect(ByVal days As Object) As Boolean
+        Return CInt(days) >= 1 AndAlso CInt(days) <= 3
+    End Function
+End Module
+
+''' <summary>
+''' The settings of the selected profile; a key that was never set reads as an empty string.
+''' </summary>
+Public Class Ustawienia
+    Public ReadOnly Wartosci As New Dictionary(Of String, String)
+
+    Default Public Property Item(ByVal klucz As String) As String
+        Get
+            Dim wartosc As String = Nothing
+            Return If(Wartosci.TryGetValue(klucz, wartosc), wartosc, String.Empty)
+        End Get
+        Set(ByVal value As String)
+            Wartosci(klucz) = value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' The profile's settings file: one element for each setting, its key in an attribute.
+''' </summary>
+Public Class PlikUstawien
+    Public Sub Load()
+        If Not IO.File.Exists(늑.늳닅.ConfigFilePath) Then Return
+        늑.늳늎.Wartosci.Clear()
+        For Each element As XElement In XDocument.Load(늑.늳닅.ConfigFilePath).Root.Elements("ustawienie")
+            늑.늳늎(element.@klucz) = element.Value
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes the settings; pokazBlad tells whether a failure is shown to the user.
+    ''' </summary>
+    Public Sub Save(ByVal pokazBlad As Boolean)
+        Try
+            Zapisz(늑.늳닅.ConfigFilePath, 늑.늳늎.Wartosci)
+        Catch ex As Exception
+            WriteLog(ex.Message)
+            If pokazBlad Then MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A new profile's settings file, with no settings yet.
+    ''' </summary>
+    Public Sub CreateDefault(ByVal sciezka As String)
+        Zapisz(sciezka, New Dictionary(Of String, String))
+    End Sub
+
+    Private Shared Sub Zapisz(ByVal sciezka As String, ByVal wartosci As Dictionary(Of String, String))
+        Call New XDocument(New XElement("ustawienia", From p In wartosci Select <ustawienie klucz=<%= p.Key %>><%= p.Value %></ustawienie>)).Save(sciezka)
+    End Sub
+End Class
+
+''' <summary>
+''' The connection string of the profile's database, or of the server and database given.
+''' </summary>
+Public Class 늇
+    Public Shared Function 닏() As String
+        Return 닏(늑.늳늎(XL.XLKey.DbServer), 늑.늳늎(XL.XLKey.DbUsername), 늑.늳늎(XL.XLKey.DbPassword), 늑.늳늎(XL.XLKey.DbDatabase))
+    End Function
+
+    Public Shared Function 닏(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
+        Return New SqlClient.SqlConnectionStringBuilder With {.DataSource = server, .UserID = user, .Password = password, .InitialCatalog = database}.ConnectionString
+    End Function
+End Class
+
+''' <summary>
+''' The connection screen's names for the settings of the profile.
+''' </summary>
+Public Module XL
+    Public Class XLKey
+        Public Const DbServer As String = "Server"
+        Public Const DbDatabase As String = "Database"
+        Public Const DbUsername As String = "User"
+        Public Const DbPassword As String = "Password"
+        Public Const sferaUsername As String = "Operator"
+        Public Const sferaPassword As String = "OperatorPassword"
+    End Class
+
+    Public Property enova(ByVal key As String) As String
+        Get
+            Return 늑.늳늎(key)
+        End Get
+        Set(ByVal value As String)
+            늑.늳늎(key) = value
+        End Set
+    End Property
+End Module
+
+''' <summary>
+''' The schedule editor's and the task screen's names for the settings of the profile.
+''' </summary>
+Public Module ConfigurationManager
+    Public ReadOnly Property Settings As Ustawienia
+        Get
+            Return 늑.늳늎
+        End Get
+    End Property
+
+    Public ReadOnly Property ConfigData As Ustawienia
+        Get
+            Return 늑.늳늎
+        End Get
+    End Property
+End Module
+
+''' <summary>
+''' Things MainModule keeps that nothing asks of: general tools and build matching.
+''' </summary>
+Public Class 늍
+End Class
+
+Public Class 닂
+End Class
+
+''' <summary>
+''' The program's folder and the log's folder (the profile's).
+''' </summary>
+Public Class 늓
+    Public ReadOnly Property 닝닜 As String
+        Get
+            Return AppDirectory
+        End Get
+    End Property
+
+    Public ReadOnly Property 닝닛 As String
+        Get
+            Return 늑.늳닅.InstancePath
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' The user who sends feedback.
+''' </summary>
+Public Class 늏
+    Public ReadOnly Property 늖 As String
+        Get
+            Return Environment.UserName
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' The feedback dialog: the message and its details.
+''' </summary>
+Public Class 늦
+    Inherits Form
+    Private ReadOnly wiadomosc As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
+    Private ReadOnly szczegoly As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
+
+    Public Sub New()
+        Text = "CalbeVik"
+        Size = New Size(480, 320)
+        StartPosition = FormStartPosition.CenterParent
+        Controls.Add(szczegoly)
+        Controls.Add(wiadomosc)
+    End Sub
+
+    Public Function 닡() As TextBox
+        Return wiadomosc
+    End Function
+
+    Public Function 닝() As TextBox
+        Return szczegoly
+    End Function
+End Class
+
+''' <summary>
+''' Texts of the based-on schedule editor (PaymentEditForm).
+''' </summary>
+Public Class Messages
+    Public Const PeriodList_Months As String = "FS"
+    Public Const PeriodList_Months_Description As String = "Faktura sprzedaży"
+    Public Const PeriodList_Weeks As String = "PA"
+    Public Const PeriodList_Weeks_Description As String = "Paragon"
+    Public Const Both As String = "wszystkie"
+    Public Const None As String = "dni"
+    Public Const FirstMessage As String = "tygodnie"
+    Public Const AllMessages As String = "miesiące"
+    Public Const FinalMessage As String = "lata"
+    Public Const ContractFormContractTemplate As String = "Edycja harmonogramu"
+    Public Const Message_ContractNameMustNotBeEmpty As String = "Podaj nazwę harmonogramu!"
+    Public Const Please_select_a_tile As String = "Wybierz magazyn!"
+    Public Const Please_select_a_valid_tile As String = "Wybrany magazyn nie istnieje!"
+    Public Const [Error] As String = "błąd"
+    Public Const UnderConstruction As String = "w trakcie"
+End Class
+End Namespace

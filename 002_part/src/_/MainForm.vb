@@ -1,0 +1,152 @@
+Imports CalbeVik_Config
+
+Namespace 닏
+''' <summary>
+''' The main window: the profile's schedules and the commands that open every screen.
+''' </summary>
+Public Class MainForm
+    Inherits Form
+    Public WithEvents BackgroundWorker1 As New System.ComponentModel.BackgroundWorker With {.WorkerSupportsCancellation = True}
+    Public WithEvents BackgroundWorker2 As New System.ComponentModel.BackgroundWorker With {.WorkerSupportsCancellation = True}
+    Public ReadOnly mnuProfile As New ToolStripMenuItem("Profil")
+    Public ReadOnly gridSchedules As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
+    Private ReadOnly menu As New MenuStrip
+    Private progress As DownloadProgress
+    Private running As Klasy.CyklGT
+
+    Public Sub New()
+        Text = "CalbeVik"
+        Size = New Size(900, 520)
+        StartPosition = FormStartPosition.CenterScreen
+        mnuProfile.DropDownItems.Add("Profile...", Nothing, Sub() Pokaz(New 닇))
+        mnuProfile.DropDownItems.Add("Nowy profil...", Nothing, AddressOf NowyProfil)
+        mnuProfile.DropDownItems.Add(New ToolStripSeparator)
+        Dim ustawienia As New ToolStripMenuItem("Ustawienia")
+        ustawienia.DropDownItems.Add("Połączenie...", Nothing, Sub() Pokaz(New ConnectionSettingsForm))
+        ustawienia.DropDownItems.Add("Poczta...", Nothing, Sub() Pokaz(New MailSettingsForm))
+        ustawienia.DropDownItems.Add("Ogólne...", Nothing, Sub() Pokaz(New 닯))
+        ustawienia.DropDownItems.Add("Zadanie Windows...", Nothing, Sub() Pokaz(New TaskScheduleForm))
+        Dim harmonogramy As New ToolStripMenuItem("Harmonogramy")
+        harmonogramy.DropDownItems.Add("Nowy (kopie dokumentów)...", Nothing, Sub() Pokaz(New ScheduleEditorForm))
+        harmonogramy.DropDownItems.Add("Nowy (na podstawie dokumentów)...", Nothing, Sub() Pokaz(New PaymentEditForm))
+        harmonogramy.DropDownItems.Add("Edytuj...", Nothing, AddressOf Edytuj)
+        harmonogramy.DropDownItems.Add("Usuń", Nothing, AddressOf Usun)
+        harmonogramy.DropDownItems.Add("Uruchom teraz", Nothing, AddressOf Uruchom)
+        Dim pomoc As New ToolStripMenuItem("Pomoc")
+        pomoc.DropDownItems.Add("O programie...", Nothing, Sub() Pokaz(New 님))
+        pomoc.DropDownItems.Add("Historia zmian...", Nothing, Sub() Pokaz(New ReleaseNotesForm))
+        menu.Items.AddRange(New ToolStripItem() {mnuProfile, ustawienia, harmonogramy, pomoc})
+        Controls.Add(gridSchedules)
+        Controls.Add(menu)
+        MainMenuStrip = menu
+    End Sub
+
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim splash As New Splash
+        splash.Show()
+        splash.Refresh()
+        Wczytaj(Nothing)
+        For Each profil As String In 늑.늳닅.GetInstances()
+            DodajProfil(profil)
+        Next
+        splash.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Selects a profile (Nothing: the default one) and loads its settings and the licence.
+    ''' </summary>
+    Public Shared Sub Wczytaj(ByVal profil As String)
+        Klasy.Historia.Polaczenie = AddressOf 늇.닏
+        늑.늳닅.Initialize()
+        늑.늳닅.SelectInstance(If(profil, Resources.StringTable.DefaultInstanceName()))
+        늑.늳늷.Load()
+        늑.늳닜.퇔()
+    End Sub
+
+    Private Sub DodajProfil(ByVal profil As String)
+        mnuProfile.DropDownItems.Add(profil, Nothing, Sub()
+                                                         Wczytaj(profil)
+                                                         enableControls(False, False)
+                                                     End Sub)
+    End Sub
+
+    Private Sub NowyProfil(sender As Object, e As EventArgs)
+        Dim profil As String = InputBox("Nazwa nowego profilu:", "CalbeVik")
+        If profil.Length = 0 OrElse 늑.늳닅.InstanceExists(profil) Then Return
+        늑.늳닅.CreateInstance(profil)
+        DodajProfil(profil)
+    End Sub
+
+    ''' <summary>
+    ''' Refreshes the window from the saved settings; working disables it while a schedule runs.
+    ''' </summary>
+    Public Sub enableControls(ByVal working As Boolean, ByVal unused As Boolean)
+        menu.Enabled = Not working
+        Text = "CalbeVik - " & 늑.늳닅.InstanceName
+        gridSchedules.DataSource = Klasy.CyklGT.PobierzListe()
+    End Sub
+
+    Private Sub Pokaz(ByVal okno As Form)
+        okno.ShowDialog(Me)
+        enableControls(False, False)
+    End Sub
+
+    Private Function Wybrany() As DataGridViewRow
+        If gridSchedules.CurrentRow Is Nothing Then MsgBox("Wybierz harmonogram.", MsgBoxStyle.Exclamation)
+        Return gridSchedules.CurrentRow
+    End Function
+
+    Private Sub Edytuj(sender As Object, e As EventArgs)
+        Dim wiersz As DataGridViewRow = Wybrany()
+        If wiersz Is Nothing Then Return
+        If CInt(wiersz.Cells(7).Value) = Klasy.CyklGT.TrybKopia Then
+            Pokaz(New ScheduleEditorForm With {.늛닏 = True, .늛늅 = CInt(wiersz.Cells(0).Value)})
+        Else
+            Pokaz(New PaymentEditForm With {.isTemplate = True, .contractID = CInt(wiersz.Cells(0).Value)})
+        End If
+    End Sub
+
+    Private Sub Usun(sender As Object, e As EventArgs)
+        Dim wiersz As DataGridViewRow = Wybrany()
+        If wiersz Is Nothing OrElse MsgBox("Usunąć wybrany harmonogram?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Return
+        Klasy.CyklGT.Usun(CInt(wiersz.Cells(0).Value))
+        enableControls(False, False)
+    End Sub
+
+    Private Sub Uruchom(sender As Object, e As EventArgs)
+        Dim wiersz As DataGridViewRow = Wybrany()
+        If wiersz Is Nothing Then Return
+        running = New Klasy.CyklGT
+        running.Wczytaj(CInt(wiersz.Cells(0).Value))
+        progress = New DownloadProgress With {.DownloadType = Resources.StringTable.닇닐()}
+        progress.Show(Me)
+        enableControls(True, False)
+        BackgroundWorker1.RunWorkerAsync()
+    End Sub
+
+    Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+        running.Wykonaj(progress.ProgressBar1, progress.lblDescription)
+    End Sub
+
+    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then WriteLog(e.Error.ToString)
+        progress.Close()
+        enableControls(False, False)
+    End Sub
+End Class
+End Namespace
+
+Namespace My
+Partial Friend Class MyApplication
+    ''' <summary>
+    ''' The program started again with a profile's name (after /updatetask, or a profile's new
+    ''' name) updates or deletes that profile's scheduled task from its saved settings, then ends.
+    ''' </summary>
+    Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+        If e.CommandLine.Count = 0 Then Return
+        Global.닏.MainForm.Wczytaj(e.CommandLine.Last())
+        Global.닏.TaskScheduleForm.UpdateTask()
+        e.Cancel = True
+    End Sub
+End Class
+End Namespace
