@@ -45,10 +45,9 @@ Public Class MainForm
         Dim splash As New Splash
         splash.Show()
         splash.Refresh()
+        늑.늳닅.Initialize()
         Wczytaj(Nothing)
-        For Each profil As String In 늑.늳닅.GetInstances()
-            DodajProfil(profil)
-        Next
+        enableControls(False, True)
         splash.Close()
     End Sub
 
@@ -57,7 +56,6 @@ Public Class MainForm
     ''' </summary>
     Public Shared Sub Wczytaj(ByVal profil As String)
         Klasy.Historia.Polaczenie = AddressOf 늇.닏
-        늑.늳닅.Initialize()
         늑.늳닅.SelectInstance(If(profil, Resources.StringTable.DefaultInstanceName()))
         늑.늳늷.Load()
         늑.늳닜.퇔()
@@ -78,10 +76,19 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Refreshes the window from the saved settings; working disables it while a schedule runs.
+    ''' Refreshes the window from the saved settings; working disables it while a schedule runs,
+    ''' and reloadProfiles lists the profiles again.
     ''' </summary>
-    Public Sub enableControls(ByVal working As Boolean, ByVal unused As Boolean)
+    Public Sub enableControls(ByVal working As Boolean, ByVal reloadProfiles As Boolean)
         menu.Enabled = Not working
+        If reloadProfiles Then
+            While mnuProfile.DropDownItems.Count > 3
+                mnuProfile.DropDownItems.RemoveAt(3)
+            End While
+            For Each profil As String In 늑.늳닅.GetInstances()
+                DodajProfil(profil)
+            Next
+        End If
         Text = "CalbeVik - " & 늑.늳닅.InstanceName
         gridSchedules.DataSource = Klasy.CyklGT.PobierzListe()
     End Sub

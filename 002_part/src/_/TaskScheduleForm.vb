@@ -108,6 +108,7 @@ Namespace 닏
         ''' Creates, replaces or deletes the profile's scheduled task from its saved settings.
         ''' </summary>
         Public Shared Sub UpdateTask()
+            On Error Resume Next
             If ConfigData("TaskScheduleEnabled") Then
                 ' The old task is removed first so the new settings replace it rather than
                 ' conflict with it.
