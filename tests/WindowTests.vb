@@ -33,3 +33,30 @@ Public Class WindowTests
         okno.Close()
     End Sub
 End Class
+
+Public Class PaymentEditFormTests
+    <Fact>
+    Public Sub SaveWithNoWarehouseShowsItsWarning()
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+        Dim okno As New PaymentEditForm
+        okno.Show()
+        Dim nazwa = okno.GetType().GetField("_txtName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        CType(nazwa.GetValue(okno), TextBox).Text = "Cykl"
+        Dim ostrzezenia As New List(Of String)
+        Dim zamykacz As EventHandler = Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               ' Mono's message box keeps its text in a field of its own.
+                                               If f IsNot okno Then ostrzezenia.AddRange(f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.FieldType Is GetType(String)).Select(Function(p) CStr(p.GetValue(f)))) : f.Close()
+                                           Next
+                                       End Sub
+        AddHandler Application.Idle, zamykacz
+        Try
+            Dim zapisz = okno.GetType().GetField("_btnSave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            CType(zapisz.GetValue(okno), Button).PerformClick()
+        Finally
+            RemoveHandler Application.Idle, zamykacz
+        End Try
+        Assert.Contains(Messages.Please_select_a_tile, ostrzezenia)
+        okno.Close()
+    End Sub
+End Class

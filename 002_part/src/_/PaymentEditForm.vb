@@ -132,7 +132,7 @@ Public Class PaymentEditForm
             Exit Sub
         End If
         ' Tasks may not be placed on the contracts or archive boards.
-        If Me.cbStash.SelectedValue.ToString = contractsStash Or Me.cbStash.SelectedValue.ToString = archiveStash Or Me.cbStash.SelectedValue = Nothing Then
+        If Me.cbStash.SelectedValue Is Nothing OrElse (Me.cbStash.SelectedValue.ToString = contractsStash Or Me.cbStash.SelectedValue.ToString = archiveStash) Then
             MsgBox(Messages.Please_select_a_tile, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
