@@ -1,6 +1,9 @@
 Imports Xunit
 Imports 닏
 
+' The window tests share the WinForms message loop and Application.OpenForms, so no two tests run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The main window and the screens that its commands open, in a real window (under Xvfb).
 ''' </summary>

@@ -45,6 +45,7 @@ Public Class MainForm
         Dim splash As New Splash
         splash.Show()
         splash.Refresh()
+        Klasy.Historia.Polaczenie = AddressOf 늇.닏
         늑.늳닅.Initialize()
         Wczytaj(Nothing)
         enableControls(False, True)
@@ -55,7 +56,6 @@ Public Class MainForm
     ''' Selects a profile (Nothing: the default one) and loads its settings and the licence.
     ''' </summary>
     Public Shared Sub Wczytaj(ByVal profil As String)
-        Klasy.Historia.Polaczenie = AddressOf 늇.닏
         늑.늳닅.SelectInstance(If(profil, Resources.StringTable.DefaultInstanceName()))
         늑.늳늷.Load()
         늑.늳닜.퇔()
