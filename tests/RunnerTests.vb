@@ -53,7 +53,13 @@ Public Class RunnerTests
                 "<dodatek><kod>o</kod><haslo>t</haslo><operator_haslo>c</operator_haslo><jezyk>2</jezyk></dodatek></konfiguracja>")
             Dim baza = CalbeVik.Globalne.Baza
             Assert.False(baza.setCode("BRAK_FIRMY"))
+            ' A company with a login file takes the Navireo path; the next one, without it, doesn't.
+            Directory.CreateDirectory(root & "\Serwer\Z_LOGINEM")
+            File.WriteAllText(root & "\Serwer\Z_LOGINEM\login.txt", "parametry ")
+            Assert.True(baza.setCode("Z_LOGINEM"))
+            Assert.Equal("parametry", baza.BazaGT)
             Assert.True(baza.setCode("TEST_FIRMA"))
+            Assert.Null(baza.BazaGT)
             Dim lokalny As String = baza.SciezkaLokalna & "\TEST_FIRMA"
             Directory.CreateDirectory(lokalny)
             File.WriteAllText(lokalny & "\stary.txt", "x")

@@ -14,6 +14,8 @@ Public Class PolaczenieGT
     Public Function aCalbeVik_połacz_z_GT(Optional ponownie As Boolean = False)
         ' An existing session is reused unless ponownie forces a new one.
         If polaczono = True And ponownie = False Then Return True
+        ' A forced reconnect closes the open session first.
+        If polaczono Then zabij_polaczenie_z_GT()
         Try
             ' This is created in both branches because the GT branch needs it for Szyfruj.
             aCalbeVik_dodatki_w_GT = CreateObject(CalbeVik_InsERT_CDN_Dodatki_Moduly_class_name)

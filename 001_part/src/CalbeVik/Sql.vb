@@ -49,8 +49,9 @@ Public Class Sql
             PlikBazy = SciezkaBazy & CalbeVik_plik_bazy_danych_postfix
             KodBazy = soa
             ' This reads from the global Baza instance, not this one, so the new path is used only
-            ' when this object is that instance. If the file is absent, BazaGT keeps its earlier
-            ' value, and Nothing selects the GT branch when connecting.
+            ' when this object is that instance. If the file is absent, BazaGT stays Nothing, which
+            ' selects the GT branch when connecting.
+            BazaGT = Nothing
             If System.IO.File.Exists(CalbeVik.Globalne.Baza.SciezkaBazy & CalbeVik_login_w_remote_path) Then
                 BazaGT = System.IO.File.ReadAllText(CalbeVik.Globalne.Baza.SciezkaBazy & CalbeVik_login_w_remote_path).Trim
             End If

@@ -111,6 +111,8 @@ Partial Public Class 톙
 
 
                 If Program.IsTrial And counter >= 1 Then '만약 부분 실행이면 여기
+                    document.Zamknij()
+                    sourceDocument.Zamknij()
                     Return True
                 End If
                 '###################################################
@@ -303,6 +305,7 @@ Partial Public Class 톙
                 End Try
 
                 If Program.IsTrial And counter >= 1 Then '만약 부분 실행이면 여기
+                    document.Zamknij()
                     Return True
                 End If
                 '###################################################
@@ -365,7 +368,7 @@ Partial Public Class 톙
             query = a.f.퇔톖() & extraClause & a.f.퇔퇔() & firstFilter & secondFilter & a.f.퇔퇙()
 
             Try
-                Dim connection As SqlConnection = New SqlConnection(connectionString)
+                Using connection As SqlConnection = New SqlConnection(connectionString)
                 connection.CreateCommand().CommandText = query
                 connection.Open()
 
@@ -374,6 +377,7 @@ Partial Public Class 톙
                 End Using
 
                 connection.Close()
+                End Using
             Catch ex As SqlException
                 Program.WriteLog(a.f.퇔퇮() & ex.ToString)
             Catch ex As Exception
@@ -411,7 +415,7 @@ Partial Public Class 톙
                     position.Ilosc,
                     position.Jm,
                     If(Program.SettingValues(a.f.톖톐()) = 1, position.CenaBruttoPrzedRabatem, position.CenaNettoPrzedRabatem),
-                    position.VatProcent,
+                    position.VatId,
                     position.RabatProcent,
                     position.TowarId
                     )
@@ -454,6 +458,7 @@ Partial Public Class 톙
             Try
                 connection.Open()
                 reader = command.ExecuteReader
+                If Not reader.HasRows Then Return False
 
                 While reader.Read
                     If reader.HasRows Then
@@ -577,6 +582,8 @@ Partial Public Class 톙
             Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
             Program.WriteLog(a.f.퇔텶() & ex.ToString)
+        Finally
+            If connection IsNot Nothing Then connection.Dispose()
         End Try
 
         Return table.AsEnumerable.ElementAtOrDefault(0)
@@ -617,7 +624,7 @@ Partial Public Class 톙
 
         query = a.f.퇔톟() & 텻 & a.f.퇔퇦()
         Try
-            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
             connection.Open()
 
@@ -626,6 +633,7 @@ Partial Public Class 톙
             End Using
 
             connection.Close()
+            End Using
         Catch ex As SqlException
             Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
@@ -645,7 +653,7 @@ Partial Public Class 톙
 
         query = a.f.퇔퇖() & 텻 & a.f.퇔톅()
         Try
-            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
             connection.Open()
 
@@ -654,6 +662,7 @@ Partial Public Class 톙
             End Using
 
             connection.Close()
+            End Using
         Catch ex As SqlException
             Program.WriteLog(a.f.퇔퇮() & ex.ToString)
         Catch ex As Exception
@@ -684,7 +693,7 @@ Partial Public Class 톙
         End If
 
         Try
-            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
             connection.Open()
 
@@ -693,6 +702,7 @@ Partial Public Class 톙
             End Using
 
             connection.Close()
+            End Using
 
             Dim view As DataView = New DataView(table)
             Dim result As DataTable = New DataTable
@@ -720,7 +730,7 @@ Partial Public Class 톙
 
         query = a.f.퇔톸()
         Try
-            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
             connection.Open()
 
@@ -729,6 +739,7 @@ Partial Public Class 톙
             End Using
 
             connection.Close()
+            End Using
 
             Dim view As DataView = New DataView(table)
             Dim result As DataTable = New DataTable
@@ -790,7 +801,7 @@ Partial Public Class 톙
             Dim connectionString As String = 톈.퇎()
             Dim query As String = a.f.퇔퇨() & joinClause & a.f.퇔텳() & id & a.f.퇔퇟() & rangeClause & categoryClause & textClause & flagAClause & flagBClause & a.f.퇔퇡()
 
-            Dim connection As SqlConnection = New SqlConnection(connectionString)
+            Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.Open()
 
             Using adapter As SqlDataAdapter = New SqlDataAdapter(query, connection)
@@ -798,6 +809,7 @@ Partial Public Class 톙
             End Using
 
             connection.Close()
+            End Using
         Catch ex As Exception
             Program.WriteLog(a.f.퇔퇅())
             Program.WriteLog(ex.Message)

@@ -42,11 +42,11 @@ Module Program
 
     Sub Main(ByVal args As String())
         Try
+            AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf OnUnhandledException
+            AddHandler Console.CancelKeyPress, AddressOf OnCancelKeyPress
             ' Because Ctrl+C is read as input, the CancelKeyPress handler is raised only by
             ' Ctrl+Break.
             Console.TreatControlCAsInput = True
-            AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf OnUnhandledException
-            AddHandler Console.CancelKeyPress, AddressOf OnCancelKeyPress
 
         Catch ex As Exception
 
@@ -185,13 +185,16 @@ Public Class MailReport
         If Program.SettingValues(a.f.텽).Length = 0 Then
             Program.WriteLog(a.f.퇪)
         Else
+            ' The report goes to the report address. It is sent from the login account when that is
+            ' an address, else from the report address.
+            Dim senderAddress As String
             If validator.IsValidEmail(Program.SettingValues(a.f.퇥)) Then
-                Dim userAddress = Program.SettingValues(a.f.퇥)
+                senderAddress = Program.SettingValues(a.f.퇥)
             Else
-                Dim reportAddress = Program.SettingValues(a.f.텽)
+                senderAddress = Program.SettingValues(a.f.텽)
             End If
             Dim body As String = String.Empty
-            body = My.Computer.FileSystem.OpenTextFileReader(New Uri(톭.톢).LocalPath & a.f.톿).ReadToEnd()
+            body = My.Computer.FileSystem.ReadAllText(New Uri(톭.톢).LocalPath & a.f.톿)
             ' The placeholder in the HTML template is replaced by all report lines joined
             ' together.
             body = body.Replace(a.f.텴, String.Join(a.f.퇎, ReportLines))
@@ -208,10 +211,12 @@ Public Class MailReport
                 netClient.Port = Program.SettingValues(a.f.텸)
                 netClient.EnableSsl = Program.SettingValues(a.f.텻)
                 netClient.Host = Program.SettingValues(a.f.톶)
+                message.From = New Net.Mail.MailAddress(senderAddress)
+                message.To.Add(Program.SettingValues(a.f.텽))
                 message.Subject = a.f.톁
                 message.Body = body
                 message.IsBodyHtml = True
-                Dim client As New MailKit.Net.Smtp.SmtpClient
+                Using client As New MailKit.Net.Smtp.SmtpClient
                 ' Only certificates with no policy errors are accepted, so a self-signed or
                 ' mismatched server certificate ends in the SslHandshakeException branch below.
                 client.ServerCertificateValidationCallback = Function(sender, certificate, chain, policyErrors) policyErrors = SslPolicyErrors.None
@@ -222,6 +227,7 @@ Public Class MailReport
                 client.Authenticate(Program.SettingValues(a.f.퇥), Program.SettingValues(a.f.퇕))
                 client.Send(message)
                 client.Disconnect(True)
+                End Using
 
                 Program.WriteLog(a.f.톐)
                 Return True
