@@ -63,3 +63,67 @@ Public Class PaymentEditFormTests
         okno.Close()
     End Sub
 End Class
+
+Public Class TaskScheduleFormTests
+    <Fact>
+    Public Sub SaveThatCannotCreateTheTaskSaysSoAndStaysOpen()
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+        Dim okno As New TaskScheduleForm
+        okno.Show()
+        okno.chkTask.Checked = True
+        ' An administrator updates the task in this process.
+        Threading.Thread.CurrentPrincipal = New Security.Principal.WindowsPrincipal(Security.Principal.WindowsIdentity.GetCurrent())
+        Dim komunikaty As Integer = 0
+        Dim zamykacz As EventHandler = Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               If f IsNot okno Then komunikaty += 1 : f.Close()
+                                           Next
+                                       End Sub
+        AddHandler Application.Idle, zamykacz
+        Try
+            ' The task can't be made here: its time separator is a hidden string.
+            okno.btnSaveSchedule.PerformClick()
+        Finally
+            RemoveHandler Application.Idle, zamykacz
+        End Try
+        Assert.Equal(1, komunikaty)
+        Assert.False(okno.IsDisposed)
+        okno.Close()
+    End Sub
+End Class
+
+Public Class ReleaseNotesFormTests
+    <Fact>
+    Public Sub FailedUpdateDownloadIsShownAndNothingIsOpened()
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+        늑.늳닜.뉷 = True
+        늑.늳닜.닌 = New Uri(IO.Path.Combine(IO.Path.GetTempPath(), "brak", "aktualizacja.zip")).AbsoluteUri
+        Dim okno As New ReleaseNotesForm
+        okno.Show()
+        Dim ostrzezenia As New List(Of String)
+        Dim zamykacz As EventHandler = Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               If f IsNot okno Then ostrzezenia.AddRange(f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.FieldType Is GetType(String)).Select(Function(p) CStr(p.GetValue(f)))) : f.Close()
+                                           Next
+                                       End Sub
+        ' The message comes when the download ends, inside this wait, so a timer closes it.
+        Dim zegar As New Timer With {.Interval = 100}
+        AddHandler zegar.Tick, zamykacz
+        zegar.Start()
+        Try
+            okno.btnOpenUpdateLink.PerformClick()
+            Dim koniec As Date = Date.Now.AddSeconds(20)
+            While ostrzezenia.Count = 0 AndAlso Date.Now < koniec
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+        Finally
+            zegar.Dispose()
+            늑.늳닜.뉷 = False
+            늑.늳닜.닌 = String.Empty
+        End Try
+        Assert.Contains(ostrzezenia, Function(t) t IsNot Nothing AndAlso t.StartsWith("Chyba při stahování aktualizace: "))
+        Assert.False(okno.IsDisposed)
+        okno.Close()
+    End Sub
+End Class

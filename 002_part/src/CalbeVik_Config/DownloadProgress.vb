@@ -29,7 +29,7 @@ Public Class DownloadProgress
     End Sub
 
     Private Sub DownloadProgress_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, Color.Gray, ButtonBorderStyle.Solid)
+        ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, Color.Gray, ButtonBorderStyle.Solid)
     End Sub
 
 End Class

@@ -150,10 +150,11 @@ Public Class Helper
     Public Shared Function DeleteTask(ByVal ID)
         Try
             ' Get the service on the local machine
-            Dim ts As New TaskService
+            Using ts As New TaskService
             ' The name must match the one CreateTask registers. True makes a missing task throw,
             ' so deleting an absent task returns False.
             ts.RootFolder.DeleteTask(StringTable.닇늣() & ID, True)
+            End Using
         Catch ex As Exception
             Return False
         End Try
@@ -163,12 +164,13 @@ Public Class Helper
     Public Shared Function TaskExists(ByVal ID As String)
         'Returns true if task exists, otherwise false.
         Try
-            Dim ts As New TaskService
+            Using ts As New TaskService
             ' A task without triggers counts as absent, and any failure to read the task,
             ' including it not existing, returns False.
             If ts.GetTask(StringTable.닇늣() + ID).Definition.Triggers.Count > 0 Then
                 Return True
             End If
+            End Using
         Catch ex As Exception
             Return False
         End Try

@@ -232,9 +232,11 @@ Partial Public Class CyklGT
             End Try
 
 
-            ' In test mode this returns after the first row. It returns before the documents are
-            ' closed and before the final progress text is set.
+            ' In test mode this returns after the first row, once the documents are closed, and
+            ' before the final progress text is set.
             If Not 늑.늳닜.t() And i >= 1 Then
+                su_Wynikowy.Zamknij()
+                su_Zrodlowy.Zamknij()
                 Return True
             End If
             i += 1
@@ -458,8 +460,9 @@ Partial Public Class CyklGT
             End Try
 
             ' This applies the same one-document rule in test mode. Exit For still reaches the
-            ' final progress text, but this document is not closed.
+            ' final progress text; this document is closed first.
             If Not 늑.늳닜.t() And i >= 1 Then
+                cdn_sueWynikowy.Zamknij()
                 Exit For
             End If
             i += 1
@@ -558,7 +561,7 @@ Partial Public Class CyklGT
 
 
             Try
-                Dim con As New SqlConnection(conString)
+                Using con As New SqlConnection(conString)
                 With con
                     .CreateCommand.CommandText = SelectCommand
                     .Open()
@@ -569,6 +572,7 @@ Partial Public Class CyklGT
 
                     .Close()
                 End With
+                End Using
 
             Catch myerror As SqlException
                 WriteLog(StringTable.MsgBladSql() & myerror.ToString)
@@ -608,7 +612,7 @@ Partial Public Class CyklGT
             For Each spo_Pozycja As InsERT.SuPozycja In sueZrodlowy.Pozycje
                 ' The price column holds the gross or net price before discount, following the
                 ' same setting template mode uses when writing prices.
-                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatProcent, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
+                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatId, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
             Next
 
         Else
@@ -684,6 +688,8 @@ Partial Public Class CyklGT
             WriteLog(StringTable.MsgBladSql() & myerror.ToString)
         Catch myerror As Exception
             WriteLog(StringTable.MsgBladOgolny() & myerror.ToString)
+        Finally
+            If ConSqlDoCDN IsNot Nothing Then ConSqlDoCDN.Dispose()
         End Try
         Return dt.AsEnumerable().ElementAtOrDefault(0)
     End Function
@@ -756,8 +762,8 @@ Partial Public Class CyklGT
     End Function
 
     ''' <summary>
-    ''' Fills the fields from the row with this id. When no row matches, the loop body never runs,
-    ''' the fields keep their values and True is returned.
+    ''' Fills the fields from the row with this id. When no row matches, the fields keep their
+    ''' values and False is returned.
     ''' </summary>
     Public Function Wczytaj(ByVal as_editingId As Integer) As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlWczytaj()
@@ -775,6 +781,7 @@ Partial Public Class CyklGT
                         fsm.Open()
 
                         sdr = cmd.ExecuteReader()
+                        If Not sdr.HasRows Then Return False
                         Do While sdr.Read
                             If sdr.HasRows Then
 
@@ -1082,7 +1089,7 @@ Partial Public Class CyklGT
         End Try
 
         Try
-            Dim con As New SqlConnection(conString)
+            Using con As New SqlConnection(conString)
             With con
                 .CreateCommand.CommandText = SelectCommand
                 .Open()
@@ -1093,6 +1100,7 @@ Partial Public Class CyklGT
 
                 .Close()
             End With
+            End Using
 
             ' Columns are picked and then renamed by position, so the field list in ToTable and
             ' the renames below must stay in the same order. When there are no rows, the result is
@@ -1252,12 +1260,14 @@ Partial Public Class CyklGT
 
             Dim myConnection As SqlConnection
             myConnection = New SqlConnection(conString)
+            Using myConnection
 
             myConnection.Open()
             Using adapter As New SqlDataAdapter(SelectCommand, myConnection)
                 adapter.Fill(dt)
             End Using
             myConnection.Close()
+            End Using
         Catch ex As Exception
             WriteLog(StringTable.MsgBladKontrahentow())
             WriteLog(ex.Message)
@@ -1280,6 +1290,7 @@ Partial Public Class CyklGT
             Dim dt As New DataTable
             Dim myConnection As SqlConnection
             myConnection = New SqlConnection(conString)
+            Using myConnection
             Dim myCommand = myConnection.CreateCommand()
             myConnection.Open()
 
@@ -1293,6 +1304,7 @@ Partial Public Class CyklGT
             myCommand.ExecuteNonQuery()
 
             myConnection.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(StringTable.MsgBladBazy() & ex.Message, MsgBoxStyle.Critical)

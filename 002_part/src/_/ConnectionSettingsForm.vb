@@ -112,10 +112,10 @@ Namespace 닏
             Catch ex As Exception
                 ' ToString("X") gives upper-case hex without leading zeros, e.g. -2147024891 gives
                 ' 80070005.
-                Dim errX As String = "Wystąpił błąd " + ex.HResult.ToString("X")
+                Dim errX As String = ex.HResult.ToString("X")
                 Dim msg As String
                 Select Case errX
-                    Case "80080005", "80029C4A", "80080300", "8004005", "80010105", "80200009", "80070005", "8004005"
+                    Case "80080005", "80029C4A", "80080300", "80004005", "80010105", "80200009", "80070005", "80004005"
                         msg = "Wystąpił błąd dostępu do konta użytkownika. Sprawdź właściwość błędu."
                     Case "C112FAA1"
                         msg = "Logowanie zbyt wielu nieudanych prób. Sprawdź właściwość błędu."

@@ -74,7 +74,7 @@ Public Class DbRecord
         End Try
 
         Try
-            Dim mySQLConnection As New SqlConnection(Text)
+            Using mySQLConnection As New SqlConnection(Text)
             Dim myCommand As SqlCommand = mySQLConnection.CreateCommand
 
             myCommand.CommandText = sDBName
@@ -84,6 +84,7 @@ Public Class DbRecord
                 MyDataAdapter.Fill(dtProcesText)
             End Using
             mySQLConnection.Close()
+            End Using
 
             Dim view As New DataView(dtProcesText)
             Dim resultTable As New DataTable
@@ -129,7 +130,7 @@ Public Class DbRecord
 
         Try
             Dim Text As String = 늇.닏()
-            Dim PřipojeníSQL As New SqlConnection(Text)
+            Using PřipojeníSQL As New SqlConnection(Text)
 
             Dim myCommand As SqlCommand = PřipojeníSQL.CreateCommand
             myCommand.CommandText = StringTable.SelectValueSql()
@@ -147,6 +148,7 @@ Public Class DbRecord
             End If
 
             PřipojeníSQL.Close()
+            End Using
         Catch Chyba As Exception
             MsgBox(StringTable.MsgReadValueError() & Chyba.Message, MsgBoxStyle.Critical)
         End Try
@@ -164,7 +166,7 @@ Public Class DbRecord
 
         Try
             Dim Text As String = 늇.닏()
-            Dim PřipojeníSQL As New SqlConnection(Text)
+            Using PřipojeníSQL As New SqlConnection(Text)
             Dim myCommand = PřipojeníSQL.CreateCommand
             myCommand.CommandText = StringTable.UpdateValueSql()
             Dim myParam = myCommand.Parameters
@@ -177,6 +179,7 @@ Public Class DbRecord
             myCommand.ExecuteNonQuery()
 
             PřipojeníSQL.Close()
+            End Using
 
             Return True
         Catch Chyba As Exception
@@ -264,6 +267,8 @@ Public Class DbRecord
             Return resultTable
         Catch Chyba As SqlException
             WriteLog(StringTable.MsgSqlError() & Chyba.ToString())
+        Finally
+            If PřipojeníSQL IsNot Nothing Then PřipojeníSQL.Dispose()
         End Try
 
         Return dtProcesText
@@ -284,6 +289,7 @@ Public Class DbRecord
 
         Catch Chyba As Exception
             MsgBox(StringTable.MsgPrepareError() & Chyba.Message, MsgBoxStyle.Critical)
+            Return False
         End Try
 
         Return True
@@ -308,6 +314,7 @@ Public Class DbRecord
             PřipojeníSQL.Close()
         Catch Chyba As Exception
             MsgBox(StringTable.MsgRefreshError() & Chyba.Message, MsgBoxStyle.Critical)
+            Return False
         End Try
 
         Return True

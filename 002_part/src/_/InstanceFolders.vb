@@ -61,6 +61,7 @@ Public Class InstanceFolders
         Catch ex As Exception
             MsgBox(StringTable.MsgApplyError() & ex.Message, MsgBoxStyle.Exclamation)
             WriteLog(StringTable.LogApplyError() & ex.Message)
+            Return False
         End Try
 
         Return True
@@ -128,14 +129,16 @@ Public Class InstanceFolders
         End Try
     End Sub
 
-    Public Sub DeleteInstance(ByVal name As String)
+    Public Function DeleteInstance(ByVal name As String) As Boolean
         Try
             System.IO.Directory.Delete(InstancesPath & StringTable.PathSeparator() & name, True)
         Catch
             MsgBox(StringTable.MsgDeleteInstanceError(), MsgBoxStyle.OkOnly)
             WriteLog(StringTable.LogDeleteInstanceError() & name)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     Public Function InstanceExists(ByVal name As String)
         If System.IO.File.Exists(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName()) Then
@@ -186,14 +189,16 @@ Public Class InstanceFolders
         End If
     End Function
 
-    Public Sub RenameInstance(ByVal name_old As String, ByVal name_new As String)
+    Public Function RenameInstance(ByVal name_old As String, ByVal name_new As String) As Boolean
         Try
             System.IO.Directory.Move(InstancesPath & StringTable.PathSeparator() & name_old, InstancesPath & StringTable.PathSeparator() & name_new)
         Catch
             MsgBox(StringTable.MsgRenameError(), MsgBoxStyle.Critical)
             WriteLog(StringTable.LogRenameError() & name_old)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     Public Sub Initialize()
         Try

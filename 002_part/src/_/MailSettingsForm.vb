@@ -104,7 +104,7 @@ Public Class MailSettingsForm
             message.Body = builder.ToMessageBody()
 
             ' Init Client
-            Dim client As SmtpClient = New SmtpClient()
+            Using client As SmtpClient = New SmtpClient()
 
             ' Accept only certificates that pass validation
             client.ServerCertificateValidationCallback = Function(source, certificate, chain, policyErrors) policyErrors = SslPolicyErrors.None
@@ -120,6 +120,7 @@ Public Class MailSettingsForm
 
             ' Close Connection
             client.Disconnect(True)
+            End Using
 
             ' Reached only after send and disconnect both succeed.
             MsgBox(StringTable.늅닇(), MsgBoxStyle.Information)

@@ -152,7 +152,11 @@ Partial Friend Class MyApplication
     Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
         If e.CommandLine.Count = 0 Then Return
         Global.닏.MainForm.Wczytaj(e.CommandLine.Last())
-        Global.닏.TaskScheduleForm.UpdateTask()
+        Try
+            Global.닏.TaskScheduleForm.UpdateTask()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         e.Cancel = True
     End Sub
 End Class

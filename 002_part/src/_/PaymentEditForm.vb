@@ -78,7 +78,7 @@ Public Class PaymentEditForm
         If Not isTemplate Then
             TabControl1.TabPages.Remove(TabPage4)
             If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 Then
-                If Me.cbStash.Items.Contains(늑.늳닩(늑.늳닆)) Then
+                If Me.cbStash.FindStringExact(늑.늳닩(늑.늳닆)) >= 0 Then
                     Me.cbStash.Text = 늑.늳닩(늑.늳닆)
                 End If
             End If

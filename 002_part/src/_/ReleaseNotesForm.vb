@@ -51,6 +51,10 @@ Public Class ReleaseNotesForm
         Me.btnOpenUpdateLink.Visible = True
         Me.ProgressBar.Visible = False
         Me.Cursor = Cursors.Default
+        If e.Error IsNot Nothing Then
+            MsgBox("Chyba při stahování aktualizace: " & e.Error.Message, MsgBoxStyle.Critical)
+            Return
+        End If
 
         Process.Start(updateFilePath)
         Application.Exit()

@@ -73,7 +73,7 @@ Namespace 닏
             cbPeriod.SelectedIndex = 2
             If 늛닏 = False Then
                 TabControl1.TabPages.Remove(TabPage4)
-                If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 AndAlso cbStash.Items.Contains(늑.늳닩(늑.늳닆)) Then
+                If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 AndAlso cbStash.FindStringExact(늑.늳닩(늑.늳닆)) >= 0 Then
                     cbStash.Text = 늑.늳닩(늑.늳닆)
                 End If
             End If
@@ -158,8 +158,9 @@ Namespace 닏
         End Sub
 
         Private Sub btnPDFBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPDFBrowse.Click
-            Dim dialog As New FolderBrowserDialog
+            Using dialog As New FolderBrowserDialog
             If dialog.ShowDialog = DialogResult.OK Then txtPDFFolder.Text = dialog.SelectedPath
+            End Using
         End Sub
 
         Private Sub dgHistory_DataBindingComplete(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgHistory.DataBindingComplete

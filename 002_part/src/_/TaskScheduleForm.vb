@@ -91,7 +91,7 @@ Namespace 닏
                 UpdateTask()
             Else
                 ' Without administrator rights, the program restarts itself elevated to update the
-                ' task. If that start fails, the error is skipped and the dialog still closes.
+                ' task.
                 Dim elevatedProcess As New ProcessStartInfo()
                 elevatedProcess.UseShellExecute = True
                 elevatedProcess.WorkingDirectory = Environment.CurrentDirectory
@@ -101,6 +101,8 @@ Namespace 닏
 
                 Process.Start(elevatedProcess)
             End If
+            ' A step that failed is shown, and the dialog stays open so that it can be saved again.
+            If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
             Me.Close()
         End Sub
 
@@ -108,7 +110,6 @@ Namespace 닏
         ''' Creates, replaces or deletes the profile's scheduled task from its saved settings.
         ''' </summary>
         Public Shared Sub UpdateTask()
-            On Error Resume Next
             If ConfigData("TaskScheduleEnabled") Then
                 ' The old task is removed first so the new settings replace it rather than
                 ' conflict with it.

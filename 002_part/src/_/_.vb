@@ -24,7 +24,7 @@ Public Class 닇
     End Sub
     ''' <summary>
     ''' On Error Resume Next lets every later step run even if one throws, so the grid and menu
-    ''' still refresh if the task update fails.
+    ''' still refresh if the task update fails. A failed delete of the profile itself ends it.
     ''' </summary>
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         On Error Resume Next
@@ -42,7 +42,8 @@ Public Class 닇
         Dim answer As DialogResult = MessageBox.Show(Global.Resources.StringTable.늅늞() & profileName & Global.Resources.StringTable.늅닎(), Global.Resources.StringTable.늅닗(), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
         If answer = DialogResult.Yes Then
-            늑.늳닅.DeleteInstance(profileName)
+            ' A profile that could not be deleted keeps its task and menu entry.
+            If Not 늑.늳닅.DeleteInstance(profileName) Then Return
             ' Column 3 is colSchedule. It is read before LoadProfiles rebinds the grid and the
             ' selection can change. It is compared with 닟 first because CBool throws on text that
             ' is not a Boolean.
@@ -91,7 +92,7 @@ Public Class 닇
             Return
         End If
 
-        늑.늳닅.RenameInstance(profileName, newName)
+        If Not 늑.늳닅.RenameInstance(profileName, newName) Then Return
         If (Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString() <> Global.Resources.StringTable.닟()) Then
             If (CBool(Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString())) Then
                 CalbeVik_Config.Helper.DeleteTask(profileName)
