@@ -118,7 +118,7 @@ Public Class 늇
     End Function
 
     Public Shared Function 닏(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
-        Return New SqlClient.SqlConnectionStringBuilder With {.DataSource = server, .UserID = user, .Password = password, .InitialCatalog = database}.ConnectionString
+        Return 퇎.톭.Polaczenie(server, database, user, password)
     End Function
 End Class
 
