@@ -46,12 +46,7 @@ Public Class PaymentEditFormTests
         Dim nazwa = okno.GetType().GetField("_txtName", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         CType(nazwa.GetValue(okno), TextBox).Text = "Cykl"
         Dim ostrzezenia As New List(Of String)
-        Dim zamykacz As EventHandler = Sub()
-                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                               ' Mono's message box keeps its text in a field of its own.
-                                               If f IsNot okno Then ostrzezenia.AddRange(f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.FieldType Is GetType(String)).Select(Function(p) CStr(p.GetValue(f)))) : f.Close()
-                                           Next
-                                       End Sub
+        Dim zamykacz As EventHandler = Komunikaty.Zamykacz(okno, ostrzezenia)
         AddHandler Application.Idle, zamykacz
         Try
             Dim zapisz = okno.GetType().GetField("_btnSave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -101,11 +96,7 @@ Public Class ReleaseNotesFormTests
         Dim okno As New ReleaseNotesForm
         okno.Show()
         Dim ostrzezenia As New List(Of String)
-        Dim zamykacz As EventHandler = Sub()
-                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                               If f IsNot okno Then ostrzezenia.AddRange(f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.FieldType Is GetType(String)).Select(Function(p) CStr(p.GetValue(f)))) : f.Close()
-                                           Next
-                                       End Sub
+        Dim zamykacz As EventHandler = Komunikaty.Zamykacz(okno, ostrzezenia)
         ' The message comes when the download ends, inside this wait, so a timer closes it.
         Dim zegar As New Timer With {.Interval = 100}
         AddHandler zegar.Tick, zamykacz
@@ -127,3 +118,17 @@ Public Class ReleaseNotesFormTests
         okno.Close()
     End Sub
 End Class
+
+Friend Module Komunikaty
+    ''' <summary>
+    ''' Closes every window but the one tested, keeping the texts of the message boxes it closes.
+    ''' </summary>
+    Function Zamykacz(ByVal okno As Form, ByVal teksty As List(Of String)) As EventHandler
+        Return Sub()
+                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                       ' Mono's message box keeps its text in a field of its own.
+                       If f IsNot okno Then teksty.AddRange(f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.FieldType Is GetType(String)).Select(Function(p) CStr(p.GetValue(f)))) : f.Close()
+                   Next
+               End Sub
+    End Function
+End Module
