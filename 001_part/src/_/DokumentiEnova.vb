@@ -2,54 +2,54 @@ Imports System.Data.SqlClient
 Imports InsERT
 
 Namespace 퇎
-Partial Public Class 톙
-    Public Function 퇎(ByVal fixedSize As Boolean)
+Partial Public Class CyklGT
+    Public Function Wykonaj(ByVal fixedSize As Boolean)
         Dim result As Boolean
-        Select Case 퇇
+        Select Case Tryb
             Case 0
-                result = 퇔(fixedSize)
+                result = WykonajZSzablonu(fixedSize)
             Case 1
-                result = 톖(fixedSize)
+                result = WykonajKopie(fixedSize)
             Case 2
-                result = 퇎()
+                result = WykonajNaPodstawie()
         End Select
         Return result
     End Function
 
-    Public Function 퇎()
+    Public Function WykonajNaPodstawie()
         Dim sourceDocuments As Object
 
         If Program.ERPSession.aCalbeVik_połacz_z_GT(False) = False Then
             Return False
         Else
-            If 퇛 <> Nothing Then
-                If 퇛 < Date.Today Then
-                    Program.WriteLog(a.f.톖퇈() & 톒 & a.f.톖톤())
+            If DataKonca <> Nothing Then
+                If DataKonca < Date.Today Then
+                    Program.WriteLog(a.f.톖퇈() & Nazwa & a.f.톖톤())
                     MailReport.ReportLines.Add(a.f.톖퇇())
                     Return True
                 End If
             End If
 
-            If 텴 AndAlso Not System.IO.Directory.Exists(퇕) Then 텴 = False
+            If ZapisujPdf AndAlso Not System.IO.Directory.Exists(KatalogPdf) Then ZapisujPdf = False
 
-            sourceDocuments = If(copySources, 퇎(퇟, 퇃, 텹, 톫, 텽, 퇪, 퇥))
-            Console.WriteLine(CallByName(CallByName(sourceDocuments, a.f.톖톒(), CallType.Get), a.f.톖퇨(), CallType.Get) & a.f.톖텳() & 톒)
-            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
+            sourceDocuments = If(copySources, PobierzDokumentyZrodlowe(MagazynId, FiltrGrupaId, FiltrCechaId, FiltrPodgrupaId, FiltrTekst, FiltrPodgrupy, FiltrNieaktywne))
+            Console.WriteLine(CallByName(CallByName(sourceDocuments, a.f.톖톒(), CallType.Get), a.f.톖퇨(), CallType.Get) & a.f.톖텳() & Nazwa)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, MagazynId)
             Dim counter = 1
 
             For Each row As DataRow In CallByName(sourceDocuments, a.f.톖톒(), CallType.Get)
                 Dim success As Boolean = True
                 Dim sourceDocument As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, row(a.f.톖톪()).ToString)
-                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & TypDokumentu, CallType.Method)
                 Try
                     ''''''' dokument
                     document.NaPodstawie(sourceDocument.Identyfikator)
                     document.AutoPrzeliczanie = False
                     With document
-                        If 톲 > -1 Then .KategoriaId = 톲
-                        .Uwagi = IIf(퇢.Length > 0, 퇎(퇢), sourceDocument.Uwagi)
+                        If Kategoria > -1 Then .KategoriaId = Kategoria
+                        .Uwagi = IIf(UwagiSzablon.Length > 0, PodstawZmienne(UwagiSzablon), sourceDocument.Uwagi)
 
-                        Select Case 퇏
+                        Select Case Status
                             Case 0
                                 .StatusDokumentu = SubiektDokumentStatusEnum.toZrealizowany
                             Case 1
@@ -58,16 +58,16 @@ Partial Public Class 톙
                                 .StatusDokumentu = SubiektDokumentStatusEnum.toWstrzymany
                         End Select
 
-                        If 퇅 = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                        If FormaPlatnosci = 0 Then '만약의 경우 신용 흐름이 있는 경우 
                             .PlatnoscKredytKwota = .KwotaDoZaplaty
-                            If 톪 > -1 Then .PlatnoscKredytId = 톪
+                            If KredytId > -1 Then .PlatnoscKredytId = KredytId
                         End If
 
-                        If 퇅 = 1 Then '만약 플로우가 은행 송금이면
+                        If FormaPlatnosci = 1 Then '만약 플로우가 은행 송금이면
                             .PlatnoscPrzelewKwota = .KwotaDoZaplaty
                         End If
 
-                        If 퇅 = 2 Then '만약 현금으로 흐르는 경우
+                        If FormaPlatnosci = 2 Then '만약 현금으로 흐르는 경우
                             .PlatnoscGotowkaKwota = .KwotaDoZaplaty
                             .PlatnoscKredytKwota = 0
                             .PlatnoscPrzelewKwota = 0
@@ -79,17 +79,17 @@ Partial Public Class 톙
                     document.Zapisz()
                     Program.WriteLog(a.f.톖퇢() & row(a.f.톖퇏()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
                 Catch ex As Exception
-                    Program.WriteLog(a.f.톖톏() & 톒 & a.f.톖텼() & row(a.f.톖톪()) & a.f.톖퇛() & ex.Message)
+                    Program.WriteLog(a.f.톖톏() & Nazwa & a.f.톖텼() & row(a.f.톖톪()) & a.f.톖퇛() & ex.Message)
                     success = False 'nie udało się
                 End Try
 
                 MailReport.ReportLines.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖퇏()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
                 Dim entry As New Klasy.Historia With {
-                    .Nazwa = 톒,
-                    .MagazynId = 퇟,
+                    .Nazwa = Nazwa,
+                    .MagazynId = MagazynId,
                     .Zrodlo = row(a.f.톖퇏()),
                     .NumerDokumentu = document.NumerPelny,
-                    .TypDokumentu = 퇡,
+                    .TypDokumentu = TypDokumentu,
                     .Kwota = document.KwotaDoZaplaty,
                     .Waluta = document.WalutaSymbol,
                     .Sukces = success}
@@ -97,16 +97,16 @@ Partial Public Class 톙
 
                 'drukowanie
                 Try
-                    If 텴 And success = True Then '만약 파일로 인쇄라면
+                    If ZapisujPdf And success = True Then '만약 파일로 인쇄라면
                         Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
-                        If IO.File.Exists(퇕 & a.f.톖톿() & fileName) Then
-                            System.IO.File.Delete(퇕 & a.f.톖톿() & fileName)
+                        If IO.File.Exists(KatalogPdf & a.f.톖톿() & fileName) Then
+                            System.IO.File.Delete(KatalogPdf & a.f.톖톿() & fileName)
                         End If
 
-                        document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
+                        document.DrukujDoPliku(KatalogPdf & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
                     End If
                 Catch ex As Exception
-                    Program.WriteLog(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message.Trim & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                    Program.WriteLog(a.f.톖텴() & Nazwa & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message.Trim & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
                 End Try
 
 
@@ -135,57 +135,58 @@ Partial Public Class 톙
     End Function
 
     ''' <summary>
-    ''' The documents that copy mode makes new ones from; Nothing lets 퇎() take them from the filter.
+    ''' The documents that copy mode makes new ones from; Nothing lets WykonajNaPodstawie() take
+    ''' them from the filter.
     ''' </summary>
     Private copySources As DataTable
 
     ''' <summary>
     ''' Copy mode: a new document for each listed document (the earlier failures when fixedSize),
-    ''' made by the steps of 퇎().
+    ''' made by the steps of WykonajNaPodstawie().
     ''' </summary>
-    Public Function 톖(ByVal fixedSize As Boolean)
-        copySources = If(fixedSize, 텶(), 톖())
-        Return 퇎()
+    Public Function WykonajKopie(ByVal fixedSize As Boolean)
+        copySources = If(fixedSize, PobierzNieudane(), PobierzKontrahentow())
+        Return WykonajNaPodstawie()
     End Function
 
-    Public Function 퇔(ByVal fixedSize As Boolean) '프로시저 목록을 통해 문서 생성
+    Public Function WykonajZSzablonu(ByVal fixedSize As Boolean) '프로시저 목록을 통해 문서 생성
 
         If Program.ERPSession.aCalbeVik_połacz_z_GT(False) = False Then
             Return False
         Else
-            If 퇛 <> Nothing Then
-                If 퇛 < Date.Today Then
-                    Program.WriteLog(a.f.톖퇈() & 톒 & a.f.톖톤())
+            If DataKonca <> Nothing Then
+                If DataKonca < Date.Today Then
+                    Program.WriteLog(a.f.톖퇈() & Nazwa & a.f.톖톤())
                     MailReport.ReportLines.Add(a.f.톖퇇())
                     Return True
                 End If
             End If
 
-            If 텴 AndAlso Not System.IO.Directory.Exists(퇕) Then 텴 = False
+            If ZapisujPdf AndAlso Not System.IO.Directory.Exists(KatalogPdf) Then ZapisujPdf = False
 
             Dim sources As DataTable
             If fixedSize Then
-                sources = 텶() 'jeśli stała wielkość
+                sources = PobierzNieudane() 'jeśli stała wielkość
             Else
-                sources = 톖() 'jeśli minimalna wielkość
+                sources = PobierzKontrahentow() 'jeśli minimalna wielkość
             End If
 
-            Dim positions As DataTable = 퇔() 'pozycje 
+            Dim positions As DataTable = PobierzPozycje() 'pozycje 
 
             If fixedSize Then
-                Console.WriteLine(sources.Rows.Count & a.f.톖텻() & 톒)
+                Console.WriteLine(sources.Rows.Count & a.f.톖텻() & Nazwa)
             Else
-                Console.WriteLine(sources.Rows.Count & a.f.톖텳() & 톒)
+                Console.WriteLine(sources.Rows.Count & a.f.톖텳() & Nazwa)
             End If
 
             Dim counter = 1
-            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, MagazynId)
 
             For Each row As DataRow In sources.Rows
-                Dim details As DataRow = 톖(CInt(row(a.f.퇏())))
+                Dim details As DataRow = PobierzKontrahenta(CInt(row(a.f.퇏())))
                 Dim success As Boolean = True
 
-                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & 퇡, CallType.Method)
+                Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖톲() & TypDokumentu, CallType.Method)
                 Try
                     ''''''' dokument
                     With document
@@ -213,10 +214,10 @@ Partial Public Class 톙
                             .CesjaPlatnosciNaOdbiorce = True
                         End If
 
-                        .KategoriaId = 톲
-                        .Uwagi = 퇎(퇢)
+                        .KategoriaId = Kategoria
+                        .Uwagi = PodstawZmienne(UwagiSzablon)
 
-                        Select Case 퇏
+                        Select Case Status
                             Case 0
                                 .StatusDokumentu = SubiektDokumentStatusEnum.toZrealizowany
                             Case 1
@@ -236,7 +237,7 @@ Partial Public Class 톙
                             End If
 
                             With position
-                                .Opis = 톭.퇎(CStr(퇎(positionRow(a.f.톖톳()).ToString)), 183)
+                                .Opis = 톭.퇎(CStr(PodstawZmienne(positionRow(a.f.톖톳()).ToString)), 183)
                                 .IloscJm = positionRow(a.f.톖톡())
                                 .Jm = positionRow(a.f.톖톬())
 
@@ -250,22 +251,22 @@ Partial Public Class 톙
                                 .VatId = positionRow(a.f.톖톜())
                             End With
                         Next
-                        If 토 <> a.f.톖톶() Then
-                            .WalutaSymbol = 토
+                        If Waluta <> a.f.톖톶() Then
+                            .WalutaSymbol = Waluta
                             .PobierzKursWalutyWgParametrow()
                         End If
 
                         .Przelicz()
-                        If 퇅 = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                        If FormaPlatnosci = 0 Then '만약의 경우 신용 흐름이 있는 경우 
                             .PlatnoscKredytKwota = .KwotaDoZaplaty
-                            .PlatnoscKredytId = 톪
+                            .PlatnoscKredytId = KredytId
                         End If
 
-                        If 퇅 = 1 Then '만약 플로우가 은행 송금이면
+                        If FormaPlatnosci = 1 Then '만약 플로우가 은행 송금이면
                             .PlatnoscPrzelewKwota = .KwotaDoZaplaty
                         End If
 
-                        If 퇅 = 2 Then '만약 현금으로 흐르는 경우
+                        If FormaPlatnosci = 2 Then '만약 현금으로 흐르는 경우
                             .PlatnoscGotowkaKwota = .KwotaDoZaplaty
                             .PlatnoscKredytKwota = 0
                             .PlatnoscPrzelewKwota = 0
@@ -274,34 +275,34 @@ Partial Public Class 톙
                     document.Zapisz()
                     Program.WriteLog(a.f.톖퇢() & row(a.f.톖톋()) & a.f.톖퇘() & document.NumerPelny) 'pobieramy nasz numer dokumentu
                 Catch ex As Exception
-                    Program.WriteLog(a.f.톖톏() & 톒 & a.f.톖텿() & row(a.f.톖톋()) & a.f.톖퇛() & ex.Message)
-                    퇝.Add(row(a.f.퇏()))
+                    Program.WriteLog(a.f.톖톏() & Nazwa & a.f.톖텿() & row(a.f.톖톋()) & a.f.톖퇛() & ex.Message)
+                    NoweNieudane.Add(row(a.f.퇏()))
                     success = False 'nie udało się
                 End Try
 
                 MailReport.ReportLines.Add(a.f.톖톕() & If(document.NumerPelny.ToString.Length > 0, document.NumerPelny, a.f.톖톄()) & a.f.톖텹() & row(a.f.톖톋()) & a.f.톖텹() & document.KwotaDoZaplaty & a.f.톩() & document.WalutaSymbol & a.f.톖퇃() & If(success, a.f.톖토(), a.f.톖톌()) & a.f.톖톫() & If(success, a.f.퇚(), a.f.톖텽()) & a.f.톖퇪())
                 Dim entry As New Klasy.Historia With {
-                    .Nazwa = 톒,
-                    .MagazynId = 퇟,
+                    .Nazwa = Nazwa,
+                    .MagazynId = MagazynId,
                     .Zrodlo = row(a.f.톖톋()),
                     .NumerDokumentu = document.NumerPelny,
-                    .TypDokumentu = 퇡,
+                    .TypDokumentu = TypDokumentu,
                     .Kwota = document.KwotaDoZaplaty,
                     .Waluta = document.WalutaSymbol,
                     .Sukces = success}
                 entry.Zapisz()
                 'drukowanie
                 Try
-                    If 텴 And success = True Then
+                    If ZapisujPdf And success = True Then
                         Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
-                        If IO.File.Exists(퇕 & a.f.톖톿() & fileName) Then
-                            System.IO.File.Delete(퇕 & a.f.톖톿() & fileName)
+                        If IO.File.Exists(KatalogPdf & a.f.톖톿() & fileName) Then
+                            System.IO.File.Delete(KatalogPdf & a.f.톖톿() & fileName)
                         End If
 
-                        document.DrukujDoPliku(퇕 & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
+                        document.DrukujDoPliku(KatalogPdf & a.f.톖톿() & fileName, TypPlikuEnum.ptPDF)
                     End If
                 Catch ex As Exception
-                    Program.WriteLog(a.f.톖텴() & 톒 & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
+                    Program.WriteLog(a.f.톖텴() & Nazwa & a.f.톖퇕() & document.NumerPelny & a.f.톖퇛() & ex.Message & a.f.톜() & ex.StackTrace) 'pobieramy nasz numer dokumentu, nie ma co od razu wszystko wywalać
                 End Try
 
                 If Program.IsTrial And counter >= 1 Then '만약 부분 실행이면 여기
@@ -326,7 +327,7 @@ Partial Public Class 톙
         End If
     End Function
 
-    Public Shared Function 퇎(ByVal text As String) As Object
+    Public Shared Function PodstawZmienne(ByVal text As String) As Object
         text = text.Replace(a.f.톖퇀(), Date.Now.ToString(a.f.톖톆()))
         text = text.Replace(a.f.톖톧(), Date.Now.AddMonths(-1).ToString(a.f.톖톆()))
         text = text.Replace(a.f.톖톷(), Date.Now.ToString(a.f.톖톴()))
@@ -334,7 +335,7 @@ Partial Public Class 톙
         Return text
     End Function
 
-    Public Function 퇎(ByVal value As Object)
+    Public Function ZwrocPrzesuniecie(ByVal value As Object)
         Dim result As Integer
         Select Case value
             Case a.f.톖톍()
@@ -347,10 +348,10 @@ Partial Public Class 톙
         Return result
     End Function
 
-    Public Function 톖() As Object
+    Public Function PobierzKontrahentow() As Object
         Dim result As DataTable = New DataTable
 
-        If 텹 > 0 Or 퇃 > 0 Then
+        If FiltrCechaId > 0 Or FiltrGrupaId > 0 Then
             Dim connectionString As String = 톈.퇎()
             Dim query As String = a.f.퇎()
 
@@ -362,9 +363,9 @@ Partial Public Class 톙
             Dim secondFilter As String = a.f.퇎()
             Dim extraClause As String = a.f.퇎()
 
-            If 퇃 > 0 Then firstFilter = a.f.톖톩() & 퇃
+            If FiltrGrupaId > 0 Then firstFilter = a.f.톖톩() & FiltrGrupaId
 
-            If 텹 > 0 Then secondFilter = a.f.톖톊() & 텹 : extraClause = a.f.퇔퇎()
+            If FiltrCechaId > 0 Then secondFilter = a.f.톖톊() & FiltrCechaId : extraClause = a.f.퇔퇎()
             query = a.f.퇔톖() & extraClause & a.f.퇔퇔() & firstFilter & secondFilter & a.f.퇔퇙()
 
             Try
@@ -384,15 +385,15 @@ Partial Public Class 톙
                 Program.WriteLog(a.f.퇔텶() & ex.ToString)
             End Try
         Else
-            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.톄)
+            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.KontrahenciJson)
         End If
         Return result
     End Function
 
-    Public Function 퇔() As Object
+    Public Function PobierzPozycje() As Object
         Dim result As New DataTable
 
-        If 퇨 And 텳.Length > 0 Then
+        If PobierajZDokumentu And DokumentZrodlowy.Length > 0 Then
             result.Columns.Add(a.f.톖톉())
             result.Columns.Add(a.f.톖톋())
             result.Columns.Add(a.f.톖퇬())
@@ -404,8 +405,8 @@ Partial Public Class 톙
             result.Columns.Add(a.f.톖퇒())
             result.Columns.Add(a.f.톖퇩())
 
-            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, 퇟)
-            Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, 텳.ToString)
+            CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇟(), CallType.Let, MagazynId)
+            Dim document As SuDokument = CallByName(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.톖퇡(), CallType.Get), a.f.톖퇅(), CallType.Get, DokumentZrodlowy.ToString)
             For Each position As SuPozycja In document.Pozycje
                 result.Rows.Add(
                     If(position.UslugaJednorazowa, a.f.퇔퇜(), a.f.톖톰()),
@@ -422,19 +423,19 @@ Partial Public Class 톙
             Next
 
         Else
-            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.톌)
+            result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(Me.PozycjeJson)
         End If
-        If 톶 Then
+        If AktualizujCeny Then
             For Each row As Object In result.Rows
                 If row(a.f.톖톉()) = a.f.톖톰() Then
                     Dim product As Towar = CType(CallByName(Program.ERPSession.aCalbeVik_aplikacja_GT_Navireo, a.f.퇔톈(), CallType.Get), Towary).Wczytaj(row(a.f.톖퇬()))
                     Dim price As Object = product.CenaKartotekowa
-                    If 톁 > 0 Then
+                    If PoziomCeny > 0 Then
                         Dim prices As TwCeny = product.Ceny
                         If Program.SettingValues(a.f.톖톐()) = 1 Then
-                            price = CallByName(prices(톁), a.f.퇔톾(), CallType.Get)
+                            price = CallByName(prices(PoziomCeny), a.f.퇔톾(), CallType.Get)
                         Else
-                            price = CallByName(prices(톁), a.f.퇔톣(), CallType.Get)
+                            price = CallByName(prices(PoziomCeny), a.f.퇔톣(), CallType.Get)
                         End If
                     End If
                     row(a.f.톖퇫()) = price
@@ -444,7 +445,7 @@ Partial Public Class 톙
         Return result
     End Function
 
-    Public Function 퇎(ByVal id As Integer) As Object
+    Public Function Wczytaj(ByVal id As Integer) As Object
         Dim query As String = a.f.퇔퇯()
         Dim reader As SqlDataReader
         Using connection As New SqlConnection(톈.퇎()), command As New SqlCommand
@@ -462,43 +463,43 @@ Partial Public Class 톙
 
                 While reader.Read
                     If reader.HasRows Then
-                        톤 = reader(a.f.퇔톭())
-                        퇇 = reader(a.f.퇔퇂())
-                        톒 = reader(a.f.퇔톙())
-                        퇨 = reader(a.f.퇔톔())
-                        텳 = reader(a.f.퇔퇞())
-                        퇟 = reader(a.f.퇔톺())
-                        퇡 = reader(a.f.퇔퇉())
-                        퇅 = reader(a.f.퇔퇭())
-                        톪 = reader(a.f.퇔톚())
-                        퇏 = IIf(IsDBNull(reader(a.f.퇔퇤())), 0, reader(a.f.퇔퇤()))
-                        톲 = IIf(IsDBNull(reader(a.f.퇔퇗())), 1, reader(a.f.퇔퇗()))
-                        퇢 = IIf(IsDBNull(reader(a.f.퇔톦())), a.f.퇎(), reader(a.f.퇔톦()))
-                        퇘 = reader(a.f.퇔톍())
-                        톏 = reader(a.f.퇔톝())
-                        텼 = reader(a.f.퇔퇱())
-                        퇛 = If(IsDBNull(reader(a.f.퇔퇊())), Nothing, reader(a.f.퇔퇊()))
-                        톕 = reader(a.f.퇔톞())
-                        톄 = reader(a.f.퇔퇣())
-                        텹 = reader(a.f.퇔톓())
-                        퇃 = reader(a.f.퇔퇚())
-                        톌 = reader(a.f.퇔톗())
-                        톌 = 톌.Replace(a.f.퇔퇠(), a.f.톖퇫())
-                        토 = reader(a.f.퇔톽())
-                        톫 = reader(a.f.퇔퇌())
-                        텽 = If(IsDBNull(reader(a.f.퇔퇑())), a.f.퇎(), reader(a.f.퇔퇑()))
-                        퇥 = If(IsDBNull(reader(a.f.퇔텷())), False, reader(a.f.퇔텷()))
-                        퇪 = If(IsDBNull(reader(a.f.퇔톑())), False, reader(a.f.퇔톑()))
+                        Me.Id = reader(a.f.퇔톭())
+                        Tryb = reader(a.f.퇔퇂())
+                        Nazwa = reader(a.f.퇔톙())
+                        PobierajZDokumentu = reader(a.f.퇔톔())
+                        DokumentZrodlowy = reader(a.f.퇔퇞())
+                        MagazynId = reader(a.f.퇔톺())
+                        TypDokumentu = reader(a.f.퇔퇉())
+                        FormaPlatnosci = reader(a.f.퇔퇭())
+                        KredytId = reader(a.f.퇔톚())
+                        Status = IIf(IsDBNull(reader(a.f.퇔퇤())), 0, reader(a.f.퇔퇤()))
+                        Kategoria = IIf(IsDBNull(reader(a.f.퇔퇗())), 1, reader(a.f.퇔퇗()))
+                        UwagiSzablon = IIf(IsDBNull(reader(a.f.퇔톦())), a.f.퇎(), reader(a.f.퇔톦()))
+                        Interwal = reader(a.f.퇔톍())
+                        JednostkaInterwalu = reader(a.f.퇔톝())
+                        DataStartu = reader(a.f.퇔퇱())
+                        DataKonca = If(IsDBNull(reader(a.f.퇔퇊())), Nothing, reader(a.f.퇔퇊()))
+                        KoniecMiesiaca = reader(a.f.퇔톞())
+                        KontrahenciJson = reader(a.f.퇔퇣())
+                        FiltrCechaId = reader(a.f.퇔톓())
+                        FiltrGrupaId = reader(a.f.퇔퇚())
+                        PozycjeJson = reader(a.f.퇔톗())
+                        PozycjeJson = PozycjeJson.Replace(a.f.퇔퇠(), a.f.톖퇫())
+                        Waluta = reader(a.f.퇔톽())
+                        FiltrPodgrupaId = reader(a.f.퇔퇌())
+                        FiltrTekst = If(IsDBNull(reader(a.f.퇔퇑())), a.f.퇎(), reader(a.f.퇔퇑()))
+                        FiltrNieaktywne = If(IsDBNull(reader(a.f.퇔텷())), False, reader(a.f.퇔텷()))
+                        FiltrPodgrupy = If(IsDBNull(reader(a.f.퇔톑())), False, reader(a.f.퇔톑()))
 
-                        톿 = reader(a.f.퇔톥())
-                        텸 = reader(a.f.퇔톎())
-                        텻 = If(IsDBNull(reader(a.f.퇔톹())), Nothing, reader(a.f.퇔톹()))
-                        톶 = IIf(IsDBNull(reader(a.f.퇔통())), 0, reader(a.f.퇔통()))
-                        톁 = IIf(IsDBNull(reader(a.f.퇔퇰())), 0, reader(a.f.퇔퇰()))
+                        DataUtworzenia = reader(a.f.퇔톥())
+                        Aktywny = reader(a.f.퇔톎())
+                        Nieudane = If(IsDBNull(reader(a.f.퇔톹())), Nothing, reader(a.f.퇔톹()))
+                        AktualizujCeny = IIf(IsDBNull(reader(a.f.퇔통())), 0, reader(a.f.퇔통()))
+                        PoziomCeny = IIf(IsDBNull(reader(a.f.퇔퇰())), 0, reader(a.f.퇔퇰()))
 
-                        텴 = reader(a.f.퇔톘())
-                        퇕 = reader(a.f.퇔퇋())
-                        톐 = reader(a.f.퇔퇓())
+                        ZapisujPdf = reader(a.f.퇔톘())
+                        KatalogPdf = reader(a.f.퇔퇋())
+                        Wstrzymany = reader(a.f.퇔퇓())
                     Else
                         Return False
                     End If
@@ -512,9 +513,9 @@ Partial Public Class 톙
         Return True
     End Function
 
-    Public Function 퇙() As Object
-        If 퇛 <> Nothing Then
-            If 퇛 < Date.Today Then Return False
+    Public Function ZapiszWykonanie() As Object
+        If DataKonca <> Nothing Then
+            If DataKonca < Date.Today Then Return False
         End If
 
         Dim query As String = a.f.퇔톀()
@@ -524,11 +525,11 @@ Partial Public Class 톙
                 .Connection = connection
                 .CommandType = CommandType.Text
                 .CommandText = query
-                .Parameters.AddWithValue(a.f.퇔퇁(), 톤)
-                .Parameters.AddWithValue(a.f.퇔톂(), 퇎(텼))
+                .Parameters.AddWithValue(a.f.퇔퇁(), Id)
+                .Parameters.AddWithValue(a.f.퇔톂(), NastepnaData(DataStartu))
 
-                If 퇝.Count > 0 Then
-                    .Parameters.AddWithValue(a.f.퇔톻(), String.Join(a.f.톖퇔(), 퇝))
+                If NoweNieudane.Count > 0 Then
+                    .Parameters.AddWithValue(a.f.퇔톻(), String.Join(a.f.톖퇔(), NoweNieudane))
                 Else
                     .Parameters.AddWithValue(a.f.퇔톻(), DBNull.Value)
                 End If
@@ -548,7 +549,7 @@ Partial Public Class 톙
         Return True
     End Function
 
-    Public Function 톖(ByVal key As Object) As DataRow
+    Public Function PobierzKontrahenta(ByVal key As Object) As DataRow
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
         Dim connection As SqlConnection
@@ -589,40 +590,40 @@ Partial Public Class 톙
         Return table.AsEnumerable.ElementAtOrDefault(0)
     End Function
 
-    Public Function 퇎(ByVal startDate As Date, Optional shiftToFuture As Boolean = True)
+    Public Function NastepnaData(ByVal startDate As Date, Optional shiftToFuture As Boolean = True)
         Dim nextDate As Date = New Date
-        Select Case 톏
+        Select Case JednostkaInterwalu
             Case 0
-                nextDate = startDate.AddDays(퇘) '추가 일
+                nextDate = startDate.AddDays(Interwal) '추가 일
             Case 1
-                nextDate = startDate.AddDays(퇘 * 7)
+                nextDate = startDate.AddDays(Interwal * 7)
             Case 2
-                nextDate = startDate.AddMonths(퇘)
+                nextDate = startDate.AddMonths(Interwal)
             Case 3
-                nextDate = startDate.AddYears(퇘)
+                nextDate = startDate.AddYears(Interwal)
         End Select
 
-        If 톕 Then
+        If KoniecMiesiaca Then
             nextDate = New Date(nextDate.Year, nextDate.Month, Date.DaysInMonth(nextDate.Year, nextDate.Month))
         End If
 
         If shiftToFuture AndAlso nextDate <= Date.Today Then
-            nextDate = 퇎(nextDate, True)
+            nextDate = NastepnaData(nextDate, True)
         End If
 
         Return nextDate.ToString(a.f.퇔퇧())
     End Function
 
 
-    Public Function 퇮() As Object 'odbiorcy
+    Public Function PobierzNieudanychOdbiorcow() As Object 'odbiorcy
         Dim result As DataTable = New DataTable
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
 
         If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
-        If 텻 Is Nothing Then Return result
+        If Nieudane Is Nothing Then Return result
 
-        query = a.f.퇔톟() & 텻 & a.f.퇔퇦()
+        query = a.f.퇔톟() & Nieudane & a.f.퇔퇦()
         Try
             Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
@@ -643,15 +644,15 @@ Partial Public Class 톙
         Return result
     End Function
 
-    Public Function 텶() As Object 'stała wielkość
+    Public Function PobierzNieudane() As Object 'stała wielkość
         Dim result As DataTable = New DataTable
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
 
         If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
-        If 텻 Is Nothing Then Return result
+        If Nieudane Is Nothing Then Return result
 
-        query = a.f.퇔퇖() & 텻 & a.f.퇔톅()
+        query = a.f.퇔퇖() & Nieudane & a.f.퇔톅()
         Try
             Using connection As SqlConnection = New SqlConnection(connectionString)
             connection.CreateCommand().CommandText = query
@@ -672,7 +673,7 @@ Partial Public Class 톙
         Return result
     End Function
 
-    Public Shared Function 톖(ByVal filter As String) As DataTable
+    Public Shared Function PobierzListe(ByVal filter As String) As DataTable
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
@@ -721,7 +722,7 @@ Partial Public Class 톙
         Return table
     End Function
 
-    Public Shared Function 퇜() As DataTable
+    Public Shared Function PobierzListePonowien() As DataTable
         Dim connectionString As String = 톈.퇎()
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
@@ -758,7 +759,7 @@ Partial Public Class 톙
         Return table
     End Function
 
-    Public Shared Function 퇎(ByVal id As Integer, ByVal filterA As Integer, Optional filterB As Integer = 0, Optional filterC As Integer = 0, Optional textFilter As String = "", Optional flagA As Boolean = False, Optional flagB As Boolean = False)
+    Public Shared Function PobierzDokumentyZrodlowe(ByVal id As Integer, ByVal filterA As Integer, Optional filterB As Integer = 0, Optional filterC As Integer = 0, Optional textFilter As String = "", Optional flagA As Boolean = False, Optional flagB As Boolean = False)
         Dim table As DataTable = New DataTable
         Dim rangeClause As String = a.f.퇎()
         Dim joinClause As String = a.f.퇎()

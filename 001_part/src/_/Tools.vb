@@ -84,10 +84,10 @@ Module Program
                     ' A third argument chooses the job list. Only without it is the retry table
                     ' loaded and run first.
                     If args.Length = 3 Then
-                        jobTable = 톙.톖(args(2).ToString)
+                        jobTable = CyklGT.PobierzListe(args(2).ToString)
                     Else
-                        jobTable = 톙.톖(a.f.퇎)
-                        retryTable = 톙.퇜
+                        jobTable = CyklGT.PobierzListe(a.f.퇎)
+                        retryTable = CyklGT.PobierzListePonowien
                     End If
 
                     WriteLog(a.f.톪 & AppConfig.톰)
@@ -102,16 +102,16 @@ Module Program
                     Dim count As Integer = 1
                     If Not retryTable.Rows.Count <= 0 Then WriteLog(a.f.퇢)
                     For Each row As DataRow In retryTable.Rows
-                        Dim job As New 톙
-                        job.퇎(CInt(row(a.f.퇏)))
-                        WriteLog(a.f.퇘 & job.톒)
-                        MailReport.ReportLines.Add(a.f.톏 & job.톒 & a.f.텼)
-                        ' A retry row is only rerun when job.텸 is set, but its report line is
+                        Dim job As New CyklGT
+                        job.Wczytaj(CInt(row(a.f.퇏)))
+                        WriteLog(a.f.퇘 & job.Nazwa)
+                        MailReport.ReportLines.Add(a.f.톏 & job.Nazwa & a.f.텼)
+                        ' A retry row is only rerun when job.Aktywny is set, but its report line is
                         ' added either way.
-                        If job.텸 Then
-                            job.퇎(True)
+                        If job.Aktywny Then
+                            job.Wykonaj(True)
                             WriteLog(a.f.퇛)
-                            job.퇙()
+                            job.ZapiszWykonanie()
                         End If
                         count += 1
                         ' Count starts at 1 and only grows, so in trial mode this loop stops after
@@ -119,13 +119,13 @@ Module Program
                         If IsTrial And count >= 1 Then Exit For
                     Next
                     For Each row As DataRow In jobTable.Rows
-                        Dim job As New 톙
-                        job.퇎(CInt(row(a.f.퇏)))
-                        WriteLog(a.f.퇘 & job.톒)
-                        MailReport.ReportLines.Add(a.f.톕 & job.톒 & a.f.텼)
-                        job.퇎(False)
+                        Dim job As New CyklGT
+                        job.Wczytaj(CInt(row(a.f.퇏)))
+                        WriteLog(a.f.퇘 & job.Nazwa)
+                        MailReport.ReportLines.Add(a.f.톕 & job.Nazwa & a.f.텼)
+                        job.Wykonaj(False)
                         WriteLog(a.f.퇛)
-                        job.퇙()
+                        job.ZapiszWykonanie()
                         count += 1
                         ' The same check applies here, so in trial mode this loop also stops after
                         ' one job.
