@@ -3,7 +3,7 @@ Imports Xunit
 
 Public Class RunnerTests
     Private Shared Function Uruchom(ParamArray args() As String) As String()
-        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(퇎.톾).Assembly.Location), "CalbeVik.exe")
+        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(퇎.SzyfrHasel).Assembly.Location), "CalbeVik.exe")
         Dim info As New ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using proces As Process = Process.Start(info)
             Dim wyjscie As String = proces.StandardOutput.ReadToEnd()
@@ -48,8 +48,8 @@ Public Class RunnerTests
             Dim szyfr = CalbeVik.Globalne.Szyfrowanie
             File.WriteAllText(firma & "\konfiguracja.xml",
                 "<konfiguracja><polaczenie><kasownik>K</kasownik><serwer>SQL1</serwer><operator>Szef</operator>" &
-                "<haslo_operatora>" & szyfr.톖("op") & "</haslo_operatora><baza>BAZA1</baza><haslo>" & szyfr.톖("db") & "</haslo></polaczenie>" &
-                "<epuap><operator>e</operator><haslo_operatora>" & szyfr.톖("ep") & "</haslo_operatora><kod>1</kod><haslo>d</haslo><baza>u</baza></epuap>" &
+                "<haslo_operatora>" & szyfr.Szyfruj("op") & "</haslo_operatora><baza>BAZA1</baza><haslo>" & szyfr.Szyfruj("db") & "</haslo></polaczenie>" &
+                "<epuap><operator>e</operator><haslo_operatora>" & szyfr.Szyfruj("ep") & "</haslo_operatora><kod>1</kod><haslo>d</haslo><baza>u</baza></epuap>" &
                 "<dodatek><kod>o</kod><haslo>t</haslo><operator_haslo>c</operator_haslo><jezyk>2</jezyk></dodatek></konfiguracja>")
             Dim baza = CalbeVik.Globalne.Baza
             Assert.False(baza.setCode("BRAK_FIRMY"))

@@ -98,7 +98,7 @@ Partial Public Class CyklGT
                 'drukowanie
                 Try
                     If ZapisujPdf And success = True Then '만약 파일로 인쇄라면
-                        Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
+                        Dim fileName As Object = Pomocnicze.NazwaPliku(document.NumerPelny) & a.f.톖퇥()
                         If IO.File.Exists(KatalogPdf & a.f.톖톿() & fileName) Then
                             System.IO.File.Delete(KatalogPdf & a.f.톖톿() & fileName)
                         End If
@@ -233,11 +233,11 @@ Partial Public Class CyklGT
                                 position = .Pozycje.Dodaj(CInt(positionRow(a.f.톖퇩())))
                             Else
                                 position = .Pozycje.DodajUslugeJednorazowa
-                                position.UslJednNazwa = 톭.퇎(positionRow(a.f.톖톋()).ToString, 50)
+                                position.UslJednNazwa = Pomocnicze.Skroc(positionRow(a.f.톖톋()).ToString, 50)
                             End If
 
                             With position
-                                .Opis = 톭.퇎(CStr(PodstawZmienne(positionRow(a.f.톖톳()).ToString)), 183)
+                                .Opis = Pomocnicze.Skroc(CStr(PodstawZmienne(positionRow(a.f.톖톳()).ToString)), 183)
                                 .IloscJm = positionRow(a.f.톖톡())
                                 .Jm = positionRow(a.f.톖톬())
 
@@ -294,7 +294,7 @@ Partial Public Class CyklGT
                 'drukowanie
                 Try
                     If ZapisujPdf And success = True Then
-                        Dim fileName As Object = 톭.톖(document.NumerPelny) & a.f.톖퇥()
+                        Dim fileName As Object = Pomocnicze.NazwaPliku(document.NumerPelny) & a.f.톖퇥()
                         If IO.File.Exists(KatalogPdf & a.f.톖톿() & fileName) Then
                             System.IO.File.Delete(KatalogPdf & a.f.톖톿() & fileName)
                         End If
@@ -352,7 +352,7 @@ Partial Public Class CyklGT
         Dim result As DataTable = New DataTable
 
         If FiltrCechaId > 0 Or FiltrGrupaId > 0 Then
-            Dim connectionString As String = 톈.퇎()
+            Dim connectionString As String = Polaczenia.ConnectionString()
             Dim query As String = a.f.퇎()
 
             If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Or Not Program.ConnectionOk Then
@@ -448,7 +448,7 @@ Partial Public Class CyklGT
     Public Function Wczytaj(ByVal id As Integer) As Object
         Dim query As String = a.f.퇔퇯()
         Dim reader As SqlDataReader
-        Using connection As New SqlConnection(톈.퇎()), command As New SqlCommand
+        Using connection As New SqlConnection(Polaczenia.ConnectionString()), command As New SqlCommand
             With command
                 .Connection = connection
                 .CommandType = CommandType.Text
@@ -520,7 +520,7 @@ Partial Public Class CyklGT
 
         Dim query As String = a.f.퇔톀()
 
-        Using connection As New SqlConnection(톈.퇎()), command As New SqlCommand
+        Using connection As New SqlConnection(Polaczenia.ConnectionString()), command As New SqlCommand
             With command
                 .Connection = connection
                 .CommandType = CommandType.Text
@@ -550,7 +550,7 @@ Partial Public Class CyklGT
     End Function
 
     Public Function PobierzKontrahenta(ByVal key As Object) As DataRow
-        Dim connectionString As String = 톈.퇎()
+        Dim connectionString As String = Polaczenia.ConnectionString()
         Dim query As String = a.f.퇎()
         Dim connection As SqlConnection
         Dim table As New DataTable
@@ -617,7 +617,7 @@ Partial Public Class CyklGT
 
     Public Function PobierzNieudanychOdbiorcow() As Object 'odbiorcy
         Dim result As DataTable = New DataTable
-        Dim connectionString As String = 톈.퇎()
+        Dim connectionString As String = Polaczenia.ConnectionString()
         Dim query As String = a.f.퇎()
 
         If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
@@ -646,7 +646,7 @@ Partial Public Class CyklGT
 
     Public Function PobierzNieudane() As Object 'stała wielkość
         Dim result As DataTable = New DataTable
-        Dim connectionString As String = 톈.퇎()
+        Dim connectionString As String = Polaczenia.ConnectionString()
         Dim query As String = a.f.퇎()
 
         If Program.SettingValues(a.f.톃()).Length = 0 Or Program.SettingValues(a.f.톮()).Length = 0 Or Program.SettingValues(a.f.텵()).Length = 0 Then Return result
@@ -674,7 +674,7 @@ Partial Public Class CyklGT
     End Function
 
     Public Shared Function PobierzListe(ByVal filter As String) As DataTable
-        Dim connectionString As String = 톈.퇎()
+        Dim connectionString As String = Polaczenia.ConnectionString()
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
 
@@ -723,7 +723,7 @@ Partial Public Class CyklGT
     End Function
 
     Public Shared Function PobierzListePonowien() As DataTable
-        Dim connectionString As String = 톈.퇎()
+        Dim connectionString As String = Polaczenia.ConnectionString()
         Dim query As String = a.f.퇎()
         Dim table As DataTable = New DataTable
 
@@ -799,7 +799,7 @@ Partial Public Class CyklGT
         End If
 
         Try
-            Dim connectionString As String = 톈.퇎()
+            Dim connectionString As String = Polaczenia.ConnectionString()
             Dim query As String = a.f.퇔퇨() & joinClause & a.f.퇔텳() & id & a.f.퇔퇟() & rangeClause & categoryClause & textClause & flagAClause & flagBClause & a.f.퇔퇡()
 
             Using connection As SqlConnection = New SqlConnection(connectionString)

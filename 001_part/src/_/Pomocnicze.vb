@@ -3,12 +3,12 @@ Imports System.IO
 
 Namespace 퇎
 ''' <summary>
-''' The cipher of the passwords kept in a settings file: 톖 encrypts, Odszyfruj reads it back.
+''' The cipher of the passwords kept in a settings file: Szyfruj encrypts, Odszyfruj reads it back.
 ''' </summary>
-Public Class 톾
+Public Class SzyfrHasel
     Private Shared ReadOnly Klucz As Byte() = New Security.Cryptography.Rfc2898DeriveBytes("CalbeVik", Text.Encoding.UTF8.GetBytes("CalbeVik.Cykl"), 1000).GetBytes(32)
 
-    Public Function 톖(ByVal haslo As String) As String
+    Public Function Szyfruj(ByVal haslo As String) As String
         Using aes As Security.Cryptography.Aes = Security.Cryptography.Aes.Create()
             aes.Key = Klucz
             aes.GenerateIV()
@@ -33,35 +33,35 @@ End Class
 ''' The profile of a run: its company folder (CalbeVik.Sql), the settings read from it and its
 ''' log folder.
 ''' </summary>
-Public Class 톔
-    Public 톰 As String
-    Public 퇬 As String
+Public Class Profil
+    Public Nazwa As String
+    Public KatalogLogu As String
 
-    Public Function 퇎(ByVal profil As String) As Boolean
+    Public Function Wybierz(ByVal profil As String) As Boolean
         If Not CalbeVik.Globalne.Baza.setCode(profil) Then Return False
         CalbeVik.Globalne.Baza.setPaths()
-        톰 = profil
-        퇬 = CalbeVik.Globalne.Baza.SciezkaLokalna & CalbeVik.CalbeVik_folder_baz_danych & profil & Path.DirectorySeparatorChar
+        Nazwa = profil
+        KatalogLogu = CalbeVik.Globalne.Baza.SciezkaLokalna & CalbeVik.CalbeVik_folder_baz_danych & profil & Path.DirectorySeparatorChar
         Return True
     End Function
 
-    Public Sub 퇔()
+    Public Sub WczytajUstawienia()
         CalbeVik.Globalne.Baza.aCalbeVik_pobranie_ustawien_domyslnych_ustawien()
         For Each ustawienie As KeyValuePair(Of String, String) In CalbeVik.Globalne.Konfiguracja
             Program.SettingValues(ustawienie.Key) = ustawienie.Value
         Next
     End Sub
 
-    Public Sub 퇎()
-        If 톰 IsNot Nothing Then CalbeVik.Globalne.Baza.DeleteBases()
+    Public Sub Zakoncz()
+        If Nazwa IsNot Nothing Then CalbeVik.Globalne.Baza.DeleteBases()
     End Sub
 End Class
 
 ''' <summary>
 ''' Ends the ERP session at exit, if a schedule made one.
 ''' </summary>
-Public Class 퇞
-    Public Sub 퇎()
+Public Class KoniecSesji
+    Public Sub Zakoncz()
         If Program.ERPSessionValue IsNot Nothing Then Program.ERPSessionValue.zabij_polaczenie_z_GT()
     End Sub
 End Class
@@ -69,13 +69,13 @@ End Class
 ''' <summary>
 ''' The connection string of the profile's database.
 ''' </summary>
-Public Class 톈
-    Public Shared Function 퇎() As String
-        Return 톭.Polaczenie(Program.SettingValues(a.f.톃), Program.SettingValues(a.f.텵), Program.SettingValues(a.f.톮), Program.SettingValues(a.f.톨))
+Public Class Polaczenia
+    Public Shared Function ConnectionString() As String
+        Return Pomocnicze.Polaczenie(Program.SettingValues(a.f.톃), Program.SettingValues(a.f.텵), Program.SettingValues(a.f.톮), Program.SettingValues(a.f.톨))
     End Function
 End Class
 
-Public Class 톭
+Public Class Pomocnicze
     Public Shared Function Polaczenie(ByVal serwer As String, ByVal baza As String, ByVal uzytkownik As String, ByVal haslo As String) As String
         Return New SqlConnectionStringBuilder With {.DataSource = serwer, .InitialCatalog = baza, .UserID = uzytkownik, .Password = haslo}.ConnectionString
     End Function
@@ -83,16 +83,16 @@ Public Class 톭
     ''' <summary>
     ''' Writes an error and its stack trace to the log.
     ''' </summary>
-    Public Shared Sub 퇎(ByVal komunikat As String, ByVal stos As String)
+    Public Shared Sub ZapiszBlad(ByVal komunikat As String, ByVal stos As String)
         Program.WriteLog(komunikat & Environment.NewLine & stos)
     End Sub
 
     ''' <summary>
     ''' The version of the database server, or an empty string when it does not answer.
     ''' </summary>
-    Public Shared Function 퇎() As String
+    Public Shared Function WersjaSerwera() As String
         Try
-            Using polaczenie As New SqlConnection(톈.퇎())
+            Using polaczenie As New SqlConnection(Polaczenia.ConnectionString())
                 polaczenie.Open()
                 Return polaczenie.ServerVersion
             End Using
@@ -101,7 +101,7 @@ Public Class 톭
         End Try
     End Function
 
-    Public Shared Function 퇎(ByVal serwer As String, ByVal baza As String, ByVal uzytkownik As String, ByVal haslo As String) As Boolean
+    Public Shared Function SprawdzPolaczenie(ByVal serwer As String, ByVal baza As String, ByVal uzytkownik As String, ByVal haslo As String) As Boolean
         Try
             Using proba As New SqlConnection(Polaczenie(serwer, baza, uzytkownik, haslo))
                 proba.Open()
@@ -115,21 +115,21 @@ Public Class 톭
     ''' <summary>
     ''' The program's folder as a URI.
     ''' </summary>
-    Public Shared Function 톢() As String
+    Public Shared Function KatalogProgramu() As String
         Return Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().CodeBase) & "/"
     End Function
 
     ''' <summary>
     ''' A document number made fit for a file name.
     ''' </summary>
-    Public Shared Function 톖(ByVal nazwa As String) As String
+    Public Shared Function NazwaPliku(ByVal nazwa As String) As String
         For Each znak As Char In Path.GetInvalidFileNameChars()
             nazwa = nazwa.Replace(znak, "_"c)
         Next
         Return nazwa
     End Function
 
-    Public Shared Function 퇎(ByVal tekst As String, ByVal dlugosc As Integer) As String
+    Public Shared Function Skroc(ByVal tekst As String, ByVal dlugosc As Integer) As String
         If Not String.IsNullOrEmpty(tekst) AndAlso tekst.Length > dlugosc Then Return tekst.Substring(0, dlugosc)
         Return tekst
     End Function

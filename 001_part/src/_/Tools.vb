@@ -6,11 +6,11 @@ Namespace 퇎
 Module Program
     Public SettingValues As New Dictionary(Of String, String)
 
-    Public PasswordCipher As New 톾
-    Public AppConfig As New 톔
+    Public PasswordCipher As New SzyfrHasel
+    Public AppConfig As New Profil
     Public LicenseInfo As New 퇜
     Public IsTrial As Boolean = False
-    Public ExitHandler As New 퇞
+    Public ExitHandler As New KoniecSesji
     Public ConnectionOk As Boolean = True
     Friend ERPSessionValue As CalbeVik.PolaczenieGT
 
@@ -27,14 +27,14 @@ Module Program
 
     Sub OnUnhandledException(ByVal sender As Object, ByVal e As UnhandledExceptionEventArgs)
         Dim ex As Exception = CType(e.ExceptionObject, Exception)
-        톭.퇎(ex.Message, ex.StackTrace)
+        Pomocnicze.ZapiszBlad(ex.Message, ex.StackTrace)
         Environment.Exit(0)
     End Sub
 
     Sub OnCancelKeyPress(ByVal sender As Object, ByVal e As ConsoleCancelEventArgs)
         WriteLog(a.f.톛)
-        AppConfig.퇎()
-        ExitHandler.퇎()
+        AppConfig.Zakoncz()
+        ExitHandler.Zakoncz()
         WriteLog(a.f.퇈)
         Environment.Exit(0)
         End
@@ -70,13 +70,13 @@ Module Program
         End If
         If ((args.Length >= 2)) Then
             If args(0) = a.f.퇟 AndAlso args(1).Length > 0 Then
-                Console.WriteLine(PasswordCipher.톖(args(1).ToString))
+                Console.WriteLine(PasswordCipher.Szyfruj(args(1).ToString))
                 Return
             End If
             If args(0) = a.f.퇡 Then
-                If AppConfig.퇎(args(1).ToString) Then
-                    AppConfig.퇔()
-                    Dim version As String = 톭.퇎()
+                If AppConfig.Wybierz(args(1).ToString) Then
+                    AppConfig.WczytajUstawienia()
+                    Dim version As String = Pomocnicze.WersjaSerwera()
                     ' The major version is the part before the first dot. For example, "10.2"
                     ' gives 10, which logs the message.
                     If version <> a.f.퇎 AndAlso CInt(version.Split("."c)(0)) < 11 Then WriteLog(a.f.퇅)
@@ -90,9 +90,9 @@ Module Program
                         retryTable = CyklGT.PobierzListePonowien
                     End If
 
-                    WriteLog(a.f.톪 & AppConfig.톰)
+                    WriteLog(a.f.톪 & AppConfig.Nazwa)
 
-                    ConnectionOk = 톭.퇎(SettingValues(a.f.톃), SettingValues(a.f.텵), SettingValues(a.f.톮), SettingValues(a.f.톨))
+                    ConnectionOk = Pomocnicze.SprawdzPolaczenie(SettingValues(a.f.톃), SettingValues(a.f.텵), SettingValues(a.f.톮), SettingValues(a.f.톨))
 
                     If IsTrial Then WriteLog(a.f.톲)
 
@@ -140,13 +140,13 @@ Module Program
                     If count > 1 Then MailReport.SendReport() Else WriteLog(a.f.퇃)
 
                     Console.WriteLine(a.f.톌)
-                    AppConfig.퇎()
+                    AppConfig.Zakoncz()
                     TrimLog()
 
                     WriteLog(a.f.퇈)
                 End If
             End If
-            ExitHandler.퇎()
+            ExitHandler.Zakoncz()
 
         End If
     End Sub
@@ -154,7 +154,7 @@ Module Program
     Sub WriteLog(ByVal message As String)
         ' AppendText creates the log file if it is missing. Each message opens and closes the
         ' file.
-        Using writer As StreamWriter = File.AppendText(AppConfig.퇬 & a.f.토)
+        Using writer As StreamWriter = File.AppendText(AppConfig.KatalogLogu & a.f.토)
             writer.WriteLine(a.f.톫, DateTime.Now.ToLongTimeString, DateTime.Now.ToLongDateString(), message)
         End Using
     End Sub
@@ -163,7 +163,7 @@ Module Program
     ''' Keeps the newest 1000 lines. For example, a 1250-line log loses its first 250 lines.
     ''' </summary>
     Sub TrimLog()
-        Dim logPath As String = AppConfig.퇬 & a.f.토
+        Dim logPath As String = AppConfig.KatalogLogu & a.f.토
         Dim lineCount As Integer = File.ReadAllLines(logPath).Length
         If lineCount > 1000 Then
             Dim excess = lineCount - 1000
@@ -194,7 +194,7 @@ Public Class MailReport
                 senderAddress = Program.SettingValues(a.f.텽)
             End If
             Dim body As String = String.Empty
-            body = My.Computer.FileSystem.ReadAllText(New Uri(톭.톢).LocalPath & a.f.톿)
+            body = My.Computer.FileSystem.ReadAllText(New Uri(Pomocnicze.KatalogProgramu).LocalPath & a.f.톿)
             ' The placeholder in the HTML template is replaced by all report lines joined
             ' together.
             body = body.Replace(a.f.텴, String.Join(a.f.퇎, ReportLines))

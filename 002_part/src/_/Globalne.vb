@@ -118,7 +118,7 @@ Public Class 늇
     End Function
 
     Public Shared Function 닏(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
-        Return 퇎.톭.Polaczenie(server, database, user, password)
+        Return 퇎.Pomocnicze.Polaczenie(server, database, user, password)
     End Function
 End Class
 
