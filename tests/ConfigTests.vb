@@ -59,6 +59,6 @@ Public Class ConfigTests
     Public Sub DatabaseCheckFailsWhenNoServerAnswers()
         Assert.False(TestConnection("127.0.0.1,1", "", "sa", "x"))
         Assert.False(TestConnection("127.0.0.1,1", "baza", "sa", "x"))
-        Assert.False(늑.늅())
+        Assert.False(Wspolne.PolaczenieSql())
     End Sub
 End Class

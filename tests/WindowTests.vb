@@ -91,8 +91,8 @@ Public Class ReleaseNotesFormTests
     <Fact>
     Public Sub FailedUpdateDownloadIsShownAndNothingIsOpened()
         Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
-        늑.늳닜.뉷 = True
-        늑.늳닜.닌 = New Uri(IO.Path.Combine(IO.Path.GetTempPath(), "brak", "aktualizacja.zip")).AbsoluteUri
+        Wspolne.늳닜.뉷 = True
+        Wspolne.늳닜.닌 = New Uri(IO.Path.Combine(IO.Path.GetTempPath(), "brak", "aktualizacja.zip")).AbsoluteUri
         Dim okno As New ReleaseNotesForm
         okno.Show()
         Dim ostrzezenia As New List(Of String)
@@ -110,8 +110,8 @@ Public Class ReleaseNotesFormTests
             End While
         Finally
             zegar.Dispose()
-            늑.늳닜.뉷 = False
-            늑.늳닜.닌 = String.Empty
+            Wspolne.늳닜.뉷 = False
+            Wspolne.늳닜.닌 = String.Empty
         End Try
         Assert.Contains(ostrzezenia, Function(t) t IsNot Nothing AndAlso t.StartsWith("Chyba při stahování aktualizace: "))
         Assert.False(okno.IsDisposed)

@@ -82,7 +82,7 @@ Partial Public Class CyklGT
     Public Function WykonajNaPodstawie(Optional ByRef as_Liczba_Dodanych_Dokumentow As Object = Nothing, Optional ByRef ba_Postep As Object = Nothing) As Object
         Dim dtb_Z_Bazy As Object
 
-        If 늑.늳뉵.Polacz(False) = False Then
+        If Wspolne.Sfera.Polacz(False) = False Then
             Return False
         End If
 
@@ -111,7 +111,7 @@ Partial Public Class CyklGT
 
         ' The warehouse is set on the session object before any document in the loop is loaded or
         ' created.
-        CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+        CallByName(Wspolne.Sfera.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
         ' Because i starts at 1, the test-mode checks below are true on the first row. Only one
         ' document is created per run in test mode.
@@ -126,10 +126,10 @@ Partial Public Class CyklGT
 
             ' Loading the source and creating the new document sit outside the Try. An unknown
             ' number or an unusable TypDokumentu raises out of Wykonaj and stops the whole run.
-            Dim su_Zrodlowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, r(StringTable.KolNumerDokumentu()).ToString())
+            Dim su_Zrodlowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, r(StringTable.KolNumerDokumentu()).ToString())
             ' The creating method is called by name, as the prefix plus TypDokumentu. TypDokumentu
             ' must therefore be exactly the suffix of a method on that object.
-            Dim su_Wynikowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
+            Dim su_Wynikowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
 
             Try
                 ' NaPodstawie copies the source first. Automatic recalculation is then turned off,
@@ -234,7 +234,7 @@ Partial Public Class CyklGT
 
             ' In test mode this returns after the first row, once the documents are closed, and
             ' before the final progress text is set.
-            If Not 늑.늳닜.t() And i >= 1 Then
+            If Not Wspolne.늳닜.t() And i >= 1 Then
                 su_Wynikowy.Zamknij()
                 su_Zrodlowy.Zamknij()
                 Return True
@@ -280,7 +280,7 @@ Partial Public Class CyklGT
         Dim Dr_Aktualny_wiersz_Pozycje As DataRow
         Dim cdn_sueWynikowy As InsERT.SuDokument
 
-        If 늑.늳뉵.Polacz(False) = False Then
+        If Wspolne.Sfera.Polacz(False) = False Then
             Return False
         End If
 
@@ -300,7 +300,7 @@ Partial Public Class CyklGT
         End If
 
 
-        CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+        CallByName(Wspolne.Sfera.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
         Dim i As Integer = 1
         For Each dr_wiersz_glowne As DataRow In dt_glowne.Rows
@@ -315,14 +315,14 @@ Partial Public Class CyklGT
                 CallByName(ba_Postep, StringTable.PropText(), CallType.Let, StringTable.MsgTworzenie() & dr_wiersz_glowne(StringTable.KolNazwa()))
             End If
 
-            cdn_sueWynikowy = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
+            cdn_sueWynikowy = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaDodajPrefix() & TypDokumentu, CallType.Method, Nothing)
 
             Try
                 cdn_sueWynikowy.AutoPrzeliczanie = True
 
                 ' Setting value 1 means gross prices. This choice must match the price property
                 ' filled at each position and the price column read in PobierzPozycje.
-                If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
+                If Wspolne.Konfiguracja(StringTable.UstCenyNaDokumencie()) = 1 Then
                     cdn_sueWynikowy.LiczonyOdCenNetto = False
                     cdn_sueWynikowy.LiczonyOdCenBrutto = True
                 Else
@@ -378,7 +378,7 @@ Partial Public Class CyklGT
                             .Opis = TruncateText(CStr(PodstawZmienne(dr_Wiersz_Pozycje(StringTable.KolOpis()).ToString())), 183)
                             .IloscJm = dr_Wiersz_Pozycje(StringTable.KolIlosc())
                             .Jm = dr_Wiersz_Pozycje(StringTable.KolJm())
-                            If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
+                            If Wspolne.Konfiguracja(StringTable.UstCenyNaDokumencie()) = 1 Then
                                 .CenaBruttoPrzedRabatem = dr_Wiersz_Pozycje(StringTable.KolCena()).ToString()
                             Else
                                 .CenaNettoPrzedRabatem = dr_Wiersz_Pozycje(StringTable.KolCena()).ToString()
@@ -461,7 +461,7 @@ Partial Public Class CyklGT
 
             ' This applies the same one-document rule in test mode. Exit For still reaches the
             ' final progress text; this document is closed first.
-            If Not 늑.늳닜.t() And i >= 1 Then
+            If Not Wspolne.늳닜.t() And i >= 1 Then
                 cdn_sueWynikowy.Zamknij()
                 Exit For
             End If
@@ -531,10 +531,10 @@ Partial Public Class CyklGT
     Public Function PobierzKontrahentow() As Object
         Dim dt As New DataTable
         If FiltrCechaId > 0 Or FiltrGrupaId > 0 Then
-            Dim conString As String = 늇.닏()
+            Dim conString As String = Polaczenia.ConnectionString()
             Dim SelectCommand As String = StringTable.Pusty()
 
-            If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+            If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
                 Return dt
             End If
 
@@ -606,13 +606,13 @@ Partial Public Class CyklGT
             dt.Columns.Add(StringTable.KolTowarId())
 
             ' The warehouse is set before the source document is loaded.
-            CallByName(늑.늳뉵.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
+            CallByName(Wspolne.Sfera.Podmiot, StringTable.PropMagazynId(), CallType.Let, MagazynId)
 
-            Dim sueZrodlowy As InsERT.SuDokument = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, DokumentZrodlowy.ToString())
+            Dim sueZrodlowy As InsERT.SuDokument = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, DokumentZrodlowy.ToString())
             For Each spo_Pozycja As InsERT.SuPozycja In sueZrodlowy.Pozycje
                 ' The price column holds the gross or net price before discount, following the
                 ' same setting template mode uses when writing prices.
-                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatId, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
+                dt.Rows.Add(If(spo_Pozycja.UslugaJednorazowa, StringTable.TypUsluga(), StringTable.TypTowar()), If(spo_Pozycja.UslugaJednorazowa, spo_Pozycja.UslJednNazwa, spo_Pozycja.TowarNazwa), spo_Pozycja.TowarSymbol, spo_Pozycja.Opis, spo_Pozycja.Ilosc, spo_Pozycja.Jm, If(Wspolne.Konfiguracja(StringTable.UstCenyNaDokumencie()) = 1, spo_Pozycja.CenaBruttoPrzedRabatem, spo_Pozycja.CenaNettoPrzedRabatem), spo_Pozycja.VatId, spo_Pozycja.RabatProcent, spo_Pozycja.TowarId)
             Next
 
         Else
@@ -626,11 +626,11 @@ Partial Public Class CyklGT
             For Each r As Object In dt.Rows
                 If r(StringTable.KolTyp()) = StringTable.TypTowar() Then
                     Dim Towar As InsERT.Towar
-                    Towar = CType(CallByName(늑.늳뉵.Podmiot, StringTable.PropTowary(), CallType.Get), InsERT.Towary).Wczytaj(r(StringTable.KolSymbol()))
+                    Towar = CType(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropTowary(), CallType.Get), InsERT.Towary).Wczytaj(r(StringTable.KolSymbol()))
                     Dim NewPrice = Towar.CenaKartotekowa
                     If PoziomCeny > 0 Then
                         Dim Ceny As InsERT.TwCeny = Towar.Ceny
-                        If 늑.늳늎(StringTable.UstCenyNaDokumencie()) = 1 Then
+                        If Wspolne.Konfiguracja(StringTable.UstCenyNaDokumencie()) = 1 Then
                             NewPrice = CallByName(Ceny(PoziomCeny), StringTable.PropCenaDlaBrutto(), CallType.Get)
                         Else
                             NewPrice = CallByName(Ceny(PoziomCeny), StringTable.PropCenaDlaNetto(), CallType.Get)
@@ -650,12 +650,12 @@ Partial Public Class CyklGT
     ''' missing.
     ''' </summary>
     Public Function PobierzKontrahenta(ByVal as_IdentyfikatorGZeGrupy_src_text As Object) As DataRow
-        Dim conString As String = 늇.닏()
+        Dim conString As String = Polaczenia.ConnectionString()
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.Pusty()
         Dim ConSqlDoCDN As SqlConnection
         Dim dt As New DataTable
 
-        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+        If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
             Return dt.AsEnumerable().ElementAtOrDefault(0)
         End If
 
@@ -697,7 +697,7 @@ Partial Public Class CyklGT
 
     Public Function Dodaj() As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlDodaj()
-        Using fsm As SqlConnection = New SqlConnection(늇.닏())
+        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -767,7 +767,7 @@ Partial Public Class CyklGT
     ''' </summary>
     Public Function Wczytaj(ByVal as_editingId As Integer) As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlWczytaj()
-        Dim fsm As SqlConnection = New SqlConnection(늇.닏())
+        Dim fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
         Try
             Dim cmd As SqlCommand = New SqlCommand()
             Try
@@ -851,7 +851,7 @@ Partial Public Class CyklGT
 
     Public Function Aktualizuj(ByVal as_Id As Integer) As Object
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlAktualizuj()
-        Using fsm As SqlConnection = New SqlConnection(늇.닏())
+        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -917,7 +917,7 @@ Partial Public Class CyklGT
         If (as_id <= 0) Then Return False
 
         Pobierz_Naglowki_KOMENDA = StringTable.SqlUsun()
-        Using fsm As SqlConnection = New SqlConnection(늇.닏())
+        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     .Connection = fsm
@@ -997,12 +997,12 @@ Partial Public Class CyklGT
         ' Runs the schema steps before the schedules are queried.
         PrzygotujBaze()
 
-        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+        If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
             Return Nothing
         End If
 
         Dim Pobierz_Naglowki_KOMENDA As String = StringTable.SqlInterwaly()
-        Using fsm As SqlConnection = New SqlConnection(늇.닏())
+        Using fsm As SqlConnection = New SqlConnection(Polaczenia.ConnectionString())
             Using cmd As SqlCommand = New SqlCommand()
                 With cmd
                     Dim sdr As SqlDataReader
@@ -1053,11 +1053,11 @@ Partial Public Class CyklGT
         PrzygotujBaze()
 
 
-        Dim conString As String = 늇.닏()
+        Dim conString As String = Polaczenia.ConnectionString()
         Dim SelectCommand As String = StringTable.Pusty()
         Dim dt As New DataTable
 
-        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+        If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
             Return dt
         End If
 
@@ -1183,7 +1183,7 @@ Partial Public Class CyklGT
     ''' link is cleared only after the delete succeeds, so a failed delete leaves it in place.
     ''' </summary>
     Public Shared Function UsunDokument(ByVal as_tekst As String) As Object
-        If 늑.늳뉵.Polacz(False) = False Then
+        If Wspolne.Sfera.Polacz(False) = False Then
             Return False
         End If
 
@@ -1193,7 +1193,7 @@ Partial Public Class CyklGT
             End If
 
             Dim sue_Do_Usuniecia As InsERT.SuDokument
-            sue_Do_Usuniecia = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, as_tekst.ToString())
+            sue_Do_Usuniecia = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.PropSubiekt(), CallType.Get), StringTable.MetodaWczytaj(), CallType.Get, as_tekst.ToString())
             If Not sue_Do_Usuniecia.MoznaUsunac Then
                 Return False
             End If
@@ -1249,13 +1249,13 @@ Partial Public Class CyklGT
             TekstDouser_User = StringTable.SqlKontrJoinCechy()
         End If
 
-        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+        If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
             Return dt
         End If
 
         Try
 
-            Dim conString As String = 늇.닏()
+            Dim conString As String = Polaczenia.ConnectionString()
             Dim SelectCommand As String = StringTable.SqlKontrSelect() & TekstDouser_User & StringTable.SqlKontrTop() & as_IloscEkranowDoPobrania & StringTable.SqlKontrFrom() & TekstDouser_ID & TekstDouser_Grupa & TekstDouser_Warunki & TekstDouser_Grupa_ID & TekstDouser_antyaktywowane & StringTable.SqlKontrKoniec()
 
             Dim myConnection As SqlConnection
@@ -1281,12 +1281,12 @@ Partial Public Class CyklGT
     ''' still return True. False means only that connection settings are missing.
     ''' </summary>
     Public Shared Function PrzygotujBaze() As Object
-        If 늑.늳늎(StringTable.UstSerwer()).Length = 0 Or 늑.늳늎(StringTable.UstBaza()).Length = 0 Or 늑.늳늎(StringTable.UstKonto()).Length = 0 Or Not 늑.늅() Then
+        If Wspolne.Konfiguracja(StringTable.UstSerwer()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstBaza()).Length = 0 Or Wspolne.Konfiguracja(StringTable.UstKonto()).Length = 0 Or Not Wspolne.PolaczenieSql() Then
             Return False
         End If
 
         Try
-            Dim conString As String = 늇.닏()
+            Dim conString As String = Polaczenia.ConnectionString()
             Dim dt As New DataTable
             Dim myConnection As SqlConnection
             myConnection = New SqlConnection(conString)

@@ -29,27 +29,28 @@ Public Class Konekcja
         End If
         Try
             Dodatki = CreateObject(StringTable.닪, StringTable.닟)
-            ' When 늑.늳닅.InstanceText is set, that instance is reused and the stored server, database and
-            ' credentials are not read.
-            If 늑.늳닅.InstanceText IsNot Nothing Then
+            ' When Wspolne.Foldery.InstanceText is set, that instance is reused and the stored server,
+            ' database and credentials are not read.
+            If Wspolne.Foldery.InstanceText IsNot Nothing Then
                 Podmiot = New InsERT.Navireo
-                Podmiot.화면(늑.늳닅.InstanceText)
+                Podmiot.화면(Wspolne.Foldery.InstanceText)
             Else
                 Gt = CreateObject(StringTable.닛, StringTable.닟)
                 If Gt Is Nothing Then MsgBox(StringTable.닊, MsgBoxStyle.Exclamation) : Return False
                 Gt.Produkt = InsERT.ProduktEnum.늼늞
-                Gt.Serwer = 늑.늳늎(StringTable.닅)
-                Gt.Baza = 늑.늳늎(StringTable.뉴)
+                Gt.Serwer = Wspolne.Konfiguracja(StringTable.닅)
+                Gt.Baza = Wspolne.Konfiguracja(StringTable.뉴)
                 Gt.Autentykacja = InsERT.AutentykacjaEnum.닝늶
-                Gt.Uzytkownik = 늑.늳늎(StringTable.늷)
-                Gt.UzytkownikHaslo = Dodatki.Szyfruj(늑.늳늎(StringTable.닃))
-                ' The operator comes from 늑.늳늹 only when 늑.늳늁 is True and the name is non-empty.
-                If 늑.늳늁 And 늑.늳늹.Length > 0 Then
-                    Gt.Operator = 늑.늳늹
-                    Gt.OperatorHaslo = Dodatki.Szyfruj(늑.늳닛)
+                Gt.Uzytkownik = Wspolne.Konfiguracja(StringTable.늷)
+                Gt.UzytkownikHaslo = Dodatki.Szyfruj(Wspolne.Konfiguracja(StringTable.닃))
+                ' The operator comes from Wspolne.OperatorNazwa only when Wspolne.OperatorZalogowany is
+                ' True and the name is non-empty.
+                If Wspolne.OperatorZalogowany And Wspolne.OperatorNazwa.Length > 0 Then
+                    Gt.Operator = Wspolne.OperatorNazwa
+                    Gt.OperatorHaslo = Dodatki.Szyfruj(Wspolne.OperatorHaslo)
                 Else
-                    Gt.Operator = 늑.늳늎(StringTable.닜)
-                    Gt.OperatorHaslo = Dodatki.Szyfruj(늑.늳늎(StringTable.닞))
+                    Gt.Operator = Wspolne.Konfiguracja(StringTable.닜)
+                    Gt.OperatorHaslo = Dodatki.Szyfruj(Wspolne.Konfiguracja(StringTable.닞))
                 End If
                 Podmiot = Gt.Uruchom(0, 6)
             End If

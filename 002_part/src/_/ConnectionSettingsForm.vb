@@ -4,7 +4,7 @@ Namespace 닏
 
         Private Sub Configuration() Handles Me.Load
             On Error Resume Next
-            If Not 늑.늅() Then
+            If Not Wspolne.PolaczenieSql() Then
                 MessageBox.Show("Wystąpił błąd połączenia z bazą. Sprawdź ustawienia.")
                 Me.Close()
             Else
@@ -51,7 +51,7 @@ Namespace 닏
                 XL.enova(XL.XLKey.sferaPassword) = Me.txtSferaPassword.Text
 
                 ServerConnected = True
-                늑.늳늷.Save(True)
+                Wspolne.PlikKonfiguracji.Save(True)
                 My.Forms.MainForm.enableControls(False, False)
 
                 Me.Close()
@@ -73,9 +73,9 @@ Namespace 닏
 
                 ' A login ID already held by the profile is reused, so the server, operator and
                 ' password on the form are not tested.
-                If 늑.늳닅.InstanceText IsNot Nothing Then
+                If Wspolne.Foldery.InstanceText IsNot Nothing Then
                     nexo = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("52553002-FE43-4E3F-A7A0-A2DC833E7593"))), InsERT.Navireo)
-                    nexo.OpenWithLoginID(늑.늳닅.InstanceText)
+                    nexo.OpenWithLoginID(Wspolne.Foldery.InstanceText)
                 ElseIf gt Is Nothing Then
                     MsgBox("Baza Comarch ERP Optima nie zainstalowana. Funckja Sfera nie będzie działać.", MsgBoxStyle.Exclamation)
                     Me.Cursor = Cursors.Default

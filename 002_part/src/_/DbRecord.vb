@@ -17,7 +17,7 @@ Public Class DbRecord
     Public Function Insert()
         Dim sqlText As String = StringTable.InsertRecordSql()
 
-        Using inSqlConnection As New SqlConnection(늇.닏())
+        Using inSqlConnection As New SqlConnection(Polaczenia.ConnectionString())
             Using inCommand As New SqlCommand
                 With inCommand
                     .Connection = inSqlConnection
@@ -56,14 +56,14 @@ Public Class DbRecord
     End Function
 
     Public Shared Function GetTop(ByVal source As String, Optional ByVal count As Integer = 1000)
-        Dim Text As String = 늇.닏()
+        Dim Text As String = Polaczenia.ConnectionString()
         Dim sDBName As String = StringTable.EmptyText()
         Dim dtProcesText As New DataTable
 
-        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
-           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
-           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
-           늑.늅() = False) Then
+        If (Wspolne.Konfiguracja(StringTable.KeyServer()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyPort()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyDatabase()).Length = 0 Or
+           Wspolne.PolaczenieSql() = False) Then
             Return dtProcesText
         End If
 
@@ -121,15 +121,15 @@ Public Class DbRecord
     End Function
 
     Public Shared Function GetValue(ByVal key As String)
-        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
-           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
-           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
-           늑.늅() = False) Then
+        If (Wspolne.Konfiguracja(StringTable.KeyServer()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyPort()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyDatabase()).Length = 0 Or
+           Wspolne.PolaczenieSql() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = 늇.닏()
+            Dim Text As String = Polaczenia.ConnectionString()
             Using PřipojeníSQL As New SqlConnection(Text)
 
             Dim myCommand As SqlCommand = PřipojeníSQL.CreateCommand
@@ -157,15 +157,15 @@ Public Class DbRecord
     End Function
 
     Public Shared Function SetValue(ByVal key As String, ByVal value As Object)
-        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
-            늑.늳늎(StringTable.KeyPort()).Length = 0 Or
-            늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
-            늑.늅() = False) Then
+        If (Wspolne.Konfiguracja(StringTable.KeyServer()).Length = 0 Or
+            Wspolne.Konfiguracja(StringTable.KeyPort()).Length = 0 Or
+            Wspolne.Konfiguracja(StringTable.KeyDatabase()).Length = 0 Or
+            Wspolne.PolaczenieSql() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = 늇.닏()
+            Dim Text As String = Polaczenia.ConnectionString()
             Using PřipojeníSQL As New SqlConnection(Text)
             Dim myCommand = PřipojeníSQL.CreateCommand
             myCommand.CommandText = StringTable.UpdateValueSql()
@@ -192,7 +192,7 @@ Public Class DbRecord
     Public Function GetByRange(ByVal startDate As Date, ByVal endDate As Date, Optional ByVal whereValue As String = "", Optional ByVal limit As Integer = 0, Optional ByVal topColumn As String = "") As DataTable
         RefreshData()
 
-        Dim Text As String = 늇.닏()
+        Dim Text As String = Polaczenia.ConnectionString()
         Dim sDBName As String = StringTable.EmptyText()
         Dim dtProcesText As New DataTable
         Dim PřipojeníSQL As SqlConnection
@@ -200,10 +200,10 @@ Public Class DbRecord
         Dim SDBName_where As String = StringTable.EmptyText()
         Dim SDBName_limit As String = StringTable.EmptyText()
 
-        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
-           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
-           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
-           늑.늅() = False) Then
+        If (Wspolne.Konfiguracja(StringTable.KeyServer()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyPort()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyDatabase()).Length = 0 Or
+           Wspolne.PolaczenieSql() = False) Then
             Return dtProcesText
         End If
 
@@ -277,7 +277,7 @@ Public Class DbRecord
 
     Public Function PrepareData()
         Try
-            Dim connectionText As String = 늇.닏()
+            Dim connectionText As String = Polaczenia.ConnectionString()
             Dim PřipojeníSQL As New SqlConnection(connectionText)
 
             Dim command As SqlCommand = PřipojeníSQL.CreateCommand
@@ -296,15 +296,15 @@ Public Class DbRecord
     End Function
 
     Public Shared Function RefreshData()
-        If (늑.늳늎(StringTable.KeyServer()).Length = 0 Or
-           늑.늳늎(StringTable.KeyPort()).Length = 0 Or
-           늑.늳늎(StringTable.KeyDatabase()).Length = 0 Or
-           늑.늅() = False) Then
+        If (Wspolne.Konfiguracja(StringTable.KeyServer()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyPort()).Length = 0 Or
+           Wspolne.Konfiguracja(StringTable.KeyDatabase()).Length = 0 Or
+           Wspolne.PolaczenieSql() = False) Then
             Return False
         End If
 
         Try
-            Dim Text As String = 늇.닏()
+            Dim Text As String = Polaczenia.ConnectionString()
             Dim PřipojeníSQL As New SqlConnection(Text)
             Dim myCommand As SqlCommand = PřipojeníSQL.CreateCommand
 

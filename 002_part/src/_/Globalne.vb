@@ -5,37 +5,37 @@ Namespace 닏
 ''' The configuration program's globals: the profile's settings and settings file, its folders,
 ''' the ERP session, the licence, the warehouses and the database check.
 ''' </summary>
-Public Module 늑
-    Public 늳늎 As New Ustawienia
-    Public 늳늷 As New PlikUstawien
-    Public 늳닅 As New InstanceFolders
-    Public 늳뉵 As New Sql.Konekcja
+Public Module Wspolne
+    Public Konfiguracja As New Ustawienia
+    Public PlikKonfiguracji As New PlikUstawien
+    Public Foldery As New InstanceFolders
+    Public Sfera As New Sql.Konekcja
     Public 늳닜 As New 퇎.퇜
     ''' <summary>Warehouses: id (as text) to id, id to name, and the one chosen in the main window.</summary>
-    Public 늳닥 As New Dictionary(Of String, Integer)
-    Public 늳닩 As New Dictionary(Of Integer, String)
-    Public 늳닆 As Integer
+    Public IdMagazynow As New Dictionary(Of String, Integer)
+    Public NazwyMagazynow As New Dictionary(Of Integer, String)
+    Public WybranyMagazyn As Integer
     ''' <summary>Whether the ERP operator logged in to this program, with the operator's name and password.</summary>
-    Public 늳늁 As Boolean
-    Public 늳늹 As String = String.Empty
-    Public 늳닛 As String = String.Empty
+    Public OperatorZalogowany As Boolean
+    Public OperatorNazwa As String = String.Empty
+    Public OperatorHaslo As String = String.Empty
     Public Const contractsStash As String = "0"
     Public Const archiveStash As String = "-1"
 
     ''' <summary>
     ''' The database check: True when the profile's database answers.
     ''' </summary>
-    Public Function 늅() As Boolean
-        Return TestConnection(늳늎(XL.XLKey.DbServer), 늳늎(XL.XLKey.DbDatabase), 늳늎(XL.XLKey.DbUsername), 늳늎(XL.XLKey.DbPassword))
+    Public Function PolaczenieSql() As Boolean
+        Return TestConnection(Konfiguracja(XL.XLKey.DbServer), Konfiguracja(XL.XLKey.DbDatabase), Konfiguracja(XL.XLKey.DbUsername), Konfiguracja(XL.XLKey.DbPassword))
     End Function
 
     ''' <summary>
     ''' The warehouses of the database, keeping the maps from their ids.
     ''' </summary>
-    Public Function 닡(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
+    Public Function PobierzMagazyny(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
         Dim lista = GetCellList(server, database, user, password)
-        늳닩 = New Dictionary(Of Integer, String)(CellIdToName)
-        늳닥 = CellIdToName.Keys.ToDictionary(Function(id) CStr(id), Function(id) id)
+        NazwyMagazynow = New Dictionary(Of Integer, String)(CellIdToName)
+        IdMagazynow = CellIdToName.Keys.ToDictionary(Function(id) CStr(id), Function(id) id)
         Return lista
     End Function
 
@@ -78,10 +78,10 @@ End Class
 ''' </summary>
 Public Class PlikUstawien
     Public Sub Load()
-        If Not IO.File.Exists(늑.늳닅.ConfigFilePath) Then Return
-        늑.늳늎.Wartosci.Clear()
-        For Each element As XElement In XDocument.Load(늑.늳닅.ConfigFilePath).Root.Elements("ustawienie")
-            늑.늳늎(element.@klucz) = element.Value
+        If Not IO.File.Exists(Wspolne.Foldery.ConfigFilePath) Then Return
+        Wspolne.Konfiguracja.Wartosci.Clear()
+        For Each element As XElement In XDocument.Load(Wspolne.Foldery.ConfigFilePath).Root.Elements("ustawienie")
+            Wspolne.Konfiguracja(element.@klucz) = element.Value
         Next
     End Sub
 
@@ -90,7 +90,7 @@ Public Class PlikUstawien
     ''' </summary>
     Public Sub Save(ByVal pokazBlad As Boolean)
         Try
-            Zapisz(늑.늳닅.ConfigFilePath, 늑.늳늎.Wartosci)
+            Zapisz(Wspolne.Foldery.ConfigFilePath, Wspolne.Konfiguracja.Wartosci)
         Catch ex As Exception
             WriteLog(ex.Message)
             If pokazBlad Then MsgBox(ex.Message, MsgBoxStyle.Exclamation)
@@ -112,12 +112,12 @@ End Class
 ''' <summary>
 ''' The connection string of the profile's database, or of the server and database given.
 ''' </summary>
-Public Class 늇
-    Public Shared Function 닏() As String
-        Return 닏(늑.늳늎(XL.XLKey.DbServer), 늑.늳늎(XL.XLKey.DbUsername), 늑.늳늎(XL.XLKey.DbPassword), 늑.늳늎(XL.XLKey.DbDatabase))
+Public Class Polaczenia
+    Public Shared Function ConnectionString() As String
+        Return ConnectionString(Wspolne.Konfiguracja(XL.XLKey.DbServer), Wspolne.Konfiguracja(XL.XLKey.DbUsername), Wspolne.Konfiguracja(XL.XLKey.DbPassword), Wspolne.Konfiguracja(XL.XLKey.DbDatabase))
     End Function
 
-    Public Shared Function 닏(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
+    Public Shared Function ConnectionString(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
         Return 퇎.Pomocnicze.Polaczenie(server, database, user, password)
     End Function
 End Class
@@ -137,10 +137,10 @@ Public Module XL
 
     Public Property enova(ByVal key As String) As String
         Get
-            Return 늑.늳늎(key)
+            Return Wspolne.Konfiguracja(key)
         End Get
         Set(ByVal value As String)
-            늑.늳늎(key) = value
+            Wspolne.Konfiguracja(key) = value
         End Set
     End Property
 End Module
@@ -151,13 +151,13 @@ End Module
 Public Module ConfigurationManager
     Public ReadOnly Property Settings As Ustawienia
         Get
-            Return 늑.늳늎
+            Return Wspolne.Konfiguracja
         End Get
     End Property
 
     Public ReadOnly Property ConfigData As Ustawienia
         Get
-            Return 늑.늳늎
+            Return Wspolne.Konfiguracja
         End Get
     End Property
 End Module
@@ -165,25 +165,25 @@ End Module
 ''' <summary>
 ''' Things MainModule keeps that nothing asks of: general tools and build matching.
 ''' </summary>
-Public Class 늍
+Public Class Narzedzia
 End Class
 
-Public Class 닂
+Public Class Dopasowanie
 End Class
 
 ''' <summary>
 ''' The program's folder and the log's folder (the profile's).
 ''' </summary>
-Public Class 늓
-    Public ReadOnly Property 닝닜 As String
+Public Class Sciezki
+    Public ReadOnly Property KatalogProgramu As String
         Get
             Return AppDirectory
         End Get
     End Property
 
-    Public ReadOnly Property 닝닛 As String
+    Public ReadOnly Property KatalogLogu As String
         Get
-            Return 늑.늳닅.InstancePath
+            Return Wspolne.Foldery.InstancePath
         End Get
     End Property
 End Class
@@ -191,8 +191,8 @@ End Class
 ''' <summary>
 ''' The user who sends feedback.
 ''' </summary>
-Public Class 늏
-    Public ReadOnly Property 늖 As String
+Public Class Uzytkownik
+    Public ReadOnly Property Nazwa As String
         Get
             Return Environment.UserName
         End Get
@@ -202,7 +202,7 @@ End Class
 ''' <summary>
 ''' The feedback dialog: the message and its details.
 ''' </summary>
-Public Class 늦
+Public Class OknoUwag
     Inherits Form
     Private ReadOnly wiadomosc As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
     Private ReadOnly szczegoly As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
@@ -215,11 +215,11 @@ Public Class 늦
         Controls.Add(wiadomosc)
     End Sub
 
-    Public Function 닡() As TextBox
+    Public Function PoleWiadomosci() As TextBox
         Return wiadomosc
     End Function
 
-    Public Function 닝() As TextBox
+    Public Function PoleSzczegolow() As TextBox
         Return szczegoly
     End Function
 End Class

@@ -31,7 +31,7 @@ Public Class InstanceFolders
             Me.InstanceName = name
         End If
 
-        If System.IO.File.Exists(늑.늳닅.InstancePath & StringTable.InstanceTextFileName()) Then Me.InstanceText = System.IO.File.ReadAllText(늑.늳닅.InstancePath & StringTable.InstanceTextFileName()).Trim
+        If System.IO.File.Exists(Wspolne.Foldery.InstancePath & StringTable.InstanceTextFileName()) Then Me.InstanceText = System.IO.File.ReadAllText(Wspolne.Foldery.InstancePath & StringTable.InstanceTextFileName()).Trim
     End Sub
 
     Public Function ApplyInstance(ByVal aKey As String)
@@ -42,16 +42,16 @@ Public Class InstanceFolders
                 Return False
             End If
 
-            늑.늳닅.SelectInstance(aKey)
-            늑.늳늷.Load()
+            Wspolne.Foldery.SelectInstance(aKey)
+            Wspolne.PlikKonfiguracji.Load()
 
-            If CBool(늑.늳늎(StringTable.KeyScheduleEnabled())) Then
+            If CBool(Wspolne.Konfiguracja(StringTable.KeyScheduleEnabled())) Then
                 If CBool(CalbeVik_Config.Helper.TaskExists(aKey)) Then CalbeVik_Config.Helper.DeleteTask(aKey)
 
-                If CBool(늑.늳늎(StringTable.KeyScheduleExtended())) Then
-                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName, 늑.늳늎(StringTable.KeyScheduleType()), If(늑.늳늎(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), 늑.늳늎(StringTable.KeyScheduleValueA()), 늑.늳늎(StringTable.KeyScheduleValueB())), 늑.늳늎(StringTable.KeyScheduleArg1()), 늑.늳늎(StringTable.KeyScheduleArg2()), 늑.늳늎(StringTable.KeyScheduleArg3()), 늑.늳늎(StringTable.KeyScheduleArg4()))
+                If CBool(Wspolne.Konfiguracja(StringTable.KeyScheduleExtended())) Then
+                    CalbeVik_Config.Helper.CreateTask(Wspolne.Foldery.InstanceName, Wspolne.Konfiguracja(StringTable.KeyScheduleType()), If(Wspolne.Konfiguracja(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), Wspolne.Konfiguracja(StringTable.KeyScheduleValueA()), Wspolne.Konfiguracja(StringTable.KeyScheduleValueB())), Wspolne.Konfiguracja(StringTable.KeyScheduleArg1()), Wspolne.Konfiguracja(StringTable.KeyScheduleArg2()), Wspolne.Konfiguracja(StringTable.KeyScheduleArg3()), Wspolne.Konfiguracja(StringTable.KeyScheduleArg4()))
                 Else
-                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName, 늑.늳늎(StringTable.KeyScheduleType()), If(늑.늳늎(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), 늑.늳늎(StringTable.KeyScheduleValueA()), 늑.늳늎(StringTable.KeyScheduleValueB())), 늑.늳늎(StringTable.KeyScheduleArg1()), 늑.늳늎(StringTable.KeyScheduleArg2()), Nothing, Nothing)
+                    CalbeVik_Config.Helper.CreateTask(Wspolne.Foldery.InstanceName, Wspolne.Konfiguracja(StringTable.KeyScheduleType()), If(Wspolne.Konfiguracja(StringTable.KeyScheduleType()) = StringTable.ScheduleTypeValue(), Wspolne.Konfiguracja(StringTable.KeyScheduleValueA()), Wspolne.Konfiguracja(StringTable.KeyScheduleValueB())), Wspolne.Konfiguracja(StringTable.KeyScheduleArg1()), Wspolne.Konfiguracja(StringTable.KeyScheduleArg2()), Nothing, Nothing)
                 End If
             Else
                 CalbeVik_Config.Helper.DeleteTask(aKey)
@@ -115,7 +115,7 @@ Public Class InstanceFolders
                 Dim writer As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName(), False)
                 writer.WriteLine(StringTable.ConfigInitialLine())
                 writer.Close()
-                늑.늳늷.CreateDefault(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName())
+                Wspolne.PlikKonfiguracji.CreateDefault(InstancesPath & StringTable.PathSeparator() & name & StringTable.ConfigFileName())
 
                 ' COPY CONFIG FILE FOR APPLIKATION
                 Dim appFolder As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.CodeBase)
@@ -206,7 +206,7 @@ Public Class InstanceFolders
             If Not (My.Computer.FileSystem.DirectoryExists(SharedPath)) Then IO.Directory.CreateDirectory(SharedPath) : SetFolderPermissions(SharedPath)
             If Not (My.Computer.FileSystem.DirectoryExists(InstancesPath)) Then IO.Directory.CreateDirectory(InstancesPath)
 
-            늑.늳닅.CreateInstance(StringTable.DefaultInstanceName())
+            Wspolne.Foldery.CreateInstance(StringTable.DefaultInstanceName())
         Catch
             MsgBox(StringTable.MsgInitializeError(), MsgBoxStyle.Critical)
             WriteLog(StringTable.LogInitializeError())

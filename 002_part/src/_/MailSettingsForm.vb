@@ -14,7 +14,7 @@ Public Class MailSettingsForm
         ' On Error Resume Next means a failing step is skipped and the following assignments still
         ' run.
         On Error Resume Next
-        If 늑.늅() = False Then
+        If Wspolne.PolaczenieSql() = False Then
             MessageBox.Show(StringTable.닓())
             Me.Close()
         Else
@@ -29,30 +29,30 @@ Public Class MailSettingsForm
             Me.cmbMailEncryption.ValueMember = StringTable.늿()
             Me.cmbMailEncryption.DisplayMember = StringTable.늣()
 
-            Me.txtMailServer.Text = 늑.늳늎(StringTable.닲())
-            Me.txtMailPort.Text = 늑.늳늎(StringTable.닄())
-            Me.txtMailUsername.Text = 늑.늳늎(StringTable.닧())
-            Me.txtMailPassword.Text = 늑.늳늎(StringTable.늅닏())
-            Me.txtMailFrom.Text = 늑.늳늎(StringTable.늅늅())
+            Me.txtMailServer.Text = Wspolne.Konfiguracja(StringTable.닲())
+            Me.txtMailPort.Text = Wspolne.Konfiguracja(StringTable.닄())
+            Me.txtMailUsername.Text = Wspolne.Konfiguracja(StringTable.닧())
+            Me.txtMailPassword.Text = Wspolne.Konfiguracja(StringTable.늅닏())
+            Me.txtMailFrom.Text = Wspolne.Konfiguracja(StringTable.늅늅())
             ' A stored value that is empty or not a number makes CInt fail, and the combo box
             ' keeps its current selection.
-            Me.cmbMailEncryption.SelectedValue = CInt(늑.늳늎(StringTable.늅늛()))
-            Me.txtReportEmail.Text = 늑.늳늎(StringTable.늅닡())
+            Me.cmbMailEncryption.SelectedValue = CInt(Wspolne.Konfiguracja(StringTable.늅늛()))
+            Me.txtReportEmail.Text = Wspolne.Konfiguracja(StringTable.늅닡())
         End If
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' A failing write is skipped and the rest are still saved, and the form always closes.
         On Error Resume Next
-        늑.늳늎(StringTable.닲()) = Me.txtMailServer.Text
-        늑.늳늎(StringTable.닧()) = Me.txtMailUsername.Text
-        늑.늳늎(StringTable.늅닏()) = Me.txtMailPassword.Text
-        늑.늳늎(StringTable.늅늅()) = Me.txtMailFrom.Text
-        늑.늳늎(StringTable.늅늛()) = CStr(Me.cmbMailEncryption.SelectedValue)
-        늑.늳늎(StringTable.닄()) = Me.txtMailPort.Text
-        늑.늳늎(StringTable.늅닡()) = Me.txtReportEmail.Text
-        늑.늳늷.Save(True)
-        늑.늳늷.Load()
+        Wspolne.Konfiguracja(StringTable.닲()) = Me.txtMailServer.Text
+        Wspolne.Konfiguracja(StringTable.닧()) = Me.txtMailUsername.Text
+        Wspolne.Konfiguracja(StringTable.늅닏()) = Me.txtMailPassword.Text
+        Wspolne.Konfiguracja(StringTable.늅늅()) = Me.txtMailFrom.Text
+        Wspolne.Konfiguracja(StringTable.늅늛()) = CStr(Me.cmbMailEncryption.SelectedValue)
+        Wspolne.Konfiguracja(StringTable.닄()) = Me.txtMailPort.Text
+        Wspolne.Konfiguracja(StringTable.늅닡()) = Me.txtReportEmail.Text
+        Wspolne.PlikKonfiguracji.Save(True)
+        Wspolne.PlikKonfiguracji.Load()
         My.Forms.MainForm.enableControls(False, False)
         Me.Close()
     End Sub

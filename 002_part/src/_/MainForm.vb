@@ -45,8 +45,8 @@ Public Class MainForm
         Dim splash As New Splash
         splash.Show()
         splash.Refresh()
-        Klasy.Historia.Polaczenie = AddressOf 늇.닏
-        늑.늳닅.Initialize()
+        Klasy.Historia.Polaczenie = AddressOf Polaczenia.ConnectionString
+        Wspolne.Foldery.Initialize()
         Wczytaj(Nothing)
         enableControls(False, True)
         splash.Close()
@@ -56,9 +56,9 @@ Public Class MainForm
     ''' Selects a profile (Nothing: the default one) and loads its settings and the licence.
     ''' </summary>
     Public Shared Sub Wczytaj(ByVal profil As String)
-        늑.늳닅.SelectInstance(If(profil, Resources.StringTable.DefaultInstanceName()))
-        늑.늳늷.Load()
-        늑.늳닜.퇔()
+        Wspolne.Foldery.SelectInstance(If(profil, Resources.StringTable.DefaultInstanceName()))
+        Wspolne.PlikKonfiguracji.Load()
+        Wspolne.늳닜.퇔()
     End Sub
 
     Private Sub DodajProfil(ByVal profil As String)
@@ -70,8 +70,8 @@ Public Class MainForm
 
     Private Sub NowyProfil(sender As Object, e As EventArgs)
         Dim profil As String = InputBox("Nazwa nowego profilu:", "CalbeVik")
-        If profil.Length = 0 OrElse 늑.늳닅.InstanceExists(profil) Then Return
-        늑.늳닅.CreateInstance(profil)
+        If profil.Length = 0 OrElse Wspolne.Foldery.InstanceExists(profil) Then Return
+        Wspolne.Foldery.CreateInstance(profil)
         DodajProfil(profil)
     End Sub
 
@@ -85,11 +85,11 @@ Public Class MainForm
             While mnuProfile.DropDownItems.Count > 3
                 mnuProfile.DropDownItems.RemoveAt(3)
             End While
-            For Each profil As String In 늑.늳닅.GetInstances()
+            For Each profil As String In Wspolne.Foldery.GetInstances()
                 DodajProfil(profil)
             Next
         End If
-        Text = "CalbeVik - " & 늑.늳닅.InstanceName
+        Text = "CalbeVik - " & Wspolne.Foldery.InstanceName
         gridSchedules.DataSource = Klasy.CyklGT.PobierzListe()
     End Sub
 

@@ -26,19 +26,19 @@ Namespace 닏
         Public CustomProperties As New Dictionary(Of String, String)   ' To hold custom properties
 
 #Region "General Purpose and Time Tracker"
-        Public GeneralTools As New 늍
-        Public AppPaths As New 늓
-        Public ConnectionInfo As New 늇
+        Public GeneralTools As New Narzedzia
+        Public AppPaths As New Sciezki
+        Public ConnectionInfo As New Polaczenia
         Public TimeTracker As New Klasy.CyklGT
         Public TaskTracker As New Klasy.Historia
         Public Utilities As New 퇎.EmailValidator
-        Public UserInfo As New 늏
+        Public UserInfo As New Uzytkownik
 #End Region
 
 #Region "Build | Match"
         Public InBuildMenu As Boolean = False ' In build menu
 
-        Public BuildMatch As New 닂
+        Public BuildMatch As New Dopasowanie
 
         Public SelectRowOnce As Boolean = True ' used for mouse down on grids to select row.. do once.
 #End Region
@@ -175,7 +175,7 @@ Namespace 닏
         Public Function GetServerInfo(ByVal server As String, ByVal user As String, ByVal password As String)
 
             Dim Str1 As String = StringTable.늼달()
-            Dim connStr = 늇.닏(server, user, password)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password)
             Dim sqlCmd As SqlClient.SqlCommand
             Dim sqlCon As SqlClient.SqlConnection = Nothing
             Dim sqlRd As SqlClient.SqlDataReader = Nothing
@@ -210,7 +210,7 @@ Namespace 닏
         End Function
         Public Function GetValueById(ByVal id As Integer)
 
-            Dim connStr = 늇.닏()
+            Dim connStr = Polaczenia.ConnectionString()
             Dim oDataTable As New DataTable
 
             Dim sqlCon As New SqlClient.SqlConnection(connStr)
@@ -244,7 +244,7 @@ Namespace 닏
         Public Function TestConnection(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
 
             Dim str1 As String = StringTable.늼뉿()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
             Dim sqlCon As SqlClient.SqlConnection
             Dim sqlCmd As SqlClient.SqlCommand
             Dim sqlrd As SqlClient.SqlDataReader
@@ -274,7 +274,7 @@ Namespace 닏
             Dim newName = id
             Try
 
-                Dim connStr = 늇.닏(server, user, password)
+                Dim connStr = Polaczenia.ConnectionString(server, user, password)
                 Dim sqlCon = New SqlClient.SqlConnection(connStr)
                 sqlCon.Open()
                 Dim sqlCmd = sqlCon.CreateCommand
@@ -329,7 +329,7 @@ Namespace 닏
 
                 End If
 
-                WriteLog(StringTable.늼늱() & AppPaths.닝닜 & StringTable.늳닯() & slang(StringTable.늆()) & StringTable.늳늟() & slang(StringTable.뉽()))
+                WriteLog(StringTable.늼늱() & AppPaths.KatalogProgramu & StringTable.늳닯() & slang(StringTable.늆()) & StringTable.늳늟() & slang(StringTable.뉽()))
 
             Catch ex As Exception
 
@@ -342,7 +342,7 @@ Namespace 닏
             ' Writes program entry to a simple text log file.
             ' in case of problems, user can see a list of updates/tasks completed
             On Error Resume Next
-            Using sw As StreamWriter = File.AppendText(AppPaths.닝닛 & StringTable.늼늌())
+            Using sw As StreamWriter = File.AppendText(AppPaths.KatalogLogu & StringTable.늼늌())
                 sw.WriteLine(StringTable.늼늉(), Date.Now.ToLongTimeString, Date.Now.ToLongDateString, entry)
             End Using
 
@@ -352,7 +352,7 @@ Namespace 닏
 
             'keeps the last 1000 log entries if entries grow
             'beyond 1000
-            Dim logPath = AppPaths.닝닛 & StringTable.늼늌()
+            Dim logPath = AppPaths.KatalogLogu & StringTable.늼늌()
 
             Dim lineCount = System.IO.File.ReadAllLines(logPath).Length
             If lineCount > 1000 Then
@@ -374,7 +374,7 @@ Namespace 닏
             Try
                 Dim request As System.Net.HttpWebRequest
                 request = System.Net.WebRequest.Create(StringTable.늼늖())
-                Dim postData As String = StringTable.늼늤() & GetVersion() & StringTable.늼다() & System.Web.HttpUtility.UrlEncode(UserInfo.늖) _
+                Dim postData As String = StringTable.늼늤() & GetVersion() & StringTable.늼다() & System.Web.HttpUtility.UrlEncode(UserInfo.Nazwa) _
     & StringTable.늼닮() & System.Web.HttpUtility.UrlEncode(message & StringTable.늼닖() & details) _
     & StringTable.늼닁() & System.Web.HttpUtility.UrlEncode(Environment.OSVersion.VersionString &
     StringTable.늳늯() & If(Environment.Is64BitOperatingSystem, StringTable.늼뉶(), StringTable.늼늺()))
@@ -394,9 +394,9 @@ Namespace 닏
             Catch e As Exception
             End Try
 
-            Dim frm As New 늦
-            frm.닡().Text = message
-            frm.닝().Text = details
+            Dim frm As New OknoUwag
+            frm.PoleWiadomosci().Text = message
+            frm.PoleSzczegolow().Text = details
             frm.ShowDialog()
 
             Return True
@@ -515,7 +515,7 @@ Namespace 닏
 
                 Dim str As String = StringTable.닠늯()
 
-                Dim connStr = 늇.닏(server, user, password)
+                Dim connStr = Polaczenia.ConnectionString(server, user, password)
 
                 ServerConnected = True
 
@@ -591,7 +591,7 @@ Namespace 닏
             Dim retbool As Boolean = False
 
             Try
-                Dim connStr = 늇.닏(server, user, password)
+                Dim connStr = Polaczenia.ConnectionString(server, user, password)
                 Dim sqlCon = New SqlClient.SqlConnection(connStr)
                 sqlCon.Open() ' see if returns connection error 
                 Dim sqlCmd = sqlCon.CreateCommand
@@ -619,7 +619,7 @@ Namespace 닏
 
             str1 = StringTable.닠닢()
 
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
 
             Dim retList As New List(Of String)
@@ -664,7 +664,7 @@ Namespace 닏
 
             ' returns list of cell names
             Dim str1 As String = StringTable.닠님()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             CellNameToId.Clear()
             CellIdToName.Clear()
@@ -702,7 +702,7 @@ Namespace 닏
 
             ' returns list of versions
             Dim str1 As String = StringTable.닠닋()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
             Dim RetList As New Dictionary(Of Integer, String)
 
 
@@ -738,7 +738,7 @@ Namespace 닏
             Dim j As Integer = listId
 
             Dim str1 As String = StringTable.닠늪() & j & StringTable.닠늑()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
             Dim RetList As New Dictionary(Of Integer, String)
             RetList.Add(StringTable.늅느(), StringTable.닟())
 
@@ -777,7 +777,7 @@ Namespace 닏
 
 
             Dim str1 As String = StringTable.닠뉻()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
 
             Dim RetList As New Dictionary(Of Integer, String)
@@ -810,7 +810,7 @@ Namespace 닏
         Public Function GetTypeList(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
 
             Dim str1 As String = StringTable.닠느()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             Dim RetList As New Dictionary(Of Integer, String)
 
@@ -845,7 +845,7 @@ Namespace 닏
             ' gets local list of Control Make
 
             Dim str1 As String = StringTable.닠늓()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
             MakeNameToId.Clear()
             MakeIdToName.Clear()
 
@@ -885,7 +885,7 @@ Namespace 닏
 
             Dim str1 As String = StringTable.닠닦() & makeId & StringTable.닠닐()
 
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             Dim RetList As New Dictionary(Of Integer, String)
 
@@ -919,7 +919,7 @@ Namespace 닏
 
             ' returns list of Shapes
             Dim str1 As String = StringTable.닠늙()
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             ShapeNameToId.Clear()
             ShapeIdToName.Clear()
@@ -960,7 +960,7 @@ Namespace 닏
             Dim str1 As String = StringTable.닠닩()
 
 
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             Dim RetList As New Dictionary(Of Integer, String)
             RetList.Add(0, StringTable.닟())
@@ -994,7 +994,7 @@ Namespace 닏
 
             Dim str1 As String = StringTable.닠닥()
 
-            Dim connStr = 늇.닏(server, user, password, database)
+            Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
             Dim RetList = New List(Of String)
 
             If database.Length = 0 Or ServerConnected = False Then Return RetList

@@ -58,7 +58,7 @@ Public Class PaymentEditForm
         cbFlag.ValueMember = "Key"
         cbPaymentDeadline.DisplayMember = "Value"
         cbPaymentDeadline.ValueMember = "Key"
-        cbStash.DataSource = New BindingSource(늑.닡(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
+        cbStash.DataSource = New BindingSource(Wspolne.PobierzMagazyny(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
         cbTreat.DataSource = New BindingSource(GetControlMakeList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
         cbGroup.DataSource = New BindingSource(GetMakeModelList(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password")), Nothing)
         cbFlag.DataSource = New BindingSource(GetListById(ConfigurationManager.Settings("Server"), ConfigurationManager.Settings("Database"), ConfigurationManager.Settings("User"), ConfigurationManager.Settings("Password"), 8), Nothing)
@@ -77,9 +77,9 @@ Public Class PaymentEditForm
         ' the current tile only when the tile ID is positive.
         If Not isTemplate Then
             TabControl1.TabPages.Remove(TabPage4)
-            If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 Then
-                If Me.cbStash.FindStringExact(늑.늳닩(늑.늳닆)) >= 0 Then
-                    Me.cbStash.Text = 늑.늳닩(늑.늳닆)
+            If Wspolne.WybranyMagazyn <> 0 AndAlso Wspolne.WybranyMagazyn > 0 Then
+                If Me.cbStash.FindStringExact(Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)) >= 0 Then
+                    Me.cbStash.Text = Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)
                 End If
             End If
         End If
@@ -90,7 +90,7 @@ Public Class PaymentEditForm
             Dim contract = New Klasy.CyklGT()
             contract.Wczytaj(contractID)
             Me.txtName.Text = contract.Nazwa
-            cbStash.Text = 늑.늳닩(contract.MagazynId)
+            cbStash.Text = Wspolne.NazwyMagazynow(contract.MagazynId)
             cbPaymentMethod.SelectedValue = contract.FormaPlatnosci
             cbPaymentDeadline.SelectedValue = contract.KredytId
             cbDocType.SelectedValue = contract.TypDokumentu
@@ -137,14 +137,14 @@ Public Class PaymentEditForm
             Exit Sub
         End If
         ' The tiles map turns the selected board into the StashID that is saved.
-        If Not 늑.늳닥.ContainsKey(Me.cbStash.SelectedValue) Then
+        If Not Wspolne.IdMagazynow.ContainsKey(Me.cbStash.SelectedValue) Then
             MsgBox(Messages.Please_select_a_valid_tile, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Dim contract As New Klasy.CyklGT()
         contract.Tryb = 2
         contract.Nazwa = Me.txtName.Text
-        contract.MagazynId = 늑.늳닥.Item(Me.cbStash.SelectedValue)
+        contract.MagazynId = Wspolne.IdMagazynow.Item(Me.cbStash.SelectedValue)
         contract.Interwal = Me.numInterval.Value
         contract.JednostkaInterwalu = (Me.cbPeriod.SelectedValue)
         contract.KredytId = (Me.cbPaymentDeadline.SelectedValue)

@@ -1,4 +1,4 @@
-Imports 닏.늑
+Imports 닏.Wspolne
 Imports System.Net
 
 Namespace 닏
@@ -17,7 +17,7 @@ Public Class ReleaseNotesForm
 
     Private Sub btnOpenUpdateLink_Click(sender As Object, e As EventArgs) Handles btnOpenUpdateLink.Click
         Try
-            If 늑.늳닜.닌.Contains(".zip") Then
+            If Wspolne.늳닜.닌.Contains(".zip") Then
                 updateFilePath = IO.Path.GetTempPath() & Guid.NewGuid().ToString & ".zip"
 
                 Dim frm As New WebClient
@@ -25,13 +25,13 @@ Public Class ReleaseNotesForm
                 AddHandler frm.DownloadProgressChanged, AddressOf WebClient_DownloadProgressChanged
                 AddHandler frm.DownloadFileCompleted, AddressOf WebClient_DownloadFileCompleted
 
-                frm.DownloadFileAsync(New Uri(늑.늳닜.닌), updateFilePath)
+                frm.DownloadFileAsync(New Uri(Wspolne.늳닜.닌), updateFilePath)
 
                 Me.btnOpenUpdateLink.Visible = False
                 Me.ProgressBar.Visible = True
                 Me.Cursor = Cursors.WaitCursor
             Else
-                Process.Start(늑.늳닜.닌)
+                Process.Start(Wspolne.늳닜.닌)
             End If
         Catch ex As Exception
             MsgBox("Chyba při stahování aktualizace: " & ex.Message, MsgBoxStyle.Critical)
@@ -72,8 +72,8 @@ Public Class ReleaseNotesForm
         webVersionHistory.Navigate("https://archive.example/versions/notes.php?id=" & randomId)
         webVersionHistory.Refresh(WebBrowserRefreshOption.Completely)
 
-        If 늑.늳닜.뉷 Then
-            Me.lblMessage.Text = "Dostupná aktualizace! (verze " & 늑.늳닜.뉸 & ")"
+        If Wspolne.늳닜.뉷 Then
+            Me.lblMessage.Text = "Dostupná aktualizace! (verze " & Wspolne.늳닜.뉸 & ")"
             Me.lblMessage.ForeColor = Color.OrangeRed
         Else
             Me.btnOpenUpdateLink.Enabled = False

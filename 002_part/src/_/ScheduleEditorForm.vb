@@ -67,21 +67,21 @@ Namespace 닏
             cbPeriod.DataSource = New BindingSource(periods, Nothing)
             cbDocType.DisplayMember = StringTable.늣() : cbDocType.ValueMember = StringTable.늿()
             cbDocType.DataSource = New BindingSource(docTypes, Nothing)
-            cbStash.DataSource = New BindingSource(늑.닡(늑.늳늎(StringTable.닅()), 늑.늳늎(StringTable.뉴()), 늑.늳늎(StringTable.늷()), 늑.늳늎(StringTable.닃())), Nothing)
+            cbStash.DataSource = New BindingSource(Wspolne.PobierzMagazyny(Wspolne.Konfiguracja(StringTable.닅()), Wspolne.Konfiguracja(StringTable.뉴()), Wspolne.Konfiguracja(StringTable.늷()), Wspolne.Konfiguracja(StringTable.닃())), Nothing)
             cbDocType.SelectedIndex = 0
             cbStash.SelectedIndex = 0
             cbPeriod.SelectedIndex = 2
             If 늛닏 = False Then
                 TabControl1.TabPages.Remove(TabPage4)
-                If 늑.늳닆 <> 0 AndAlso 늑.늳닆 > 0 AndAlso cbStash.FindStringExact(늑.늳닩(늑.늳닆)) >= 0 Then
-                    cbStash.Text = 늑.늳닩(늑.늳닆)
+                If Wspolne.WybranyMagazyn <> 0 AndAlso Wspolne.WybranyMagazyn > 0 AndAlso cbStash.FindStringExact(Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)) >= 0 Then
+                    cbStash.Text = Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)
                 End If
             End If
             If 늛닏 = True Then
                 Text = StringTable.닡늪()
                 Dim schedule As New Klasy.CyklGT
                 schedule.Wczytaj(늛늅)
-                txtName.Text = schedule.Nazwa : numInterval.Value = schedule.Interwal : cbDocType.SelectedValue = schedule.TypDokumentu : cbPeriod.SelectedValue = schedule.JednostkaInterwalu : dtStart.Value = schedule.DataStartu : chkAutoRetry.Checked = schedule.Wstrzymany : chkPDF.Checked = schedule.ZapisujPdf : txtRemarks.Text = schedule.UwagiSzablon : txtPDFFolder.Text = schedule.KatalogPdf : cbStash.Text = 늑.늳닩(schedule.MagazynId) : chkAlignToLastDay.Checked = schedule.KoniecMiesiaca
+                txtName.Text = schedule.Nazwa : numInterval.Value = schedule.Interwal : cbDocType.SelectedValue = schedule.TypDokumentu : cbPeriod.SelectedValue = schedule.JednostkaInterwalu : dtStart.Value = schedule.DataStartu : chkAutoRetry.Checked = schedule.Wstrzymany : chkPDF.Checked = schedule.ZapisujPdf : txtRemarks.Text = schedule.UwagiSzablon : txtPDFFolder.Text = schedule.KatalogPdf : cbStash.Text = Wspolne.NazwyMagazynow(schedule.MagazynId) : chkAlignToLastDay.Checked = schedule.KoniecMiesiaca
                 ' #12:00:00 AM# is the default Date value. btnSave_Click stores it when the end
                 ' date is unchecked, so here it means "no end date".
                 If schedule.DataKonca = #12:00:00 AM# Then
@@ -127,15 +127,15 @@ Namespace 닏
                 Exit Sub
             End If
 
-            ' The save and the ERP filter both index 늑.늳닥 with this value, so a value missing from
-            ' it is rejected before anything is written.
-            If 늑.늳닥.ContainsKey(CStr(cbStash.SelectedValue)) = False Then
+            ' The save and the ERP filter both index Wspolne.IdMagazynow with this value, so a value
+            ' missing from it is rejected before anything is written.
+            If Wspolne.IdMagazynow.ContainsKey(CStr(cbStash.SelectedValue)) = False Then
                 MsgBox(StringTable.닡느(), MsgBoxStyle.Exclamation + vbOKOnly)
                 Exit Sub
             End If
 
             Dim schedule As New Klasy.CyklGT
-            schedule.Tryb = 1 : schedule.Nazwa = txtName.Text : schedule.TypDokumentu = CStr(cbDocType.SelectedValue) : schedule.MagazynId = 늑.늳닥(CStr(cbStash.SelectedValue))
+            schedule.Tryb = 1 : schedule.Nazwa = txtName.Text : schedule.TypDokumentu = CStr(cbDocType.SelectedValue) : schedule.MagazynId = Wspolne.IdMagazynow(CStr(cbStash.SelectedValue))
             schedule.DokumentyJson = Newtonsoft.Json.JsonConvert.SerializeObject(documentsTable)
             ' The round trip through ToShortDateString drops the time of day. For example, a
             ' picker value of 14:30 is stored as midnight of the same day.
@@ -181,16 +181,16 @@ Namespace 닏
         End Sub
 
         Private Sub btnCopyBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyBrowse.Click
-            If 늑.늳뉵.Polacz(False) = False Then
-                MsgBox(StringTable.닡닊() & 늑.늳뉵.OpisBledu, vbCritical + vbOKOnly)
+            If Wspolne.Sfera.Polacz(False) = False Then
+                MsgBox(StringTable.닡닊() & Wspolne.Sfera.OpisBledu, vbCritical + vbOKOnly)
                 Exit Sub
             End If
 
             ' These calls are late-bound, so a wrong member name fails only at run time, when the
             ' button is clicked.
-            CallByName(늑.늳뉵.Podmiot, StringTable.닡늒(), CallType.Let, 늑.늳닥(CStr(cbStash.SelectedValue)))
-            CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닱(), CallType.Get), StringTable.닔(), CallType.Let, False)
-            Dim documentFilter As Object = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닡닱(), CallType.Get), StringTable.닡닔(), CallType.Get)
+            CallByName(Wspolne.Sfera.Podmiot, StringTable.닡늒(), CallType.Let, Wspolne.IdMagazynow(CStr(cbStash.SelectedValue)))
+            CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.닱(), CallType.Get), StringTable.닔(), CallType.Let, False)
+            Dim documentFilter As Object = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.닡닱(), CallType.Get), StringTable.닡닔(), CallType.Get)
             ' The first two document types filter sales and the third filters purchases. Any other
             ' value leaves the filter option unchanged.
             Select Case cbDocType.SelectedValue
@@ -204,13 +204,13 @@ Namespace 닏
             CallByName(documentFilter, StringTable.닡늕(), CallType.Let, InsERT.FiltrOkresEnum.Dowolny) : CallByName(documentFilter, StringTable.닡닭(), CallType.Let, True) : CallByName(documentFilter, StringTable.닡늫(), CallType.Method)
             Cursor = Cursors.WaitCursor
             For Each document As InsERT.SuDokument In CallByName(documentFilter, StringTable.닡늊(), CallType.Get)
-                Dim contractor As InsERT.Kontrahent = CallByName(CallByName(늑.늳뉵.Podmiot, StringTable.닡늾(), CallType.Get), StringTable.닡늲(), CallType.Get, CLng(document.KontrahentId))
+                Dim contractor As InsERT.Kontrahent = CallByName(CallByName(Wspolne.Sfera.Podmiot, StringTable.닡늾(), CallType.Get), StringTable.닡늲(), CallType.Get, CLng(document.KontrahentId))
                 ' Documents already in the list are skipped, including rows loaded from a saved
                 ' task. The hidden first column holds document.Numer.
                 If documentsBinding.Find(StringTable.닡늞(), document.Numer) = -1 Then
-                    ' Gross value is used when 늑.늳늎(StringTable.늅닙()) equals 1; otherwise net
-                    ' value is used.
-                    documentsTable.Rows.Add(document.Numer, document.NumerPelny, DateTime.Parse(CStr(document.DataWystawienia)).ToShortDateString, contractor.Nazwa, If(CDbl(늑.늳늎(StringTable.늅닙())) = 1, document.WartoscBrutto, document.WartoscNetto))
+                    ' Gross value is used when Wspolne.Konfiguracja(StringTable.늅닙()) equals 1;
+                    ' otherwise net value is used.
+                    documentsTable.Rows.Add(document.Numer, document.NumerPelny, DateTime.Parse(CStr(document.DataWystawienia)).ToShortDateString, contractor.Nazwa, If(CDbl(Wspolne.Konfiguracja(StringTable.늅닙())) = 1, document.WartoscBrutto, document.WartoscNetto))
                 End If
             Next
             Cursor = Cursors.Default

@@ -80,7 +80,7 @@ Namespace 닏
             ConfigData("TaskPassword") = txtTaskPassword.Text
             ' The elevated process below receives only the task name, so the schedule is saved
             ' before it starts.
-            늑.늳늷.Save(False)
+            Wspolne.PlikKonfiguracji.Save(False)
 
             ' This is only a warning; the task is still created.
             If ConfigData("TaskScheduleEnabled") AndAlso (ConfigData("TaskScheduleRepeatOn") = "weekly.day1" And CheckIfDayIsCorrect(ConfigData("TaskScheduleDayInterval")) = False) Then
@@ -97,7 +97,7 @@ Namespace 닏
                 elevatedProcess.WorkingDirectory = Environment.CurrentDirectory
                 elevatedProcess.FileName = Application.ExecutablePath
                 elevatedProcess.Verb = "runas"
-                elevatedProcess.Arguments = "/updatetask " + 늑.늳닅.InstanceName + ""
+                elevatedProcess.Arguments = "/updatetask " + Wspolne.Foldery.InstanceName + ""
 
                 Process.Start(elevatedProcess)
             End If
@@ -113,24 +113,24 @@ Namespace 닏
             If ConfigData("TaskScheduleEnabled") Then
                 ' The old task is removed first so the new settings replace it rather than
                 ' conflict with it.
-                If CalbeVik_Config.Helper.TaskExists(늑.늳닅.InstanceName) Then CalbeVik_Config.Helper.DeleteTask(늑.늳닅.InstanceName)
+                If CalbeVik_Config.Helper.TaskExists(Wspolne.Foldery.InstanceName) Then CalbeVik_Config.Helper.DeleteTask(Wspolne.Foldery.InstanceName)
 
                 If ConfigData("TaskRunWithPrivileges") Then 'Tworzenie taska
                     ' The third argument is the weekday list for "weekly" and the day count
                     ' otherwise.
-                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName,
+                    CalbeVik_Config.Helper.CreateTask(Wspolne.Foldery.InstanceName,
                                        ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
                                    ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
                                    ConfigData("TaskUsername"), ConfigData("TaskPassword"))
                 Else
-                    CalbeVik_Config.Helper.CreateTask(늑.늳닅.InstanceName,
+                    CalbeVik_Config.Helper.CreateTask(Wspolne.Foldery.InstanceName,
                                        ConfigData("TaskScheduleRepeatOn"), If(ConfigData("TaskScheduleRepeatOn") = "weekly", ConfigData("TaskScheduleWeekly"), ConfigData("TaskScheduleDayInterval")),
                                    ConfigData("TaskScheduleStartHour"), ConfigData("TaskScheduleStartDay"),
                                    Nothing, Nothing)
                 End If
 
             Else
-                CalbeVik_Config.Helper.DeleteTask(늑.늳닅.InstanceName)
+                CalbeVik_Config.Helper.DeleteTask(Wspolne.Foldery.InstanceName)
             End If
         End Sub
 

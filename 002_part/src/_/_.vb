@@ -11,13 +11,13 @@ Public Class 닇
         Close()
     End Sub
     Private Sub LoadProfiles(sender As Object, e As EventArgs) Handles MyBase.Load
-        If Not 늑.늅() Then
+        If Not Wspolne.PolaczenieSql() Then
             MessageBox.Show(Global.Resources.StringTable.닓())
             Close()
             Return
         End If
 
-        Dim profiles As DataTable = 늑.늳닅.GetInstances(True)
+        Dim profiles As DataTable = Wspolne.Foldery.GetInstances(True)
         ' Only the four designer columns are shown; they bind through DataPropertyName.
         Me.dgProfiles.AutoGenerateColumns = False
         Me.dgProfiles.DataSource = profiles
@@ -34,7 +34,7 @@ Public Class 닇
         If profileName = Global.Resources.StringTable.늅늩() Then
             MsgBox(Global.Resources.StringTable.늅늈(), vbExclamation)
             Return
-        ElseIf 늑.늳닅.InstanceName = profileName Then
+        ElseIf Wspolne.Foldery.InstanceName = profileName Then
             MsgBox(Global.Resources.StringTable.늅닰(), vbExclamation)
             Return
         End If
@@ -43,7 +43,7 @@ Public Class 닇
 
         If answer = DialogResult.Yes Then
             ' A profile that could not be deleted keeps its task and menu entry.
-            If Not 늑.늳닅.DeleteInstance(profileName) Then Return
+            If Not Wspolne.Foldery.DeleteInstance(profileName) Then Return
             ' Column 3 is colSchedule. It is read before LoadProfiles rebinds the grid and the
             ' selection can change. It is compared with 닟 first because CBool throws on text that
             ' is not a Boolean.
@@ -72,7 +72,7 @@ Public Class 닇
         If profileName = Global.Resources.StringTable.늅늩() Then
             MsgBox(Global.Resources.StringTable.늅늎(), vbExclamation)
             Return
-        ElseIf 늑.늳닅.InstanceName = profileName Then
+        ElseIf Wspolne.Foldery.InstanceName = profileName Then
             MsgBox(Global.Resources.StringTable.늅닰(), vbExclamation)
             Return
         End If
@@ -87,12 +87,12 @@ Public Class 닇
             Return
         End If
 
-        If 늑.늳닅.InstanceExists(newName) Then
+        If Wspolne.Foldery.InstanceExists(newName) Then
             MsgBox(Global.Resources.StringTable.늅뉴(), vbExclamation)
             Return
         End If
 
-        If Not 늑.늳닅.RenameInstance(profileName, newName) Then Return
+        If Not Wspolne.Foldery.RenameInstance(profileName, newName) Then Return
         If (Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString() <> Global.Resources.StringTable.닟()) Then
             If (CBool(Me.dgProfiles.SelectedRows(0).Cells(3).Value.ToString())) Then
                 CalbeVik_Config.Helper.DeleteTask(profileName)

@@ -9,10 +9,10 @@ Public Class 님
         If txtLicenseKey.Text.Length = 0 Then
             MsgBox("Wpisz licencję.")
         Else
-            늑.늳닜.늖 = txtLicenseKey.Text
-            If 늑.늳닜.닠() Then
-                늑.늳닜.닇()
-                늑.늳닜.늳()
+            Wspolne.늳닜.늖 = txtLicenseKey.Text
+            If Wspolne.늳닜.닠() Then
+                Wspolne.늳닜.닇()
+                Wspolne.늳닜.늳()
                 MsgBox("Licencja została aktywowana, program uruchomi się ponownie.", MsgBoxStyle.Information)
                 ' Application.Exit returns after asking the forms to close, so the next line still
                 ' runs and starts a new instance.
@@ -34,7 +34,7 @@ Public Class 님
 
         ' Only when 닙 equals 1 are the buttons swapped; otherwise the designer defaults stay, with
         ' activation enabled and deactivation disabled.
-        If 늑.늳닜.닙 = 1 Then
+        If Wspolne.늳닜.닙 = 1 Then
             txtLicenseStatus.Font = New Font(txtLicenseStatus.Font.FontFamily, 8, FontStyle.Bold)
             txtLicenseStatus.ForeColor = Color.Green
             txtLicenseKey.ReadOnly = True
@@ -42,10 +42,10 @@ Public Class 님
             btnDeactivate.Enabled = True
         End If
 
-        txtLicenseStatus.Text = 늑.늳닜.늅()
-        txtLicenseHolder.Text = 늑.늳닜.뉺
-        txtLicenseNIP.Text = 늑.늳닜.닫
-        txtLicenseKey.Text = 늑.늳닜.늖
+        txtLicenseStatus.Text = Wspolne.늳닜.늅()
+        txtLicenseHolder.Text = Wspolne.늳닜.뉺
+        txtLicenseNIP.Text = Wspolne.늳닜.닫
+        txtLicenseKey.Text = Wspolne.늳닜.늖
 
         Dim dirPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().CodeBase)
         ' CodeBase is a file URI, so LocalPath turns the directory back into a file system path
@@ -65,7 +65,7 @@ Public Class 님
         If result = DialogResult.No Then
 
         Else
-            If 늑.늳닜.늢() Then
+            If Wspolne.늳닜.늢() Then
                 MsgBox("Licencja została pomyślnie wyrejestrowana, program uruchomi się ponownie.", MsgBoxStyle.Information)
                 Application.Exit()
                 System.Diagnostics.Process.Start(Application.ExecutablePath)
