@@ -29,7 +29,7 @@ Public Class WindowTests
         Finally
             RemoveHandler Application.Idle, zamykacz
         End Try
-        For Each ekran In {"닇", "ConnectionSettingsForm", "MailSettingsForm", "닯", "TaskScheduleForm", "ScheduleEditorForm", "PaymentEditForm", "님", "ReleaseNotesForm"}
+        For Each ekran In {"ProfilesForm", "ConnectionSettingsForm", "MailSettingsForm", "GeneralSettingsForm", "TaskScheduleForm", "ScheduleEditorForm", "PaymentEditForm", "AboutForm", "ReleaseNotesForm"}
             Assert.Contains(ekran, otwarte)
         Next
         Assert.True(okno.Visible)

@@ -18,13 +18,13 @@ Public Class MainForm
         Text = "CalbeVik"
         Size = New Size(900, 520)
         StartPosition = FormStartPosition.CenterScreen
-        mnuProfile.DropDownItems.Add("Profile...", Nothing, Sub() Pokaz(New 닇))
+        mnuProfile.DropDownItems.Add("Profile...", Nothing, Sub() Pokaz(New ProfilesForm))
         mnuProfile.DropDownItems.Add("Nowy profil...", Nothing, AddressOf NowyProfil)
         mnuProfile.DropDownItems.Add(New ToolStripSeparator)
         Dim ustawienia As New ToolStripMenuItem("Ustawienia")
         ustawienia.DropDownItems.Add("Połączenie...", Nothing, Sub() Pokaz(New ConnectionSettingsForm))
         ustawienia.DropDownItems.Add("Poczta...", Nothing, Sub() Pokaz(New MailSettingsForm))
-        ustawienia.DropDownItems.Add("Ogólne...", Nothing, Sub() Pokaz(New 닯))
+        ustawienia.DropDownItems.Add("Ogólne...", Nothing, Sub() Pokaz(New GeneralSettingsForm))
         ustawienia.DropDownItems.Add("Zadanie Windows...", Nothing, Sub() Pokaz(New TaskScheduleForm))
         Dim harmonogramy As New ToolStripMenuItem("Harmonogramy")
         harmonogramy.DropDownItems.Add("Nowy (kopie dokumentów)...", Nothing, Sub() Pokaz(New ScheduleEditorForm))
@@ -33,7 +33,7 @@ Public Class MainForm
         harmonogramy.DropDownItems.Add("Usuń", Nothing, AddressOf Usun)
         harmonogramy.DropDownItems.Add("Uruchom teraz", Nothing, AddressOf Uruchom)
         Dim pomoc As New ToolStripMenuItem("Pomoc")
-        pomoc.DropDownItems.Add("O programie...", Nothing, Sub() Pokaz(New 님))
+        pomoc.DropDownItems.Add("O programie...", Nothing, Sub() Pokaz(New AboutForm))
         pomoc.DropDownItems.Add("Historia zmian...", Nothing, Sub() Pokaz(New ReleaseNotesForm))
         menu.Items.AddRange(New ToolStripItem() {mnuProfile, ustawienia, harmonogramy, pomoc})
         Controls.Add(gridSchedules)
@@ -107,7 +107,7 @@ Public Class MainForm
         Dim wiersz As DataGridViewRow = Wybrany()
         If wiersz Is Nothing Then Return
         If CInt(wiersz.Cells(7).Value) = Klasy.CyklGT.TrybKopia Then
-            Pokaz(New ScheduleEditorForm With {.늛닏 = True, .늛늅 = CInt(wiersz.Cells(0).Value)})
+            Pokaz(New ScheduleEditorForm With {.IsEditing = True, .EditingId = CInt(wiersz.Cells(0).Value)})
         Else
             Pokaz(New PaymentEditForm With {.isTemplate = True, .contractID = CInt(wiersz.Cells(0).Value)})
         End If

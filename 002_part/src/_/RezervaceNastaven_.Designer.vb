@@ -1,6 +1,6 @@
 Namespace 닏
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class 닯
+Partial Class GeneralSettingsForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -23,7 +23,7 @@ Partial Class 닯
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(닯))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GeneralSettingsForm))
         Me.Label14 = New System.Windows.Forms.Label()
         Me.cbPriceType = New System.Windows.Forms.ComboBox()
         Me.Label13 = New System.Windows.Forms.Label()

@@ -1,7 +1,7 @@
 Imports Resources
 
 Namespace 닏
-Public Class 닯
+Public Class GeneralSettingsForm
 
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' A failed read or conversion is skipped, leaving that control at its default.

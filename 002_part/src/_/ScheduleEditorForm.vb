@@ -11,12 +11,12 @@ Namespace 닏
         Private documentsTable As New DataTable
         Private documentsBinding As New BindingSource
         ''' <summary>
-        ''' Set 늛닏 and 늛늅 before the form is shown, because Load reads them. When 늛닏 is True, the
-        ''' record keyed by 늛늅 is loaded and later updated. Otherwise a new record is created and
-        ''' the history tab is removed.
+        ''' Set IsEditing and EditingId before the form is shown, because Load reads them. When
+        ''' IsEditing is True, the record keyed by EditingId is loaded and later updated. Otherwise a
+        ''' new record is created and the history tab is removed.
         ''' </summary>
-        Public 늛닏 As Boolean = False
-        Public 늛늅 As Integer
+        Public IsEditing As Boolean = False
+        Public EditingId As Integer
 
         Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
             Close()
@@ -71,16 +71,16 @@ Namespace 닏
             cbDocType.SelectedIndex = 0
             cbStash.SelectedIndex = 0
             cbPeriod.SelectedIndex = 2
-            If 늛닏 = False Then
+            If IsEditing = False Then
                 TabControl1.TabPages.Remove(TabPage4)
                 If Wspolne.WybranyMagazyn <> 0 AndAlso Wspolne.WybranyMagazyn > 0 AndAlso cbStash.FindStringExact(Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)) >= 0 Then
                     cbStash.Text = Wspolne.NazwyMagazynow(Wspolne.WybranyMagazyn)
                 End If
             End If
-            If 늛닏 = True Then
+            If IsEditing = True Then
                 Text = StringTable.닡늪()
                 Dim schedule As New Klasy.CyklGT
-                schedule.Wczytaj(늛늅)
+                schedule.Wczytaj(EditingId)
                 txtName.Text = schedule.Nazwa : numInterval.Value = schedule.Interwal : cbDocType.SelectedValue = schedule.TypDokumentu : cbPeriod.SelectedValue = schedule.JednostkaInterwalu : dtStart.Value = schedule.DataStartu : chkAutoRetry.Checked = schedule.Wstrzymany : chkPDF.Checked = schedule.ZapisujPdf : txtRemarks.Text = schedule.UwagiSzablon : txtPDFFolder.Text = schedule.KatalogPdf : cbStash.Text = Wspolne.NazwyMagazynow(schedule.MagazynId) : chkAlignToLastDay.Checked = schedule.KoniecMiesiaca
                 ' #12:00:00 AM# is the default Date value. btnSave_Click stores it when the end
                 ' date is unchecked, so here it means "no end date".
@@ -147,8 +147,8 @@ Namespace 닏
             End If
             schedule.ZapisujPdf = chkPDF.Checked : schedule.KatalogPdf = txtPDFFolder.Text : schedule.Wstrzymany = chkAutoRetry.Checked : schedule.Aktywny = chkActive.Checked
 
-            If 늛닏 = True Then
-                schedule.Aktualizuj(늛늅)
+            If IsEditing = True Then
+                schedule.Aktualizuj(EditingId)
             Else
                 schedule.Dodaj()
             End If

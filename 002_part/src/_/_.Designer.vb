@@ -1,6 +1,6 @@
 Namespace 닏
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class 닇
+Partial Class ProfilesForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -118,7 +118,7 @@ Partial Class 닇
         Me.colSchedule.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
         Me.colSchedule.TrueValue = Global.Resources.StringTable.늅닦()
         '
-        '닇
+        'ProfilesForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

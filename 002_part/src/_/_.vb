@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 Namespace 닏
-Public Class 닇
+Public Class ProfilesForm
     Sub New()
 
         ' This call is required by the designer.

@@ -1,6 +1,6 @@
 Namespace 닏
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class 님
+Partial Class AboutForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -23,7 +23,7 @@ Partial Class 님
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(님))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AboutForm))
         Me.richLicenseText = New System.Windows.Forms.RichTextBox()
         Me.txtLicenseStatus = New System.Windows.Forms.TextBox()
         Me.Label23 = New System.Windows.Forms.Label()

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Namespace 닏
-Public Class 님
+Public Class AboutForm
 
     Private Sub btnActivate_Click(sender As Object, e As EventArgs) Handles btnActivate.Click
 
