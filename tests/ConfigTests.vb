@@ -1,6 +1,6 @@
 Imports System.IO
 Imports Xunit
-Imports 닏
+Imports CalbeVik_Config
 
 Public Class ConfigTests
     <Fact>

@@ -3,7 +3,7 @@ Imports Xunit
 
 Public Class RunnerTests
     Private Shared Function Uruchom(ParamArray args() As String) As String()
-        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(퇎.SzyfrHasel).Assembly.Location), "CalbeVik.exe")
+        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(CalbeVik.SzyfrHasel).Assembly.Location), "CalbeVik.exe")
         Dim info As New ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using proces As Process = Process.Start(info)
             Dim wyjscie As String = proces.StandardOutput.ReadToEnd()
@@ -30,7 +30,7 @@ Public Class RunnerTests
 
     <Fact>
     Public Sub LicenceServerRefusesActivationAndDeactivation()
-        Dim licencja As New 퇎.퇜
+        Dim licencja As New CalbeVik.퇜
         licencja.퇔()
         Assert.False(licencja.t())
         licencja.늖 = "KLUCZ-1234"

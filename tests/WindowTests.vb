@@ -1,5 +1,5 @@
 Imports Xunit
-Imports 닏
+Imports CalbeVik_Config
 
 ' The window tests share the WinForms message loop and Application.OpenForms, so no two tests run at once.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>

@@ -5,7 +5,7 @@ Namespace CalbeVik
 Public Class Globalne
     Public Shared Baza As New Sql
     Public Shared Konfiguracja As New Dictionary(Of String, String)
-    Public Shared Szyfrowanie As New 퇎.SzyfrHasel
+    Public Shared Szyfrowanie As New CalbeVik.SzyfrHasel
 
     Public Shared Sub PokazBlad(ByVal komunikat As String)
         Console.WriteLine(komunikat)

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports InsERT
 
-Namespace 퇎
+Namespace CalbeVik
 Partial Public Class CyklGT
     Public Function Wykonaj(ByVal fixedSize As Boolean)
         Dim result As Boolean

@@ -1,4 +1,4 @@
-Namespace 퇎
+Namespace CalbeVik
 ''' <summary>
 ''' The licence client of both programs: it keeps the licence key on this machine and asks the
 ''' licence server whether the key is valid, to activate it and to deactivate it.

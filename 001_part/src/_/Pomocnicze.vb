@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 
-Namespace 퇎
+Namespace CalbeVik
 ''' <summary>
 ''' The cipher of the passwords kept in a settings file: Szyfruj encrypts, Odszyfruj reads it back.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Net.Security
 Imports System.Text.RegularExpressions
-Namespace 퇎
+Namespace CalbeVik
 Module Program
     Public SettingValues As New Dictionary(Of String, String)
 

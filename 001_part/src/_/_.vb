@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports InsERT
-Namespace 퇎
+Namespace CalbeVik
 Public Class CyklGT
     Public Id As Integer
     Public Tryb As Integer

@@ -1,4 +1,4 @@
-Namespace 닏
+Namespace CalbeVik_Config
     Public Class ConnectionSettingsForm
         Private SettingsChanged As Boolean = False
 

@@ -3,7 +3,7 @@ Imports Microsoft.VisualBasic.FileIO
 Imports Microsoft.Win32
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class DbRecord
     Public Name As String
     Public RecordType As String

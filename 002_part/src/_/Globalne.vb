@@ -1,6 +1,6 @@
 Imports Microsoft.Win32.TaskScheduler
 
-Namespace 닏
+Namespace CalbeVik_Config
 ''' <summary>
 ''' The configuration program's globals: the profile's settings and settings file, its folders,
 ''' the ERP session, the licence, the warehouses and the database check.
@@ -10,7 +10,7 @@ Public Module Wspolne
     Public PlikKonfiguracji As New PlikUstawien
     Public Foldery As New InstanceFolders
     Public Sfera As New Sql.Konekcja
-    Public 늳닜 As New 퇎.퇜
+    Public 늳닜 As New CalbeVik.퇜
     ''' <summary>Warehouses: id (as text) to id, id to name, and the one chosen in the main window.</summary>
     Public IdMagazynow As New Dictionary(Of String, Integer)
     Public NazwyMagazynow As New Dictionary(Of Integer, String)
@@ -118,7 +118,7 @@ Public Class Polaczenia
     End Function
 
     Public Shared Function ConnectionString(ByVal server As String, ByVal user As String, ByVal password As String, Optional ByVal database As String = "") As String
-        Return 퇎.Pomocnicze.Polaczenie(server, database, user, password)
+        Return CalbeVik.Pomocnicze.Polaczenie(server, database, user, password)
     End Function
 End Class
 

@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 Imports System.IO
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class InstanceFolders
     Public InstancePath As String
     Public ConfigFilePath As String

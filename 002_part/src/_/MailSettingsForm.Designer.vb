@@ -1,6 +1,6 @@
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MailSettingsForm
     Inherits System.Windows.Forms.Form

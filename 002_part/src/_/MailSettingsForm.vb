@@ -4,7 +4,7 @@ Imports MailKit.Security
 Imports MimeKit
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class MailSettingsForm
     Public Sub New()
         InitializeComponent()
@@ -62,7 +62,7 @@ Public Class MailSettingsForm
     End Sub
 
     Private Sub btnMailTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMailTest.Click
-        Dim validator As New 퇎.EmailValidator()
+        Dim validator As New CalbeVik.EmailValidator()
         Dim recipient As String
 
         ' Checks the four fields needed to log in. The report address is not required here.

@@ -1,6 +1,6 @@
 Imports CalbeVik_Config
 
-Namespace 닏
+Namespace CalbeVik_Config
 ''' <summary>
 ''' The main window: the profile's schedules and the commands that open every screen.
 ''' </summary>
@@ -151,9 +151,9 @@ Partial Friend Class MyApplication
     ''' </summary>
     Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
         If e.CommandLine.Count = 0 Then Return
-        Global.닏.MainForm.Wczytaj(e.CommandLine.Last())
+        Global.CalbeVik_Config.MainForm.Wczytaj(e.CommandLine.Last())
         Try
-            Global.닏.TaskScheduleForm.UpdateTask()
+            Global.CalbeVik_Config.TaskScheduleForm.UpdateTask()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try

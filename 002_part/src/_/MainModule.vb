@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Security.AccessControl
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
     Module MainModule
         Public BuildIdToName As New Dictionary(Of String, String)    ' ID to Name
         Public BuildNameToId As New Dictionary(Of String, String)  ' Name To ID
@@ -31,7 +31,7 @@ Namespace 닏
         Public ConnectionInfo As New Polaczenia
         Public TimeTracker As New Klasy.CyklGT
         Public TaskTracker As New Klasy.Historia
-        Public Utilities As New 퇎.EmailValidator
+        Public Utilities As New CalbeVik.EmailValidator
         Public UserInfo As New Uzytkownik
 #End Region
 

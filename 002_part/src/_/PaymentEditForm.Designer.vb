@@ -1,4 +1,4 @@
-Namespace 닏
+Namespace CalbeVik_Config
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class PaymentEditForm
     Inherits System.Windows.Forms.Form

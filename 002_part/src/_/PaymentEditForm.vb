@@ -1,4 +1,4 @@
-Namespace 닏
+Namespace CalbeVik_Config
 ''' <summary>
 ''' Creates a scheduled task, or edits one when isTemplate is True and contractID names the task to
 ''' load.

@@ -1,7 +1,7 @@
-Imports 닏.Wspolne
+Imports CalbeVik_Config.Wspolne
 Imports System.Net
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class ReleaseNotesForm
 
     Dim updateFilePath As String = ""

@@ -1,6 +1,6 @@
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class GeneralSettingsForm
 
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 Imports Resources
 
-Namespace 닏
+Namespace CalbeVik_Config
     Public Class ScheduleEditorForm
         ''' <summary>
         ''' Holds the tab that was just left. Deselected fires before Selected, so the tab is set

@@ -1,4 +1,4 @@
-Namespace 닏
+Namespace CalbeVik_Config
     Public Class TaskScheduleForm
 
         Private Sub TaskScheduleForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load

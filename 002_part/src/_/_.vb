@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class ProfilesForm
     Sub New()
 

@@ -1,4 +1,4 @@
-Namespace 닏
+Namespace CalbeVik_Config
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class AboutForm
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace 닏
+Namespace CalbeVik_Config
 Public Class AboutForm
 
     Private Sub btnActivate_Click(sender As Object, e As EventArgs) Handles btnActivate.Click
