@@ -54,7 +54,7 @@ Public Class PaymentEditFormTests
         Finally
             RemoveHandler Application.Idle, zamykacz
         End Try
-        Assert.Contains(Messages.Please_select_a_tile, ostrzezenia)
+        Assert.Contains(Messages.Please_select_a_stash, ostrzezenia)
         okno.Close()
     End Sub
 End Class

@@ -33,9 +33,9 @@ Public Module Wspolne
     ''' The warehouses of the database, keeping the maps from their ids.
     ''' </summary>
     Public Function PobierzMagazyny(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
-        Dim lista = GetCellList(server, database, user, password)
-        NazwyMagazynow = New Dictionary(Of Integer, String)(CellIdToName)
-        IdMagazynow = CellIdToName.Keys.ToDictionary(Function(id) CStr(id), Function(id) id)
+        Dim lista = GetStashList(server, database, user, password)
+        NazwyMagazynow = New Dictionary(Of Integer, String)(StashIdToName)
+        IdMagazynow = StashIdToName.Keys.ToDictionary(Function(id) CStr(id), Function(id) id)
         Return lista
     End Function
 
@@ -228,19 +228,19 @@ End Class
 ''' Texts of the based-on schedule editor (PaymentEditForm).
 ''' </summary>
 Public Class Messages
-    Public Const PeriodList_Months As String = "FS"
-    Public Const PeriodList_Months_Description As String = "Faktura sprzedaży"
-    Public Const PeriodList_Weeks As String = "PA"
-    Public Const PeriodList_Weeks_Description As String = "Paragon"
+    Public Const DocTypeInvoice As String = "FS"
+    Public Const DocTypeInvoice_Description As String = "Faktura sprzedaży"
+    Public Const DocTypeReceipt As String = "PA"
+    Public Const DocTypeReceipt_Description As String = "Paragon"
     Public Const Both As String = "wszystkie"
-    Public Const None As String = "dni"
-    Public Const FirstMessage As String = "tygodnie"
-    Public Const AllMessages As String = "miesiące"
-    Public Const FinalMessage As String = "lata"
+    Public Const PeriodDays As String = "dni"
+    Public Const PeriodWeeks As String = "tygodnie"
+    Public Const PeriodMonths As String = "miesiące"
+    Public Const PeriodYears As String = "lata"
     Public Const ContractFormContractTemplate As String = "Edycja harmonogramu"
     Public Const Message_ContractNameMustNotBeEmpty As String = "Podaj nazwę harmonogramu!"
-    Public Const Please_select_a_tile As String = "Wybierz magazyn!"
-    Public Const Please_select_a_valid_tile As String = "Wybrany magazyn nie istnieje!"
+    Public Const Please_select_a_stash As String = "Wybierz magazyn!"
+    Public Const Please_select_a_valid_stash As String = "Wybrany magazyn nie istnieje!"
     Public Const [Error] As String = "błąd"
     Public Const UnderConstruction As String = "w trakcie"
 End Class

@@ -13,7 +13,7 @@ Namespace CalbeVik_Config
         Public UpdateNameToId As New Dictionary(Of String, Integer)   ' Name to ID (for sql)
         Public CurrentCount As Integer = 0
 
-        Public CellIdToName As New Dictionary(Of Integer, String) ' id to cell name
+        Public StashIdToName As New Dictionary(Of Integer, String) ' id to warehouse name
         Public CellNameToId As New Dictionary(Of String, Integer)   ' Name to cel ID 
 
         Public MakeIdToName As New Dictionary(Of Integer, String)   ' ID to control make name
@@ -660,14 +660,14 @@ Namespace CalbeVik_Config
 
 #Region "Lists (Mostly) From Server to Local List Storage"
 
-        Public Function GetCellList(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
+        Public Function GetStashList(ByVal server As String, ByVal database As String, ByVal user As String, ByVal password As String)
 
             ' returns list of cell names
             Dim str1 As String = StringTable.닠님()
             Dim connStr = Polaczenia.ConnectionString(server, user, password, database)
 
             CellNameToId.Clear()
-            CellIdToName.Clear()
+            StashIdToName.Clear()
             Dim RetList As New Dictionary(Of Integer, String)
             RetList.Add(StringTable.늅느(), StringTable.닟())
 
@@ -682,7 +682,7 @@ Namespace CalbeVik_Config
 
                 While sqlReader.Read()
 
-                    CellIdToName.Add(sqlReader.GetSqlInt32(0).ToString, sqlReader.GetString(1))
+                    StashIdToName.Add(sqlReader.GetSqlInt32(0).ToString, sqlReader.GetString(1))
                     CellNameToId.Add(sqlReader.GetString(1), sqlReader.GetSqlInt32(0).ToString)
                     RetList.Add(sqlReader.GetSqlInt32(0).ToString, sqlReader.GetString(1))
 

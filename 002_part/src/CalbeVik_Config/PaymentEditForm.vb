@@ -20,8 +20,8 @@ Public Class PaymentEditForm
         ' Items bound through a BindingSource over a dictionary are KeyValuePair values, so
         ' DisplayMember and ValueMember must be "Value" and "Key".
         Dim DocTypeDict As New Dictionary(Of String, String) From {
-            {Messages.PeriodList_Months, Messages.PeriodList_Months_Description},
-            {Messages.PeriodList_Weeks, Messages.PeriodList_Weeks_Description}}
+            {Messages.DocTypeInvoice, Messages.DocTypeInvoice_Description},
+            {Messages.DocTypeReceipt, Messages.DocTypeReceipt_Description}}
 
         ' The keys are what SelectedValue returns on save; -1 stands for both.
         Dim PaymentMethodDict As New Dictionary(Of Integer, String) From {
@@ -30,10 +30,10 @@ Public Class PaymentEditForm
             {1, "wysłano przypomnienia"},
             {2, "zakończono windykację"}}
         Dim PeriodDict As New Dictionary(Of Integer, String) From {
-            {0, Messages.None},
-            {1, Messages.FirstMessage},
-            {2, Messages.AllMessages},
-            {3, Messages.FinalMessage}}
+            {0, Messages.PeriodDays},
+            {1, Messages.PeriodWeeks},
+            {2, Messages.PeriodMonths},
+            {3, Messages.PeriodYears}}
         Dim AllDict As New Dictionary(Of Integer, String) From {
             {-1, Messages.Both}}
 
@@ -73,8 +73,8 @@ Public Class PaymentEditForm
         ' Index 2 selects key 2 as the default.
         cbPeriod.SelectedIndex = 2
         cbCategory.SelectedIndex = 0
-        ' In a new task there is no history, so that tab is removed. The board is preselected from
-        ' the current tile only when the tile ID is positive.
+        ' In a new task there is no history, so that tab is removed. The warehouse is preselected
+        ' from the chosen warehouse only when its ID is positive.
         If Not isTemplate Then
             TabControl1.TabPages.Remove(TabPage4)
             If Wspolne.WybranyMagazyn <> 0 AndAlso Wspolne.WybranyMagazyn > 0 Then
@@ -84,7 +84,7 @@ Public Class PaymentEditForm
             End If
         End If
 
-        ' In edit mode the board cannot be changed, and the history shows at most 1000 runs.
+        ' In edit mode the warehouse cannot be changed, and the history shows at most 1000 runs.
         If isTemplate Then
             Text = Messages.ContractFormContractTemplate
             Dim contract = New Klasy.CyklGT()
@@ -131,14 +131,14 @@ Public Class PaymentEditForm
             MsgBox(Messages.Message_ContractNameMustNotBeEmpty, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ' Tasks may not be placed on the contracts or archive boards.
+        ' Tasks may not be placed on the contracts or archive warehouses.
         If Me.cbStash.SelectedValue Is Nothing OrElse (Me.cbStash.SelectedValue.ToString = contractsStash Or Me.cbStash.SelectedValue.ToString = archiveStash) Then
-            MsgBox(Messages.Please_select_a_tile, MsgBoxStyle.Exclamation)
+            MsgBox(Messages.Please_select_a_stash, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ' The tiles map turns the selected board into the StashID that is saved.
+        ' The warehouse map turns the selected warehouse into the StashID that is saved.
         If Not Wspolne.IdMagazynow.ContainsKey(Me.cbStash.SelectedValue) Then
-            MsgBox(Messages.Please_select_a_valid_tile, MsgBoxStyle.Exclamation)
+            MsgBox(Messages.Please_select_a_valid_stash, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Dim contract As New Klasy.CyklGT()
