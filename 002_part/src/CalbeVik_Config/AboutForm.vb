@@ -50,7 +50,7 @@ Public Class AboutForm
         Dim dirPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().CodeBase)
         ' CodeBase is a file URI, so LocalPath turns the directory back into a file system path
         ' before the file name is appended.
-        richLicenseText.LoadFile(New Uri(dirPath).LocalPath & "\style\저작권.rtf")
+        richLicenseText.LoadFile(New Uri(dirPath).LocalPath & "\style\licencja.rtf")
 
     End Sub
 
