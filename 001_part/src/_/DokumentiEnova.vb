@@ -58,16 +58,16 @@ Partial Public Class CyklGT
                                 .StatusDokumentu = SubiektDokumentStatusEnum.toWstrzymany
                         End Select
 
-                        If FormaPlatnosci = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                        If FormaPlatnosci = 0 Then 'płatność kredytem
                             .PlatnoscKredytKwota = .KwotaDoZaplaty
                             If KredytId > -1 Then .PlatnoscKredytId = KredytId
                         End If
 
-                        If FormaPlatnosci = 1 Then '만약 플로우가 은행 송금이면
+                        If FormaPlatnosci = 1 Then 'płatność przelewem
                             .PlatnoscPrzelewKwota = .KwotaDoZaplaty
                         End If
 
-                        If FormaPlatnosci = 2 Then '만약 현금으로 흐르는 경우
+                        If FormaPlatnosci = 2 Then 'płatność gotówką
                             .PlatnoscGotowkaKwota = .KwotaDoZaplaty
                             .PlatnoscKredytKwota = 0
                             .PlatnoscPrzelewKwota = 0
@@ -97,7 +97,7 @@ Partial Public Class CyklGT
 
                 'drukowanie
                 Try
-                    If ZapisujPdf And success = True Then '만약 파일로 인쇄라면
+                    If ZapisujPdf And success = True Then 'drukowanie do pliku
                         Dim fileName As Object = Pomocnicze.NazwaPliku(document.NumerPelny) & a.f.톖퇥()
                         If IO.File.Exists(KatalogPdf & a.f.톖톿() & fileName) Then
                             System.IO.File.Delete(KatalogPdf & a.f.톖톿() & fileName)
@@ -149,7 +149,7 @@ Partial Public Class CyklGT
         Return WykonajNaPodstawie()
     End Function
 
-    Public Function WykonajZSzablonu(ByVal fixedSize As Boolean) '프로시저 목록을 통해 문서 생성
+    Public Function WykonajZSzablonu(ByVal fixedSize As Boolean) 'dokumenty dla listy kontrahentów
 
         If Program.ERPSession.aCalbeVik_połacz_z_GT(False) = False Then
             Return False
@@ -257,16 +257,16 @@ Partial Public Class CyklGT
                         End If
 
                         .Przelicz()
-                        If FormaPlatnosci = 0 Then '만약의 경우 신용 흐름이 있는 경우 
+                        If FormaPlatnosci = 0 Then 'płatność kredytem
                             .PlatnoscKredytKwota = .KwotaDoZaplaty
                             .PlatnoscKredytId = KredytId
                         End If
 
-                        If FormaPlatnosci = 1 Then '만약 플로우가 은행 송금이면
+                        If FormaPlatnosci = 1 Then 'płatność przelewem
                             .PlatnoscPrzelewKwota = .KwotaDoZaplaty
                         End If
 
-                        If FormaPlatnosci = 2 Then '만약 현금으로 흐르는 경우
+                        If FormaPlatnosci = 2 Then 'płatność gotówką
                             .PlatnoscGotowkaKwota = .KwotaDoZaplaty
                             .PlatnoscKredytKwota = 0
                             .PlatnoscPrzelewKwota = 0
@@ -594,7 +594,7 @@ Partial Public Class CyklGT
         Dim nextDate As Date = New Date
         Select Case JednostkaInterwalu
             Case 0
-                nextDate = startDate.AddDays(Interwal) '추가 일
+                nextDate = startDate.AddDays(Interwal) 'dni
             Case 1
                 nextDate = startDate.AddDays(Interwal * 7)
             Case 2

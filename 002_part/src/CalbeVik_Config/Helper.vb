@@ -43,7 +43,7 @@ Public Class Helper
 
             End If
 
-            'Weekly Trigger 매주마다
+            'Weekly Trigger, every week
             If Frequency = "weekly" Then
 
                 'Task frequency means a weekly trigger occuring every 1 week on the specified DaysOfTheWeek
